@@ -1,27 +1,27 @@
 Option Strict On
 Option Explicit On
 
-Imports PelderixLibrary.Lookup
-Imports PelderixLibrary.Lookup.Extensions
-Imports PelderixLibrary.Project2.ProjectDb
-Imports PelderixLibrary.Grid.UltraGrid.Extensions
-Imports PelderixLibrary.Grid.UltraGrid
-Imports PelderixLibrary.Grid.Extensions
+Imports GssLibrary.Lookup
+Imports GssLibrary.Lookup.Extensions
+Imports GssLibrary.Project2.ProjectDb
+Imports GssLibrary.Grid.UltraGrid.Extensions
+Imports GssLibrary.Grid.UltraGrid
+Imports GssLibrary.Grid.Extensions
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraEditors.Repository
 Imports DevExpress.Utils.Svg
 Imports DevExpress.Utils
 Imports DevExpress.XtraGrid.Columns
-Imports PelderixLibrary.Controls.Grid
-Imports PelderixLibrary.Controls.Bar
-Imports PelderixLibrary.Controls.Content.ContentBaseTypes
-Imports PelderixLibrary.Controls.Comments
-Imports PelderixLibrary.PelderixLinq
+Imports GssLibrary.Controls.Grid
+Imports GssLibrary.Controls.Bar
+Imports GssLibrary.Controls.Content.ContentBaseTypes
+Imports GssLibrary.Controls.Comments
+Imports GssLibrary.GssLinq
 
 
 Partial Public Class Form1
     Inherits DevExpress.XtraEditors.XtraForm
-    Implements IPelderixForm
+    Implements IGssForm
 
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
@@ -392,7 +392,7 @@ Partial Public Class Form1
         Me.RepositoryItemButtonEdit3 = New DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit()
         Me.RepositoryItemButtonEdit2 = New DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit()
         Me.RepositoryItemButtonEdit1 = New DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit()
-        Me.barManager1 = New PelderixLibrary.Controls.Bar.PelderixBarManager(Me.components)
+        Me.barManager1 = New GssLibrary.Controls.Bar.GssBarManager(Me.components)
         Me.barMain = New DevExpress.XtraBars.Bar()
         Me.cmdBarRefresh = New DevExpress.XtraBars.BarButtonItem()
         Me.cmdBarGabScript = New DevExpress.XtraBars.BarButtonItem()
@@ -400,18 +400,18 @@ Partial Public Class Form1
         Me.cmdBarScript1 = New DevExpress.XtraBars.BarButtonItem()
         Me.cmdBarScript2 = New DevExpress.XtraBars.BarButtonItem()
         Me.cmdBarScript3 = New DevExpress.XtraBars.BarButtonItem()
-        Me.cmdBarHelp = New PelderixLibrary.Controls.Bar.PelderixHelpButton()
+        Me.cmdBarHelp = New GssLibrary.Controls.Bar.GssHelpButton()
         Me.cmdLogo = New DevExpress.XtraBars.BarButtonItem()
-        Me.PelderixSearchBox1 = New PelderixLibrary.Controls.Bar.PelderixSearchBox()
+        Me.GssSearchBox1 = New GssLibrary.Controls.Bar.GssSearchBox()
         Me.cmdBarSettings = New DevExpress.XtraBars.BarButtonItem()
         Me.cmdCollapseExpand = New DevExpress.XtraBars.BarButtonItem()
-        Me.PelderixLayoutButton1 = New PelderixLibrary.Controls.Bar.PelderixLayoutButton()
+        Me.GssLayoutButton1 = New GssLibrary.Controls.Bar.GssLayoutButton()
         Me.barDockControlTop = New DevExpress.XtraBars.BarDockControl()
         Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl()
         Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl()
         Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl()
         Me.DockManager1 = New DevExpress.XtraBars.Docking.DockManager(Me.components)
-        Me.cmdBarShare = New PelderixLibrary.Controls.Bar.PelderixShareButton()
+        Me.cmdBarShare = New GssLibrary.Controls.Bar.GssShareButton()
         Me.cmdBarCollapseExpand = New DevExpress.XtraBars.BarButtonItem()
         Me.cmdBarSave = New DevExpress.XtraBars.BarButtonItem()
         Me.cmdBarExport = New DevExpress.XtraBars.BarButtonItem()
@@ -421,21 +421,21 @@ Partial Public Class Form1
         Me.cmdBarReset = New DevExpress.XtraBars.BarButtonItem()
         Me.BarButtonItem1 = New DevExpress.XtraBars.BarButtonItem()
         Me.cmdSaveSearchCriteria = New DevExpress.XtraBars.BarButtonItem()
-        Me.PelderixExportButton1 = New PelderixLibrary.Controls.Bar.PelderixExportButton()
+        Me.GssExportButton1 = New GssLibrary.Controls.Bar.GssExportButton()
         Me.dockFunctionsContainer = New DevExpress.XtraBars.Docking.ControlContainer()
         Me.dockOpenListContainer = New DevExpress.XtraBars.Docking.ControlContainer()
-        Me.PelderixDockManagerHelper1 = New PelderixLibrary.Controls.Docking.PelderixDockManagerHelper()
+        Me.GssDockManagerHelper1 = New GssLibrary.Controls.Docking.GssDockManagerHelper()
         Me.DocumentManager1 = New DevExpress.XtraBars.Docking2010.DocumentManager(Me.components)
         Me.pnlMainContainer = New DevExpress.XtraEditors.PanelControl()
         Me.NoDocumentsView1 = New DevExpress.XtraBars.Docking2010.Views.NoDocuments.NoDocumentsView(Me.components)
-        Me.dockSplitBottom = New PelderixLibrary.Controls.Docking.PelderixDockSplitter()
-        Me.dockSplitTop = New PelderixLibrary.Controls.Docking.PelderixDockSplitter()
-        Me.dockSplitRight = New PelderixLibrary.Controls.Docking.PelderixDockSplitter()
+        Me.dockSplitBottom = New GssLibrary.Controls.Docking.GssDockSplitter()
+        Me.dockSplitTop = New GssLibrary.Controls.Docking.GssDockSplitter()
+        Me.dockSplitRight = New GssLibrary.Controls.Docking.GssDockSplitter()
         Me.imgCollapseExpand = New DevExpress.Utils.SvgImageCollection(Me.components)
         Me.TaskbarAssistant1 = New DevExpress.Utils.Taskbar.TaskbarAssistant()
         Me.U_RightDock1 = New U_RightDock()
         Me.U_LeftDock1 = New AutoWOGeneration.UI.UI.U_LeftDock()
-        Me.PelderixTranslationProvider1 = New PelderixLibrary.Translation.PelderixTranslationProvider(Me.components)
+        Me.GssTranslationProvider1 = New GssLibrary.Translation.GssTranslationProvider(Me.components)
         CType(Me.RepositoryItemButtonEdit60, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RepositoryItemButtonEdit59, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RepositoryItemButtonEdit58, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -1242,7 +1242,7 @@ Partial Public Class Form1
         Me.barManager1.DockControls.Add(Me.barDockControlRight)
         Me.barManager1.DockManager = Me.DockManager1
         Me.barManager1.Form = Me
-        Me.barManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.cmdBarRefresh, Me.cmdBarShare, Me.cmdBarGabScript, Me.cmdBarScript1, Me.cmdBarScript3, Me.cmdBarScript2, Me.cmdLogo, Me.cmdBarSettings, Me.cmdBarCollapseExpand, Me.cmdBarHelp, Me.cmdBarSave, Me.cmdBarExport, Me.cmdBarPrint, Me.cmdBarUndo, Me.cmdBarRedo, Me.cmdBarReset, Me.PelderixSearchBox1, Me.PelderixLayoutButton1, Me.BarButtonItem1, Me.cmdSaveSearchCriteria, Me.PelderixExportButton1, Me.cmdCollapseExpand})
+        Me.barManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.cmdBarRefresh, Me.cmdBarShare, Me.cmdBarGabScript, Me.cmdBarScript1, Me.cmdBarScript3, Me.cmdBarScript2, Me.cmdLogo, Me.cmdBarSettings, Me.cmdBarCollapseExpand, Me.cmdBarHelp, Me.cmdBarSave, Me.cmdBarExport, Me.cmdBarPrint, Me.cmdBarUndo, Me.cmdBarRedo, Me.cmdBarReset, Me.GssSearchBox1, Me.GssLayoutButton1, Me.BarButtonItem1, Me.cmdSaveSearchCriteria, Me.GssExportButton1, Me.cmdCollapseExpand})
         Me.barManager1.MainMenu = Me.barMain
         Me.barManager1.MaxItemId = 46
         Me.barManager1.UseF10KeyForMenu = False
@@ -1253,7 +1253,7 @@ Partial Public Class Form1
         Me.barMain.DockCol = 0
         Me.barMain.DockRow = 0
         Me.barMain.DockStyle = DevExpress.XtraBars.BarDockStyle.Top
-        Me.barMain.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.cmdBarRefresh), New DevExpress.XtraBars.LinkPersistInfo(Me.cmdBarGabScript), New DevExpress.XtraBars.LinkPersistInfo(Me.cmdBarHelp, True), New DevExpress.XtraBars.LinkPersistInfo(Me.cmdLogo), New DevExpress.XtraBars.LinkPersistInfo(Me.PelderixSearchBox1), New DevExpress.XtraBars.LinkPersistInfo(Me.cmdBarSettings), New DevExpress.XtraBars.LinkPersistInfo(Me.cmdCollapseExpand), New DevExpress.XtraBars.LinkPersistInfo(Me.PelderixLayoutButton1, True)})
+        Me.barMain.LinksPersistInfo.AddRange(New DevExpress.XtraBars.LinkPersistInfo() {New DevExpress.XtraBars.LinkPersistInfo(Me.cmdBarRefresh), New DevExpress.XtraBars.LinkPersistInfo(Me.cmdBarGabScript), New DevExpress.XtraBars.LinkPersistInfo(Me.cmdBarHelp, True), New DevExpress.XtraBars.LinkPersistInfo(Me.cmdLogo), New DevExpress.XtraBars.LinkPersistInfo(Me.GssSearchBox1), New DevExpress.XtraBars.LinkPersistInfo(Me.cmdBarSettings), New DevExpress.XtraBars.LinkPersistInfo(Me.cmdCollapseExpand), New DevExpress.XtraBars.LinkPersistInfo(Me.GssLayoutButton1, True)})
         Me.barMain.OptionsBar.AllowQuickCustomization = False
         Me.barMain.OptionsBar.DrawDragBorder = False
         Me.barMain.OptionsBar.UseWholeRow = True
@@ -1265,7 +1265,7 @@ Partial Public Class Form1
         Me.cmdBarRefresh.Id = 3
         Me.cmdBarRefresh.ImageOptions.AllowGlyphSkinning = DevExpress.Utils.DefaultBoolean.[True]
         Me.cmdBarRefresh.Name = "cmdBarRefresh"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.cmdBarRefresh).Add(CType(resources.GetObject("cmdBarRefresh"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.cmdBarRefresh).Add(CType(resources.GetObject("cmdBarRefresh"), GssLibrary.Translation.GssTranslationObject))
         '
         'cmdBarGabScript
         '
@@ -1277,7 +1277,7 @@ Partial Public Class Form1
         Me.cmdBarGabScript.ImageOptions.AllowGlyphSkinning = DevExpress.Utils.DefaultBoolean.[True]
         Me.cmdBarGabScript.ImageOptions.SvgImageSize = New System.Drawing.Size(16, 16)
         Me.cmdBarGabScript.Name = "cmdBarGabScript"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.cmdBarGabScript).Add(CType(resources.GetObject("cmdBarGabScript"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.cmdBarGabScript).Add(CType(resources.GetObject("cmdBarGabScript"), GssLibrary.Translation.GssTranslationObject))
         '
         'mnuGabScripts
         '
@@ -1291,21 +1291,21 @@ Partial Public Class Form1
         Me.cmdBarScript1.Caption = "Script 1"
         Me.cmdBarScript1.Id = 8
         Me.cmdBarScript1.Name = "cmdBarScript1"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.cmdBarScript1).Add(CType(resources.GetObject("cmdBarScript1"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.cmdBarScript1).Add(CType(resources.GetObject("cmdBarScript1"), GssLibrary.Translation.GssTranslationObject))
         '
         'cmdBarScript2
         '
         Me.cmdBarScript2.Caption = "Script 2"
         Me.cmdBarScript2.Id = MAX_F_SHORTCUT
         Me.cmdBarScript2.Name = "cmdBarScript2"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.cmdBarScript2).Add(CType(resources.GetObject("cmdBarScript2"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.cmdBarScript2).Add(CType(resources.GetObject("cmdBarScript2"), GssLibrary.Translation.GssTranslationObject))
         '
         'cmdBarScript3
         '
         Me.cmdBarScript3.Caption = "Script 3"
         Me.cmdBarScript3.Id = 10
         Me.cmdBarScript3.Name = "cmdBarScript3"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.cmdBarScript3).Add(CType(resources.GetObject("cmdBarScript3"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.cmdBarScript3).Add(CType(resources.GetObject("cmdBarScript3"), GssLibrary.Translation.GssTranslationObject))
         '
         'cmdBarHelp
         '
@@ -1340,10 +1340,10 @@ Partial Public Class Form1
         Me.cmdLogo.ItemAppearance.Disabled.Options.UseForeColor = True
         Me.cmdLogo.Name = "cmdLogo"
         '
-        'PelderixSearchBox1
+        'GssSearchBox1
         '
-        Me.PelderixSearchBox1.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Far
-        Me.PelderixSearchBox1.Caption = "Search"
+        Me.GssSearchBox1.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Far
+        Me.GssSearchBox1.Caption = "Search"
         RepositoryItemButtonEdit61.Appearance.BackColor = System.Drawing.Color.FromArgb(CType(CType(75, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
         RepositoryItemButtonEdit61.Appearance.Options.UseBackColor = True
         RepositoryItemButtonEdit61.AppearanceFocused.BackColor = System.Drawing.Color.FromArgb(CType(CType(75, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
@@ -1353,14 +1353,14 @@ Partial Public Class Form1
         EditorButtonImageOptions61.SvgImage = CType(resources.GetObject("EditorButtonImageOptions61.SvgImage"), DevExpress.Utils.Svg.SvgImage)
         EditorButtonImageOptions61.SvgImageSize = New System.Drawing.Size(12, 12)
         RepositoryItemButtonEdit61.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Glyph, "", -1, True, True, False, EditorButtonImageOptions61, New DevExpress.Utils.KeyShortcut(System.Windows.Forms.Keys.None), SerializableAppearanceObject241, SerializableAppearanceObject242, SerializableAppearanceObject243, SerializableAppearanceObject244, "", Nothing, Nothing, DevExpress.Utils.ToolTipAnchor.Default)})
-        Me.PelderixSearchBox1.Edit = RepositoryItemButtonEdit61
-        Me.PelderixSearchBox1.EditValue = " "
-        Me.PelderixSearchBox1.EditWidth = 120
-        Me.PelderixSearchBox1.Id = 27
-        Me.PelderixSearchBox1.Name = "PelderixSearchBox1"
-        Me.PelderixSearchBox1.SearchAsYouType = False
-        Me.PelderixSearchBox1.SearchAsYouTypeDelay = 250
-        Me.PelderixSearchBox1.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
+        Me.GssSearchBox1.Edit = RepositoryItemButtonEdit61
+        Me.GssSearchBox1.EditValue = " "
+        Me.GssSearchBox1.EditWidth = 120
+        Me.GssSearchBox1.Id = 27
+        Me.GssSearchBox1.Name = "GssSearchBox1"
+        Me.GssSearchBox1.SearchAsYouType = False
+        Me.GssSearchBox1.SearchAsYouTypeDelay = 250
+        Me.GssSearchBox1.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
         '
         'cmdBarSettings
         '
@@ -1370,7 +1370,7 @@ Partial Public Class Form1
         Me.cmdBarSettings.ImageOptions.AllowGlyphSkinning = DevExpress.Utils.DefaultBoolean.[True]
         Me.cmdBarSettings.ImageOptions.SvgImageSize = New System.Drawing.Size(20, 20)
         Me.cmdBarSettings.Name = "cmdBarSettings"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.cmdBarSettings).Add(CType(resources.GetObject("cmdBarSettings"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.cmdBarSettings).Add(CType(resources.GetObject("cmdBarSettings"), GssLibrary.Translation.GssTranslationObject))
         '
         'cmdCollapseExpand
         '
@@ -1378,20 +1378,20 @@ Partial Public Class Form1
         Me.cmdCollapseExpand.Id = 45
         Me.cmdCollapseExpand.ImageOptions.AllowGlyphSkinning = DevExpress.Utils.DefaultBoolean.[True]
         Me.cmdCollapseExpand.Name = "cmdCollapseExpand"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.cmdCollapseExpand).Add(CType(resources.GetObject("cmdCollapseExpand"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.cmdCollapseExpand).Add(CType(resources.GetObject("cmdCollapseExpand"), GssLibrary.Translation.GssTranslationObject))
         '
-        'PelderixLayoutButton1
+        'GssLayoutButton1
         '
-        Me.PelderixLayoutButton1.ActAsDropDown = True
-        Me.PelderixLayoutButton1.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Near
-        Me.PelderixLayoutButton1.ButtonStyle = DevExpress.XtraBars.BarButtonStyle.DropDown
-        Me.PelderixLayoutButton1.Caption = "Manage Layout"
-        Me.PelderixLayoutButton1.Id = 2
-        Me.PelderixLayoutButton1.ImageOptions.AllowGlyphSkinning = DevExpress.Utils.DefaultBoolean.[True]
-        Me.PelderixLayoutButton1.ImageOptions.SvgImage = CType(resources.GetObject("PelderixLayoutButton1.ImageOptions.SvgImage"), DevExpress.Utils.Svg.SvgImage)
-        Me.PelderixLayoutButton1.ImageOptions.SvgImageSize = New System.Drawing.Size(16, 16)
-        Me.PelderixLayoutButton1.Name = "PelderixLayoutButton1"
-        Me.PelderixLayoutButton1.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
+        Me.GssLayoutButton1.ActAsDropDown = True
+        Me.GssLayoutButton1.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Near
+        Me.GssLayoutButton1.ButtonStyle = DevExpress.XtraBars.BarButtonStyle.DropDown
+        Me.GssLayoutButton1.Caption = "Manage Layout"
+        Me.GssLayoutButton1.Id = 2
+        Me.GssLayoutButton1.ImageOptions.AllowGlyphSkinning = DevExpress.Utils.DefaultBoolean.[True]
+        Me.GssLayoutButton1.ImageOptions.SvgImage = CType(resources.GetObject("GssLayoutButton1.ImageOptions.SvgImage"), DevExpress.Utils.Svg.SvgImage)
+        Me.GssLayoutButton1.ImageOptions.SvgImageSize = New System.Drawing.Size(16, 16)
+        Me.GssLayoutButton1.Name = "GssLayoutButton1"
+        Me.GssLayoutButton1.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
         '
         'barDockControlTop
         '
@@ -1513,16 +1513,16 @@ Partial Public Class Form1
         Me.cmdSaveSearchCriteria.ImageOptions.AllowGlyphSkinning = DevExpress.Utils.DefaultBoolean.[True]
         Me.cmdSaveSearchCriteria.Name = "cmdSaveSearchCriteria"
         '
-        'PelderixExportButton1
+        'GssExportButton1
         '
-        Me.PelderixExportButton1.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Near
-        Me.PelderixExportButton1.Caption = "Export"
-        Me.PelderixExportButton1.Id = 44
-        Me.PelderixExportButton1.ImageOptions.AllowGlyphSkinning = DevExpress.Utils.DefaultBoolean.[True]
-        Me.PelderixExportButton1.ImageOptions.SvgImage = CType(resources.GetObject("PelderixExportButton1.ImageOptions.SvgImage"), DevExpress.Utils.Svg.SvgImage)
-        Me.PelderixExportButton1.ImageOptions.SvgImageSize = New System.Drawing.Size(16, 16)
-        Me.PelderixExportButton1.Name = "PelderixExportButton1"
-        Me.PelderixExportButton1.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
+        Me.GssExportButton1.Alignment = DevExpress.XtraBars.BarItemLinkAlignment.Near
+        Me.GssExportButton1.Caption = "Export"
+        Me.GssExportButton1.Id = 44
+        Me.GssExportButton1.ImageOptions.AllowGlyphSkinning = DevExpress.Utils.DefaultBoolean.[True]
+        Me.GssExportButton1.ImageOptions.SvgImage = CType(resources.GetObject("GssExportButton1.ImageOptions.SvgImage"), DevExpress.Utils.Svg.SvgImage)
+        Me.GssExportButton1.ImageOptions.SvgImageSize = New System.Drawing.Size(16, 16)
+        Me.GssExportButton1.Name = "GssExportButton1"
+        Me.GssExportButton1.Visibility = DevExpress.XtraBars.BarItemVisibility.Never
         '
         'dockFunctionsContainer
         '
@@ -1538,19 +1538,19 @@ Partial Public Class Form1
         Me.dockOpenListContainer.Size = New System.Drawing.Size(199, 327)
         Me.dockOpenListContainer.TabIndex = 0
         '
-        'PelderixDockManagerHelper1
+        'GssDockManagerHelper1
         '
-        Me.PelderixDockManagerHelper1.DockManager = Me.DockManager1
-        Me.PelderixDockManagerHelper1.DocumentManager = Me.DocumentManager1
-        Me.PelderixDockManagerHelper1.MaxPanelHeightHorizontalDock = 300
-        Me.PelderixDockManagerHelper1.MaxPanelHeightVerticalDock = 2147483647
-        Me.PelderixDockManagerHelper1.MaxPanelWidthHorizontalDock = 2147483647
-        Me.PelderixDockManagerHelper1.MaxPanelWidthVerticalDock = 400
-        Me.PelderixDockManagerHelper1.MinPanelHeightHorizontalDock = 50
-        Me.PelderixDockManagerHelper1.MinPanelHeightVerticalDock = 150
-        Me.PelderixDockManagerHelper1.MinPanelWidthHorizontalDock = 250
-        Me.PelderixDockManagerHelper1.MinPanelWidthVerticalDock = 200
-        Me.PelderixDockManagerHelper1.UseAutoSize = True
+        Me.GssDockManagerHelper1.DockManager = Me.DockManager1
+        Me.GssDockManagerHelper1.DocumentManager = Me.DocumentManager1
+        Me.GssDockManagerHelper1.MaxPanelHeightHorizontalDock = 300
+        Me.GssDockManagerHelper1.MaxPanelHeightVerticalDock = 2147483647
+        Me.GssDockManagerHelper1.MaxPanelWidthHorizontalDock = 2147483647
+        Me.GssDockManagerHelper1.MaxPanelWidthVerticalDock = 400
+        Me.GssDockManagerHelper1.MinPanelHeightHorizontalDock = 50
+        Me.GssDockManagerHelper1.MinPanelHeightVerticalDock = 150
+        Me.GssDockManagerHelper1.MinPanelWidthHorizontalDock = 250
+        Me.GssDockManagerHelper1.MinPanelWidthVerticalDock = 200
+        Me.GssDockManagerHelper1.UseAutoSize = True
         '
         'DocumentManager1
         '
@@ -1570,10 +1570,10 @@ Partial Public Class Form1
         '
         'dockSplitBottom
         '
-        Me.dockSplitBottom.CollapserState = PelderixLibrary.Controls.Docking.CollapseState.Expanded
+        Me.dockSplitBottom.CollapserState = GssLibrary.Controls.Docking.CollapseState.Expanded
         Me.dockSplitBottom.ControlsWhichDock = System.Windows.Forms.DockStyle.Bottom
         Me.dockSplitBottom.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.dockSplitBottom.DockManagerHelper = Me.PelderixDockManagerHelper1
+        Me.dockSplitBottom.DockManagerHelper = Me.GssDockManagerHelper1
         Me.dockSplitBottom.Location = New System.Drawing.Point(0, 717)
         Me.dockSplitBottom.Name = "dockSplitBottom"
         Me.dockSplitBottom.Size = New System.Drawing.Size(1162, 12)
@@ -1581,10 +1581,10 @@ Partial Public Class Form1
         '
         'dockSplitTop
         '
-        Me.dockSplitTop.CollapserState = PelderixLibrary.Controls.Docking.CollapseState.Expanded
+        Me.dockSplitTop.CollapserState = GssLibrary.Controls.Docking.CollapseState.Expanded
         Me.dockSplitTop.ControlsWhichDock = System.Windows.Forms.DockStyle.Top
         Me.dockSplitTop.Dock = System.Windows.Forms.DockStyle.Top
-        Me.dockSplitTop.DockManagerHelper = Me.PelderixDockManagerHelper1
+        Me.dockSplitTop.DockManagerHelper = Me.GssDockManagerHelper1
         Me.dockSplitTop.Location = New System.Drawing.Point(0, 28)
         Me.dockSplitTop.Name = "dockSplitTop"
         Me.dockSplitTop.Size = New System.Drawing.Size(1162, 12)
@@ -1592,10 +1592,10 @@ Partial Public Class Form1
         '
         'dockSplitRight
         '
-        Me.dockSplitRight.CollapserState = PelderixLibrary.Controls.Docking.CollapseState.Expanded
+        Me.dockSplitRight.CollapserState = GssLibrary.Controls.Docking.CollapseState.Expanded
         Me.dockSplitRight.ControlsWhichDock = System.Windows.Forms.DockStyle.Right
         Me.dockSplitRight.Dock = System.Windows.Forms.DockStyle.Right
-        Me.dockSplitRight.DockManagerHelper = Me.PelderixDockManagerHelper1
+        Me.dockSplitRight.DockManagerHelper = Me.GssDockManagerHelper1
         Me.dockSplitRight.Location = New System.Drawing.Point(1162, 28)
         Me.dockSplitRight.Name = "dockSplitRight"
         Me.dockSplitRight.Size = New System.Drawing.Size(10, 701)

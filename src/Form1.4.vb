@@ -1,41 +1,41 @@
-Imports PelderixLibrary.Controls.Content.ContentBaseTypes
+Imports GssLibrary.Controls.Content.ContentBaseTypes
 
 Imports Microsoft.VisualBasic.CompilerServices
 Imports DevExpress.XtraEditors
-Imports PelderixLibrary.Controls
-Imports PelderixLibrary.Controls.Alerts
-Imports PelderixLibrary.Controls.Content.ContentBaseTypes.PelderixTabContent
-Imports PelderixLibrary.Controls.Content.ContentBases
-Imports PelderixLibrary.Controls.Content.Toolbar
-Imports PelderixLibrary.Controls.GAB
-Imports PelderixLibrary.ProjectTools
-Imports PelderixLibrary.ProjectTools.ApplicationSettings
-Imports PelderixLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Base
-Imports PelderixLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Form
-Imports PelderixLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Grid
-Imports PelderixLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Layout
-Imports PelderixLibrary.ProjectTools.Settings
-Imports PelderixLibrary.ProjectTools.Logging
-Imports PelderixLibrary.ProjectTools.IPM
-Imports PelderixLibrary.Translation
+Imports GssLibrary.Controls
+Imports GssLibrary.Controls.Alerts
+Imports GssLibrary.Controls.Content.ContentBaseTypes.GssTabContent
+Imports GssLibrary.Controls.Content.ContentBases
+Imports GssLibrary.Controls.Content.Toolbar
+Imports GssLibrary.Controls.GAB
+Imports GssLibrary.ProjectTools
+Imports GssLibrary.ProjectTools.ApplicationSettings
+Imports GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Base
+Imports GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Form
+Imports GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Grid
+Imports GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Layout
+Imports GssLibrary.ProjectTools.Settings
+Imports GssLibrary.ProjectTools.Logging
+Imports GssLibrary.ProjectTools.IPM
+Imports GssLibrary.Translation
 Imports AutoWOGeneration.UI.UI
 Imports AutoWOGeneration.UI.Logging
 Imports AutoWOGeneration.UI.GAB
 Imports AutoWOGeneration.UI.Defs
-Imports PelderixLibrary.ProjectTools.AppData
-Imports PelderixLibrary.Controls.Bar
+Imports GssLibrary.ProjectTools.AppData
+Imports GssLibrary.Controls.Bar
 Imports DevExpress.Utils.Svg
 Imports DevExpress.Skins
 Imports DevExpress.LookAndFeel
-Imports PelderixLibrary.Icons
+Imports GssLibrary.Icons
 Imports DevExpress.Utils
 Imports DevExpress.XtraBars
-Imports PelderixLibrary.Controls.Favorites
+Imports GssLibrary.Controls.Favorites
 Imports AutoWOGeneration.DataModel
 
 Partial Public Class Form1
     Inherits XtraForm
-    Implements IPelderixForm
+    Implements IGssForm
 
 #Region "Shared Fields"
 
@@ -43,7 +43,7 @@ Partial Public Class Form1
 
 #Region "Local Fields"
 
-    Private _dictGroups As New Dictionary(Of PelderixContentBase, List(Of DevExpress.XtraLayout.LayoutControlGroup))
+    Private _dictGroups As New Dictionary(Of GssContentBase, List(Of DevExpress.XtraLayout.LayoutControlGroup))
     Private AutomatedWOInfo As New AutomatedWOData
     Friend iCurrentSearchModeId As Integer = -1
     Private _showNavShortcuts As Boolean = False
@@ -126,30 +126,30 @@ Partial Public Class Form1
 
         ' The layout button gets both the layout and the grid manager, so saved layouts cover
         ' both kinds of settings.
-        PelderixLayoutButton1.Initialize(ApplicationsSettings, New PelderixLayoutButton.LayoutButtonManagerArgs(_layoutSettings,
-                                                                                                      PelderixLayoutButton.LayoutButtonManagerTypes.Layout),
-                                    New PelderixLayoutButton.LayoutButtonManagerArgs(_gridSettings,
-                                                                                PelderixLayoutButton.LayoutButtonManagerTypes.Grid))
+        GssLayoutButton1.Initialize(ApplicationsSettings, New GssLayoutButton.LayoutButtonManagerArgs(_layoutSettings,
+                                                                                                      GssLayoutButton.LayoutButtonManagerTypes.Layout),
+                                    New GssLayoutButton.LayoutButtonManagerArgs(_gridSettings,
+                                                                                GssLayoutButton.LayoutButtonManagerTypes.Grid))
     End Sub
 
     Private Sub InitializeImages()
-        Me.cmdSaveSearchCriteria.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_save_black")
-        Me.cmdBarSave.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_save_black")
-        Me.cmdBarExport.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_export_black")
-        Me.cmdBarPrint.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_printer_black")
-        Me.cmdBarRefresh.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_refresh_black")
-        Me.cmdBarHelp.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_help_black")
-        Me.cmdBarShare.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_share_black")
-        Me.cmdBarGabScript.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_gab_black")
-        Me.cmdCollapseExpand.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_collapse_sidebar_black")
-        Me.cmdBarUndo.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_undo_black")
-        Me.cmdBarRedo.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_redo_black")
-        Me.cmdBarReset.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_undo_all_black")
-        Me.cmdLogo.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("logo_1_line_horz_wide_white_white_24")
-        Me.cmdBarSettings.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_settings_black")
+        Me.cmdSaveSearchCriteria.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_save_black")
+        Me.cmdBarSave.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_save_black")
+        Me.cmdBarExport.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_export_black")
+        Me.cmdBarPrint.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_printer_black")
+        Me.cmdBarRefresh.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_refresh_black")
+        Me.cmdBarHelp.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_help_black")
+        Me.cmdBarShare.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_share_black")
+        Me.cmdBarGabScript.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_gab_black")
+        Me.cmdCollapseExpand.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_collapse_sidebar_black")
+        Me.cmdBarUndo.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_undo_black")
+        Me.cmdBarRedo.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_redo_black")
+        Me.cmdBarReset.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_undo_all_black")
+        Me.cmdLogo.ImageOptions.SvgImage = GssIcon.GetSvgImage("logo_1_line_horz_wide_white_white_24")
+        Me.cmdBarSettings.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_settings_black")
 
-        imgCollapseExpand.Add("icon_collapse_sidebar_black", PelderixIcon.GetSvgImage("icon_collapse_sidebar_black"))
-        imgCollapseExpand.Add("icon_expand_sidebar_black", PelderixIcon.GetSvgImage("icon_expand_sidebar_black"))
+        imgCollapseExpand.Add("icon_collapse_sidebar_black", GssIcon.GetSvgImage("icon_collapse_sidebar_black"))
+        imgCollapseExpand.Add("icon_expand_sidebar_black", GssIcon.GetSvgImage("icon_expand_sidebar_black"))
     End Sub
 
 #Region "Startup"
@@ -329,12 +329,12 @@ Partial Public Class Form1
     ''' Later calls only refresh the title and help program name.
     ''' </summary>
     Private Sub ApplyTranslations()
-        If PelderixTranslationProvider.IsInitialized Then
+        If GssTranslationProvider.IsInitialized Then
             Static bFirstRun As Boolean = True
             If bFirstRun Then
                 M_LoggingHelper.DL("Form1.ApplyTranslations- Applying Translations.", DebugLevelType.Verbose)
                 bFirstRun = False
-                PelderixTranslationProvider1.ApplyTranslations(True)
+                GssTranslationProvider1.ApplyTranslations(True)
             End If
         End If
         SetTitle()
@@ -372,13 +372,13 @@ Partial Public Class Form1
 #End Region
 
 #Region "ContextMenus"
-    Private Sub ShowContextMenuHandler(sender As Object, e As PelderixLibrary.[Shared].EventArgs.StringEventArgs) Handles _CurrentContent.ShowContextMenu
+    Private Sub ShowContextMenuHandler(sender As Object, e As GssLibrary.[Shared].EventArgs.StringEventArgs) Handles _CurrentContent.ShowContextMenu
         Dim args As String = e.Value
         Select Case args
             Case ""
         End Select
     End Sub
-    Private Sub HideContextMenuHandler(sender As Object, e As PelderixLibrary.[Shared].EventArgs.StringEventArgs) Handles _CurrentContent.HideContextMenu
+    Private Sub HideContextMenuHandler(sender As Object, e As GssLibrary.[Shared].EventArgs.StringEventArgs) Handles _CurrentContent.HideContextMenu
         Dim name As String = e.Value
         Select Case name
             Case ""
@@ -419,16 +419,16 @@ Partial Public Class Form1
                     ' A due date counts as unset when its text equals midnight on 1/1/1900 or
                     ' 1/1/0001. A Run quantity of 0 is rejected the same way.
                     If item.Scheduling.DueDate.ToString() = "1/1/1900 12:00:00 AM" Or item.Scheduling.DueDate.ToString() = "1/1/0001 12:00:00 AM" Or item.Scheduling.Quantity.Run = 0 Then
-                        M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"),
-                                                                                       PelderixTranslationProvider.GetTranslation(799009, "Due date And quantity must be entered for all selected Work Orders."),
+                        M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"),
+                                                                                       GssTranslationProvider.GetTranslation(799009, "Due date And quantity must be entered for all selected Work Orders."),
                                                                                        New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
                         Return
                     End If
 
                     ' Rows whose router is inactive cannot be scheduled.
                     If item.Router.Information.IsInactive Then
-                        M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"),
-                                                                                       PelderixTranslationProvider.GetTranslation(799010, "Router Is Inactive."),
+                        M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"),
+                                                                                       GssTranslationProvider.GetTranslation(799010, "Router Is Inactive."),
                                                                                        New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
                         Return
                     End If
@@ -436,8 +436,8 @@ Partial Public Class Form1
                     ' A row that already has a created work order blocks the whole batch. The
                     ' alert names its part number.
                     If item.Information.CreatedWorkOrder Then
-                        strMessage = PelderixTranslationProvider.GetTranslation(799011, "Work Order already created for part number: ") & item.Part.PartNumber
-                        M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"),
+                        strMessage = GssTranslationProvider.GetTranslation(799011, "Work Order already created for part number: ") & item.Part.PartNumber
+                        M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"),
                                                                                        strMessage,
                                                                                        New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
                         Return
@@ -450,8 +450,8 @@ Partial Public Class Form1
             ' Reached only when no row is selected, because every selected row either returns
             ' early or sets bSelected.
             If Not bSelected Then
-                M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"),
-                                                                               PelderixTranslationProvider.GetTranslation(799012, "Please select the Work Orders to schedule."),
+                M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"),
+                                                                               GssTranslationProvider.GetTranslation(799012, "Please select the Work Orders to schedule."),
                                                                                New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
                 Return
             End If
@@ -472,29 +472,29 @@ Partial Public Class Form1
                     _CurrentContent.Lines.PopulateGrid(AutomatedWOInfo.AutoWORepo)
                     U_RightDock1.accPrintAllWO.Visible = True
                 Case 1
-                    M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName,
-                                                                                   PelderixTranslationProvider.GetTranslation(799013, "No data was generated."),
+                    M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName,
+                                                                                   GssTranslationProvider.GetTranslation(799013, "No data was generated."),
                                                                                    New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
                 Case 2
-                    M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName,
-                                                                                   PelderixTranslationProvider.GetTranslation(799014, "Nothing was selected"),
+                    M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName,
+                                                                                   GssTranslationProvider.GetTranslation(799014, "Nothing was selected"),
                                                                                    New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
                 Case 3
-                    M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName,
-                                                                                   PelderixTranslationProvider.GetTranslation(799015, "Nothing was scheduled"),
+                    M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName,
+                                                                                   GssTranslationProvider.GetTranslation(799015, "Nothing was scheduled"),
                                                                                    New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
                 Case 35
-                    M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName,
-                                                                                   PelderixTranslationProvider.GetTranslation(799016, "Invalid CallWrapper Parameters"),
+                    M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName,
+                                                                                   GssTranslationProvider.GetTranslation(799016, "Invalid CallWrapper Parameters"),
                                                                                    New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
                 Case 99
-                    M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName,
-                                                                                   PelderixTranslationProvider.GetTranslation(799017, "Failed to generate data"),
+                    M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName,
+                                                                                   GssTranslationProvider.GetTranslation(799017, "Failed to generate data"),
                                                                                    New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
             End Select
         Else
-            M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"),
-                                                                           PelderixTranslationProvider.GetTranslation(799018, "Please create And select the Work Orders to schedule."),
+            M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"),
+                                                                           GssTranslationProvider.GetTranslation(799018, "Please create And select the Work Orders to schedule."),
                                                                            New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
         End If
     End Sub

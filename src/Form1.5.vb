@@ -17,33 +17,33 @@ Imports DevExpress.XtraGrid
 Imports DevExpress.XtraGrid.Views.Base
 Imports DevExpress.XtraLayout
 Imports GSSEO.Manufacturing
-Imports PelderixLibrary.Controls.Alerts
-Imports PelderixLibrary.Controls.Content
-Imports PelderixLibrary.Controls.Fields
-Imports PelderixLibrary.Controls.GAB.GAB
-Imports PelderixLibrary.ProjectTools.AppData
-Imports PelderixLibrary.ProjectTools.Logging
-Imports PelderixLibrary.Translation
-Imports Pelderix.Shared
-Imports PelderixLibrary.Shared.Hotkeys
-Imports PelderixLibrary.Controls.Alerts.IconProvider
-Imports PelderixLibrary.Controls.EmailFromTemplate
+Imports GssLibrary.Controls.Alerts
+Imports GssLibrary.Controls.Content
+Imports GssLibrary.Controls.Fields
+Imports GssLibrary.Controls.GAB.GAB
+Imports GssLibrary.ProjectTools.AppData
+Imports GssLibrary.ProjectTools.Logging
+Imports GssLibrary.Translation
+Imports GssLibrary.Shared
+Imports GssLibrary.Shared.Hotkeys
+Imports GssLibrary.Controls.Alerts.IconProvider
+Imports GssLibrary.Controls.EmailFromTemplate
 Imports AutoWOGeneration.UI.Logging
 Imports System.ComponentModel
 Imports AutoWOGeneration.UI.GAB
-Imports PelderixLibrary.Shared.EventArgs
-Imports PelderixLibrary.Controls.Batch
+Imports GssLibrary.Shared.EventArgs
+Imports GssLibrary.Controls.Batch
 Imports AutoWOGeneration.UI.UI
 Imports AutoWOGeneration.UI.Events
 Imports AutoWOGeneration.DataModel
 Imports DevExpress.XtraBars.Navigation
-Imports PelderixLibrary.Controls.Fields.Collections
+Imports GssLibrary.Controls.Fields.Collections
 
 #End Region
 
 Partial Public Class Form1
     Inherits DevExpress.XtraEditors.XtraForm
-    Implements PelderixLibrary.Controls.Content.ContentBaseTypes.IPelderixForm
+    Implements GssLibrary.Controls.Content.ContentBaseTypes.IGssForm
 
 #Region "Members"
 
@@ -69,11 +69,11 @@ Partial Public Class Form1
             Next
 
             If bKeepMultiPart = False Then
-                Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName, PelderixTranslationProvider.GetTranslation(799019, "Nothing Is selected"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                Dim myAlertInfo As GssAlertInfo = New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, GssTranslationProvider.GetTranslation(799019, "Nothing Is selected"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                 M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
             Else
                 If iSelectedItems = 1 Then
-                    Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName, PelderixTranslationProvider.GetTranslation(799019, "Must select more than one line to create multi-part work order."), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                    Dim myAlertInfo As GssAlertInfo = New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, GssTranslationProvider.GetTranslation(799019, "Must select more than one line to create multi-part work order."), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                     M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                 Else
                     'Manually update each item in the list so it will knows if need to create new instance of EO
@@ -99,19 +99,19 @@ Partial Public Class Form1
                     Else
                         Select Case iResult
                             Case 1
-                                Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo("Auto WO Generation", PelderixTranslationProvider.GetTranslation(799013, "No data was generated."), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                                Dim myAlertInfo As GssAlertInfo = New GssAlertInfo("Auto WO Generation", GssTranslationProvider.GetTranslation(799013, "No data was generated."), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                                 M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                             Case 2
-                                Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo("Auto WO Generation", PelderixTranslationProvider.GetTranslation(799014, "Nothing was selected"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                                Dim myAlertInfo As GssAlertInfo = New GssAlertInfo("Auto WO Generation", GssTranslationProvider.GetTranslation(799014, "Nothing was selected"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                                 M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                             Case 3
-                                Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo("Auto WO Generation", PelderixTranslationProvider.GetTranslation(799015, "Nothing was scheduled"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                                Dim myAlertInfo As GssAlertInfo = New GssAlertInfo("Auto WO Generation", GssTranslationProvider.GetTranslation(799015, "Nothing was scheduled"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                                 M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                             Case 35
-                                Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo("Auto WO Generation", PelderixTranslationProvider.GetTranslation(799016, "Invalid CallWrapper Parameters"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                                Dim myAlertInfo As GssAlertInfo = New GssAlertInfo("Auto WO Generation", GssTranslationProvider.GetTranslation(799016, "Invalid CallWrapper Parameters"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                                 M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                             Case 99
-                                Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo("Auto WO Generation", PelderixTranslationProvider.GetTranslation(799017, "Failed to generate data"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                                Dim myAlertInfo As GssAlertInfo = New GssAlertInfo("Auto WO Generation", GssTranslationProvider.GetTranslation(799017, "Failed to generate data"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                                 M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                         End Select
                     End If
@@ -119,7 +119,7 @@ Partial Public Class Form1
                 End If
             End If
         Else
-            Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo("Invalid Input", "Please create And select the Work Orders", New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+            Dim myAlertInfo As GssAlertInfo = New GssAlertInfo("Invalid Input", "Please create And select the Work Orders", New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
             M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
             Return
         End If
@@ -138,7 +138,7 @@ Partial Public Class Form1
             Next
 
             If bKeepPrintWorkOrder = False Then
-                Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName, PelderixTranslationProvider.GetTranslation(799019, "Nothing Is selected"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                Dim myAlertInfo As GssAlertInfo = New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, GssTranslationProvider.GetTranslation(799019, "Nothing Is selected"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                 M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                 Return
             End If
@@ -153,28 +153,28 @@ Partial Public Class Form1
 
             Select Case iResult
                 Case 1
-                    Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName, PelderixTranslationProvider.GetTranslation(799013, "No data was generated."), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                    Dim myAlertInfo As GssAlertInfo = New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, GssTranslationProvider.GetTranslation(799013, "No data was generated."), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                     M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                     Return
                 Case 2
-                    Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName, PelderixTranslationProvider.GetTranslation(799014, "Nothing was selected"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                    Dim myAlertInfo As GssAlertInfo = New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, GssTranslationProvider.GetTranslation(799014, "Nothing was selected"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                     M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                     Return
                 Case 3
-                    Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName, PelderixTranslationProvider.GetTranslation(799015, "Nothing was scheduled"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                    Dim myAlertInfo As GssAlertInfo = New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, GssTranslationProvider.GetTranslation(799015, "Nothing was scheduled"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                     M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                     Return
                 Case 35
-                    Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName, PelderixTranslationProvider.GetTranslation(799016, "Invalid CallWrapper Parameters"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                    Dim myAlertInfo As GssAlertInfo = New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, GssTranslationProvider.GetTranslation(799016, "Invalid CallWrapper Parameters"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                     M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                     Return
                 Case 99
-                    Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName, PelderixTranslationProvider.GetTranslation(799017, "Failed to generate data"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+                    Dim myAlertInfo As GssAlertInfo = New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, GssTranslationProvider.GetTranslation(799017, "Failed to generate data"), New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
                     M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
                     Return
             End Select
         Else
-            Dim myAlertInfo As PelderixAlertInfo = New PelderixAlertInfo(ProjectTranslationManager.Translations.ApplicationName, "Please create And select the Work Orders", New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
+            Dim myAlertInfo As GssAlertInfo = New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, "Please create And select the Work Orders", New SvgImageArguments("icon_warning_black") With {.PopupDurationInMS = 5000})
             M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
             Return
         End If
@@ -220,7 +220,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub MessageHandler(sender As Object, e As PelderixAlertInfoEventArgs) Handles PelderixLayoutButton1.ShowAlert, _CurrentContent.ShowMessage
+    Private Sub MessageHandler(sender As Object, e As GssAlertInfoEventArgs) Handles GssLayoutButton1.ShowAlert, _CurrentContent.ShowMessage
         DL($"Form1.MessageHandler- Showing message from {sender.ToString()}")
         M_Alerts.NotificationManager.ShowNotification(e.AlertInfo)
     End Sub
@@ -339,7 +339,7 @@ Partial Public Class Form1
             Case "cmdBarScript3"
                 hookNum = Defs.M_Defs.HookNumbers.Script3Hook
             Case Else
-                Dim myAlertInfo As New PelderixAlertInfo(ProjectTranslationManager.Translations.FunctionErrorEncountered, ProjectTranslationManager.Translations.LinkNotImplemented, True)
+                Dim myAlertInfo As New GssAlertInfo(ProjectTranslationManager.Translations.FunctionErrorEncountered, ProjectTranslationManager.Translations.LinkNotImplemented, True)
                 M_Alerts.NotificationManager.ShowNotification(myAlertInfo)
         End Select
         ' This runs before the hook header is built, and that header reads
@@ -350,7 +350,7 @@ Partial Public Class Form1
         ' non-critical error with the hook number instead of propagating.
         Try
             ' Update hook description to what user clicked
-            PelderixLibrary.Controls.GAB.GAB.Hooks.Find(Function(h As Hook) h.ID = CShort(hookNum.HookNumber)).Description = item.Caption
+            GssLibrary.Controls.GAB.GAB.Hooks.Find(Function(h As Hook) h.ID = CShort(hookNum.HookNumber)).Description = item.Caption
             ' The hook's description is set to the clicked caption just before this call, so the
             ' run carries the script name the user saw.
             InvokeHook(hookNum.HookNumber, New HookFileHeader(Nothing, Me, "", RuntimeType.Unassigned, Nothing, -1, HooksAndScriptsHelper.PassedVariables, False, False, Nothing, False, -1), Nothing, Nothing, HooksAndScriptsHelper.IgnoreList, Nothing)
@@ -442,7 +442,7 @@ Partial Public Class Form1
         ' Every hotkey, including those added by the settings below, is registered on this one
         ' manager bound to the form.
         _hotkey = New HotkeyManager(Me)
-        _hotkey.RegisterHotkey(Keys.F1, New HotkeyManager.Modifiers() {}, False, False, "PELDERIX Help", 274402, AddressOf LaunchPelderixHelpHotkeyHandler)
+        _hotkey.RegisterHotkey(Keys.F1, New HotkeyManager.Modifiers() {}, False, False, "PELDERIX Help", 274402, AddressOf LaunchGssHelpHotkeyHandler)
         _hotkey.RegisterHotkey(Keys.F3, New HotkeyManager.Modifiers() {}, False, False, "Show Lookup", 581103, AddressOf ShowLookupHotkeyHandler)
         _hotkey.RegisterHotkey(Keys.F4, New HotkeyManager.Modifiers() {}, False, False, "Focus Next Header Section", 275606, AddressOf NextGroupHotkeyHandler)
         _hotkey.RegisterHotkey(Keys.F5, New HotkeyManager.Modifiers() {}, False, False, "Refresh", 513800, AddressOf RefreshHotkeyHandler)

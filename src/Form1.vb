@@ -1,21 +1,21 @@
 Imports System.Runtime.InteropServices
 Imports AutoWOGeneration.UI.UI
-Imports PelderixLibrary.Controls.Content.ContentBaseTypes
-Imports PelderixLibrary.ProjectTools.ApplicationSettings
-Imports PelderixLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Grid
-Imports PelderixLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Layout
+Imports GssLibrary.Controls.Content.ContentBaseTypes
+Imports GssLibrary.ProjectTools.ApplicationSettings
+Imports GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Grid
+Imports GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Layout
 
 Partial Public Class Form1
     Inherits DevExpress.XtraEditors.XtraForm
-    Implements IPelderixForm
+    Implements IGssForm
 
-    Friend WithEvents PelderixDockManagerHelper1 As PelderixLibrary.Controls.Docking.PelderixDockManagerHelper
+    Friend WithEvents GssDockManagerHelper1 As GssLibrary.Controls.Docking.GssDockManagerHelper
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents PelderixSearchBox1 As PelderixLibrary.Controls.Bar.PelderixSearchBox
-    Friend WithEvents PelderixLayoutButton1 As PelderixLibrary.Controls.Bar.PelderixLayoutButton
+    Friend WithEvents GssSearchBox1 As GssLibrary.Controls.Bar.GssSearchBox
+    Friend WithEvents GssLayoutButton1 As GssLibrary.Controls.Bar.GssLayoutButton
     Friend WithEvents RepositoryItemButtonEdit21 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit22 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit23 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
@@ -30,7 +30,7 @@ Partial Public Class Form1
     Friend WithEvents RepositoryItemButtonEdit30 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit31 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit32 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
-    Friend WithEvents PelderixExportButton1 As PelderixLibrary.Controls.Bar.PelderixExportButton
+    Friend WithEvents GssExportButton1 As GssLibrary.Controls.Bar.GssExportButton
     Friend WithEvents RepositoryItemButtonEdit33 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit34 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit35 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
@@ -57,7 +57,7 @@ Partial Public Class Form1
     Friend WithEvents U_RightDock1 As U_RightDock
     Friend WithEvents U_LeftDock1 As Global.AutoWOGeneration.UI.UI.U_LeftDock
     Friend WithEvents RepositoryItemButtonEdit55 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
-    Friend WithEvents PelderixTranslationProvider1 As PelderixLibrary.Translation.PelderixTranslationProvider
+    Friend WithEvents GssTranslationProvider1 As GssLibrary.Translation.GssTranslationProvider
     Friend WithEvents RepositoryItemButtonEdit56 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit57 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit58 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
@@ -84,9 +84,9 @@ Partial Public Class Form1
     ''' </summary>
     Friend Shared uSettings As U_Settings
     Friend Shared ApplicationsSettings As ApplicationSettingsManager
-    Private Shared _formSettings As PelderixLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Form.FormSettingsManager
+    Private Shared _formSettings As GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Form.FormSettingsManager
     Private _uHeader As U_Header
-    Private _hotkey As PelderixLibrary.Shared.Hotkeys.HotkeyManager
+    Private _hotkey As GssLibrary.Shared.Hotkeys.HotkeyManager
     ''' <summary>
     ''' Shared, so the arguments stay the same for every window in the process. Nothing until
     ''' assigned.

@@ -1,12 +1,12 @@
 Imports System.IO
 Imports DevExpress.XtraPrinting
 Imports DevExpress.XtraPrintingLinks
-Imports PelderixLibrary.Controls.Alerts
-Imports PelderixLibrary.ProjectTools
-Imports PelderixLibrary.ProjectTools.AppData
-Imports PelderixLibrary.ProjectTools.Logging
-Imports PelderixLibrary.ProjectTools.VBHelper
-Imports PelderixLibrary.Translation
+Imports GssLibrary.Controls.Alerts
+Imports GssLibrary.ProjectTools
+Imports GssLibrary.ProjectTools.AppData
+Imports GssLibrary.ProjectTools.Logging
+Imports GssLibrary.ProjectTools.VBHelper
+Imports GssLibrary.Translation
 Imports AutoWOGeneration.UI.Logging
 
 Friend Module M_ExportGridHelper
@@ -96,7 +96,7 @@ Friend Module M_ExportGridHelper
             M_LoggingHelper.DL($"M_ExportGridHelper.ExportGridsToExcel- Opening: {filePath}", DebugLevelType.DebugInfo)
             Process.Start(filePath)
         Else
-            With New PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(233808, "Export Complete"), PelderixTranslationProvider.GetTranslation(241702, "The grids were exported successfully. Click here to open the file."), New SvgImageArguments("icon_export_black")) With {.OnClickHandler = AddressOf NotificationClickedHandler}
+            With New GssAlertInfo(GssTranslationProvider.GetTranslation(233808, "Export Complete"), GssTranslationProvider.GetTranslation(241702, "The grids were exported successfully. Click here to open the file."), New SvgImageArguments("icon_export_black")) With {.OnClickHandler = AddressOf NotificationClickedHandler}
                 ' The path is kept in Tag so the click handler can open the saved file.
                 .Tag = filePath
             End With
@@ -105,7 +105,7 @@ Friend Module M_ExportGridHelper
         Return True
     End Function
 
-    Private Sub NotificationClickedHandler(sender As PelderixAlertInfo)
+    Private Sub NotificationClickedHandler(sender As GssAlertInfo)
         M_LoggingHelper.DL($"M_ExportGridHelper.NotificationClickedHandler- Opening: {sender.Tag}", DebugLevelType.DebugInfo)
 
         Process.Start(sender.Tag)

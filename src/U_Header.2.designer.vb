@@ -1,5 +1,5 @@
 Partial Class U_Header
-    Inherits PelderixLibrary.Controls.Content.ContentBaseTypes.PelderixHeaderBase
+    Inherits GssLibrary.Controls.Content.ContentBaseTypes.GssHeaderBase
 
     Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
     Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
@@ -30,10 +30,10 @@ Partial Class U_Header
     Friend WithEvents txtByPLEndPL As DevExpress.XtraEditors.ButtonEdit
     Friend WithEvents txtBySortCodeBegSortCode As DevExpress.XtraEditors.ButtonEdit
     Friend WithEvents txtBegLocation As DevExpress.XtraEditors.ButtonEdit
-    Friend WithEvents U_LookupByPart As PelderixLibrary.Lookup.Controls.PelderixLookupControl
-    Friend WithEvents U_LookupByPL As PelderixLibrary.Lookup.Controls.PelderixLookupControl
-    Friend WithEvents U_LookupByLocation As PelderixLibrary.Lookup.Controls.PelderixLookupControl
-    Friend WithEvents U_LookupBySortCode As PelderixLibrary.Lookup.Controls.PelderixLookupControl
+    Friend WithEvents U_LookupByPart As GssLibrary.Lookup.Controls.GssLookupControl
+    Friend WithEvents U_LookupByPL As GssLibrary.Lookup.Controls.GssLookupControl
+    Friend WithEvents U_LookupByLocation As GssLibrary.Lookup.Controls.GssLookupControl
+    Friend WithEvents U_LookupBySortCode As GssLibrary.Lookup.Controls.GssLookupControl
     Friend WithEvents dgMultipleLocation As DevExpress.XtraGrid.GridControl
     Friend WithEvents dgvMultipleLocation As DevExpress.XtraGrid.Views.Grid.GridView
     Friend WithEvents colSelect As DevExpress.XtraGrid.Columns.GridColumn

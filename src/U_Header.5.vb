@@ -1,26 +1,26 @@
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraLayout
 Imports DevExpress.XtraLayout.Utils
-Imports PelderixLibrary
-Imports PelderixLibrary.Controls
-Imports PelderixLibrary.Controls.Content.ContentBaseTypes
-Imports PelderixLibrary.EO.DataAccess
-Imports PelderixLibrary.Lookup
-Imports PelderixLibrary.Controls.Alerts
-Imports PelderixLibrary.ProjectTools
-Imports PelderixLibrary.ProjectTools.AppData
-Imports PelderixLibrary.ProjectTools.PelderixDataHelpers
-Imports PelderixLibrary.Translation
+Imports GssLibrary
+Imports GssLibrary.Controls
+Imports GssLibrary.Controls.Content.ContentBaseTypes
+Imports GssLibrary.EO.DataAccess
+Imports GssLibrary.Lookup
+Imports GssLibrary.Controls.Alerts
+Imports GssLibrary.ProjectTools
+Imports GssLibrary.ProjectTools.AppData
+Imports GssLibrary.ProjectTools.GssDataHelpers
+Imports GssLibrary.Translation
 Imports AutoWOGeneration.DataModel
 Imports DevExpress.XtraGrid.Views.Base
-Imports PelderixLibrary.ProjectTools.PelderixEvents
-Imports PelderixLibrary.LoadMaster
-Imports PelderixLibrary.EventMessaging
+Imports GssLibrary.ProjectTools.GssEvents
+Imports GssLibrary.LoadMaster
+Imports GssLibrary.EventMessaging
 Imports GSSEO.DataAccess
 Imports GSSUI.LookupMode
 
 Partial Class U_Header
-    Inherits PelderixHeaderBase
+    Inherits GssHeaderBase
 
     Private Sub cmdPartRangeAdd_Click(sender As System.Object, e As System.EventArgs) Handles cmdPartRangeAdd.Click
         If Not PartValidationProvider.Validate Then Exit Sub
@@ -28,9 +28,9 @@ Partial Class U_Header
         ' that follows compares the text as strings under the file's Option Compare setting, not
         ' as numbers, so "10" sorts before "9".
         If txtByPartEndPart.Text = "" Then
-            PelderixLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"), PelderixLibrary.Translation.PelderixTranslationProvider.GetTranslation(799022, "Please enter a valid range"), New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
+            GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"), GssLibrary.Translation.GssTranslationProvider.GetTranslation(799022, "Please enter a valid range"), New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
         ElseIf txtByPartBegPart.Text > txtByPartEndPart.Text Then
-            PelderixLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"), PelderixLibrary.Translation.PelderixTranslationProvider.GetTranslation(799023, "Ending part must be greater than beginning part."), New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
+            GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"), GssLibrary.Translation.GssTranslationProvider.GetTranslation(799023, "Ending part must be greater than beginning part."), New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
         Else
             ' The grid's visibility doubles as the flag for whether dtPart holds rows. The first
             ' add builds a new table, and any table left over from an earlier round is discarded.
@@ -51,7 +51,7 @@ Partial Class U_Header
                 ' Only this handler adds rows, so the count never passes 4 and an equality test is
                 ' enough.
                 If dtPart.Rows.Count = 4 Then
-                    PelderixLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"), PelderixLibrary.Translation.PelderixTranslationProvider.GetTranslation(799040, "Maximum number of ranges allowed is 4."), New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
+                    GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"), GssLibrary.Translation.GssTranslationProvider.GetTranslation(799040, "Maximum number of ranges allowed is 4."), New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
                 Else
                     dtPart.Rows.Add(txtByPartBegPart.Text, txtByPartBegRev.Text, txtByPartBegLoc.Text, txtByPartEndPart.Text, txtByPartEndRev.Text, txtByPartEndLoc.Text)
                 End If
@@ -79,15 +79,15 @@ Partial Class U_Header
     End Sub
 
     Private Sub CheckForMultipleLocations()
-        ' This replaces the shared PelderixCompanyOptions field that ValidateUserInput and
+        ' This replaces the shared GssCompanyOptions field that ValidateUserInput and
         ' tglAllLocations_Toggled read. One of the methods that assign it must run before those
         ' do.
-        PelderixCompanyOptions = New CompanyOptionsRepo()
+        GssCompanyOptions = New CompanyOptionsRepo()
         Dim Db As New GSSEO.DataAccess.DB(M_AppData.uApp.DefaultCoCode)
         Dim Location As New GSSEO.Support.Locations(Db)
         Dim ParameterArray(1) As Object
 
-        If PelderixCompanyOptions.UseMultipleLocations = True Then
+        If GssCompanyOptions.UseMultipleLocations = True Then
             LayCtrlGrpCalculateNetSelectedLocations.Enabled = True
             LayCtrlGrpCalculateNetSelectedLocations.CustomHeaderButtons.First().Properties.Enabled = True
             ParameterArray(0) = ""
@@ -109,8 +109,8 @@ Partial Class U_Header
     End Sub
 
     Private Sub setDefaultPriorityNumber()
-        PelderixCompanyOptions = New CompanyOptionsRepo()
-        txtPriority.Text = PelderixCompanyOptions.DefaultSchedulingPriorityNumber.ToString()
+        GssCompanyOptions = New CompanyOptionsRepo()
+        txtPriority.Text = GssCompanyOptions.DefaultSchedulingPriorityNumber.ToString()
     End Sub
 
 #Region "Obtain the Values of the Controls"
@@ -286,16 +286,16 @@ Partial Class U_Header
     End Function
 
     ''' <summary>
-    ''' Also replaces the shared PelderixCompanyOptions field.
+    ''' Also replaces the shared GssCompanyOptions field.
     ''' </summary>
     Private Function getStandardDayLengthHours() As Integer
-        PelderixCompanyOptions = New CompanyOptionsRepo()
-        Return PelderixCompanyOptions.StandardDayLengthHours
+        GssCompanyOptions = New CompanyOptionsRepo()
+        Return GssCompanyOptions.StandardDayLengthHours
     End Function
 
     Private Function getWorkOrderNumberingOption() As Integer
-        PelderixCompanyOptions = New CompanyOptionsRepo()
-        Return PelderixCompanyOptions.WorkOrderNumbering
+        GssCompanyOptions = New CompanyOptionsRepo()
+        Return GssCompanyOptions.WorkOrderNumbering
     End Function
 #End Region
 
@@ -335,7 +335,7 @@ Partial Class U_Header
             Else
                 ' A cutoff date cannot be used while the company's standard day length is 0 hours.
                 If getStandardDayLengthHours() = 0 Then
-                    PelderixLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"), PelderixLibrary.Translation.PelderixTranslationProvider.GetTranslation(799021, "Please enter the standard day length (hours) in Online > File > Calendar Maintenance"), New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
+                    GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"), GssLibrary.Translation.GssTranslationProvider.GetTranslation(799021, "Please enter the standard day length (hours) in Online > File > Calendar Maintenance"), New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
                     Return False
                 End If
             End If
@@ -348,15 +348,15 @@ Partial Class U_Header
             ElseIf IsDate(dtpDateRangeEndDate.Text) = False Then
                 Return False
             ElseIf dtpDateRangeBegDate.DateTime > dtpDateRangeEndDate.DateTime Then
-                PelderixLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(New PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"), PelderixLibrary.Translation.PelderixTranslationProvider.GetTranslation(799006, "Beginning date cannot come after end date"), New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
+                GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"), GssLibrary.Translation.GssTranslationProvider.GetTranslation(799006, "Beginning date cannot come after end date"), New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})
                 Return False
             End If
         End If
         If Not tglAllLocations.IsOn Then
-            ' This relies on PelderixCompanyOptions having been assigned earlier. With And, every
+            ' This relies on GssCompanyOptions having been assigned earlier. With And, every
             ' operand is evaluated. Blank locations pass only if the user answers Yes.
-            If PelderixCompanyOptions.UseMultipleLocations And txtBegLocation.Text = "" And txtEndLocation.Text = "" Then
-                If DevExpress.XtraEditors.XtraMessageBox.Show(PelderixLibrary.Translation.PelderixTranslationProvider.GetTranslation(799007, "Are you sure you want blank locations?"), PelderixLibrary.Translation.PelderixTranslationProvider.GetTranslation(46301, "Automated Work Order Generation"), MessageBoxButtons.YesNo) = DialogResult.No Then
+            If GssCompanyOptions.UseMultipleLocations And txtBegLocation.Text = "" And txtEndLocation.Text = "" Then
+                If DevExpress.XtraEditors.XtraMessageBox.Show(GssLibrary.Translation.GssTranslationProvider.GetTranslation(799007, "Are you sure you want blank locations?"), GssLibrary.Translation.GssTranslationProvider.GetTranslation(46301, "Automated Work Order Generation"), MessageBoxButtons.YesNo) = DialogResult.No Then
                     Return False
                 End If
             End If
@@ -409,7 +409,7 @@ Partial Class U_Header
             txtEndLocation.Enabled = True
             ' The selected-locations group is enabled again only when the beginning and ending
             ' locations match, which includes both being blank. Its tick is not restored.
-            If PelderixCompanyOptions.UseMultipleLocations = True And txtBegLocation.Text = txtEndLocation.Text Then
+            If GssCompanyOptions.UseMultipleLocations = True And txtBegLocation.Text = txtEndLocation.Text Then
                 LayCtrlGrpCalculateNetSelectedLocations.Enabled = True
                 LayCtrlGrpCalculateNetSelectedLocations.CustomHeaderButtons.First().Properties.Enabled = True
             End If
@@ -423,9 +423,9 @@ Partial Class U_Header
         U_LookupByPart.DockManager = _form.DockManager1
         ' In long-part mode the lookup lists arbitrary parts instead of inventory parts.
         If PartsHelper.UseLongPart Then
-            U_LookupByPart.LookupBasisSettings = New PelderixLookupPopulateFromModeSettings(Mode.ArbitraryPartsList, Nothing)
+            U_LookupByPart.LookupBasisSettings = New GssLookupPopulateFromModeSettings(Mode.ArbitraryPartsList, Nothing)
         Else
-            U_LookupByPart.LookupBasisSettings = New PelderixLookupPopulateFromModeSettings(Mode.InventoryParts, Nothing)
+            U_LookupByPart.LookupBasisSettings = New GssLookupPopulateFromModeSettings(Mode.InventoryParts, Nothing)
         End If
         U_LookupByPart.InitializeLookupBasedOnSettings()
     End Sub

@@ -1,9 +1,9 @@
-Imports PelderixLibrary
-Imports PelderixLibrary.Lookup
-Imports PelderixLibrary.ProjectTools.PelderixDataHelpers
+Imports GssLibrary
+Imports GssLibrary.Lookup
+Imports GssLibrary.ProjectTools.GssDataHelpers
 
 Partial Friend Class U_Header
-    Inherits PelderixLibrary.Controls.Content.ContentBaseTypes.PelderixHeaderBase
+    Inherits GssLibrary.Controls.Content.ContentBaseTypes.GssHeaderBase
 
 #Region "Parts"
     ''' <summary>
@@ -46,7 +46,7 @@ Partial Friend Class U_Header
     ''' Fills part, rev and loc for whichever part box the lookup targets. A begin choice also seeds
     ''' the end range when it is empty.
     ''' </summary>
-    Private Sub OpenPartsLookupHandler(ByVal sender As PelderixLibrary.Lookup.Controls.PelderixLookupControl, ByVal e As PelderixLibrary.Lookup.Controls.PelderixLookupReturnEventArgs) Handles U_LookupByPart.SelectionMade
+    Private Sub OpenPartsLookupHandler(ByVal sender As GssLibrary.Lookup.Controls.GssLookupControl, ByVal e As GssLibrary.Lookup.Controls.GssLookupReturnEventArgs) Handles U_LookupByPart.SelectionMade
         Dim dtOrders As New DataTable
         Dim dtStops As New DataTable
 
@@ -160,10 +160,10 @@ Partial Friend Class U_Header
     ''' box and the form's dock manager.
     ''' </summary>
     Private Sub InitializePLLookUp()
-        Dim _db As New GSSEO.DataAccess.DB(PelderixLibrary.ProjectTools.AppData.M_AppData.uApp.DefaultCoCode)
+        Dim _db As New GSSEO.DataAccess.DB(GssLibrary.ProjectTools.AppData.M_AppData.uApp.DefaultCoCode)
         Dim _productLines As New GSSEO.Support.ProductLines(_db)
         Dim _dataTable As System.Data.DataTable = _productLines.ToDataTable("dtPL", 6, "", "~~")
-        Dim settings As New PelderixLibrary.Lookup.PelderixLookupPopulateFromDataTableSettings With {
+        Dim settings As New GssLibrary.Lookup.GssLookupPopulateFromDataTableSettings With {
                                                                                                                 .DataTable = _dataTable,
                                                                                                                 .Title = "Product Line"
                                                                                                                 }
@@ -233,7 +233,7 @@ Partial Friend Class U_Header
 
     End Sub
 
-    Private Sub OpenPLLookupHandler(ByVal sender As PelderixLibrary.Lookup.Controls.PelderixLookupControl, ByVal e As PelderixLibrary.Lookup.Controls.PelderixLookupReturnEventArgs) Handles U_LookupByPL.SelectionMade
+    Private Sub OpenPLLookupHandler(ByVal sender As GssLibrary.Lookup.Controls.GssLookupControl, ByVal e As GssLibrary.Lookup.Controls.GssLookupReturnEventArgs) Handles U_LookupByPL.SelectionMade
         If (U_LookupByPL.AssociatedControl Is Me.txtByPLBegPL) Then
             ' Only the first returned row is read; Multiselect is off, so one row is expected.
             ' Column 1 is used here, while the location handler reads column 0.
@@ -325,7 +325,7 @@ Partial Friend Class U_Header
         End Select
 
     End Sub
-    Private Sub OpenLocationLookupHandler(ByVal sender As PelderixLibrary.Lookup.Controls.PelderixLookupControl, ByVal e As PelderixLibrary.Lookup.Controls.PelderixLookupReturnEventArgs) Handles U_LookupByLocation.SelectionMade
+    Private Sub OpenLocationLookupHandler(ByVal sender As GssLibrary.Lookup.Controls.GssLookupControl, ByVal e As GssLibrary.Lookup.Controls.GssLookupReturnEventArgs) Handles U_LookupByLocation.SelectionMade
         ' Re-applies the saved mode and stay-open choice, and saves My.Settings, each time a
         ' location is selected.
         SetLookupByLocationSettings()
@@ -385,10 +385,10 @@ Partial Friend Class U_Header
     ''' form's dock manager.
     ''' </summary>
     Private Sub InitializeSortCodeLookUp()
-        Dim _db As New GSSEO.DataAccess.DB(PelderixLibrary.ProjectTools.AppData.M_AppData.uApp.DefaultCoCode)
+        Dim _db As New GSSEO.DataAccess.DB(GssLibrary.ProjectTools.AppData.M_AppData.uApp.DefaultCoCode)
         Dim _sorts As New GSSEO.Inventory.PartSorts(_db)
         Dim _dataTable As System.Data.DataTable = _sorts.ToDataTable("dtSortCode", 2, "", "~~~~~~~~~~")
-        Dim settings As New PelderixLibrary.Lookup.PelderixLookupPopulateFromDataTableSettings With {
+        Dim settings As New GssLibrary.Lookup.GssLookupPopulateFromDataTableSettings With {
                                                                                                                 .DataTable = _dataTable,
                                                                                                                 .Title = "Sort Code"
                                                                                                                 }
@@ -458,7 +458,7 @@ Partial Friend Class U_Header
 
     End Sub
 
-    Private Sub OpenSortCodeLookupHandler(ByVal sender As PelderixLibrary.Lookup.Controls.PelderixLookupControl, ByVal e As PelderixLibrary.Lookup.Controls.PelderixLookupReturnEventArgs) Handles U_LookupBySortCode.SelectionMade
+    Private Sub OpenSortCodeLookupHandler(ByVal sender As GssLibrary.Lookup.Controls.GssLookupControl, ByVal e As GssLibrary.Lookup.Controls.GssLookupReturnEventArgs) Handles U_LookupBySortCode.SelectionMade
         Dim dtOrders As New DataTable
         Dim dtStops As New DataTable
 

@@ -1,5 +1,5 @@
 Partial Friend Class U_Header
-    Inherits PelderixLibrary.Controls.Content.ContentBaseTypes.PelderixHeaderBase
+    Inherits GssLibrary.Controls.Content.ContentBaseTypes.GssHeaderBase
 
     ''' <summary>
     ''' Overwrites the stored values of the saved mode whose SearchModeID equals iModeId with the
@@ -124,8 +124,8 @@ Partial Friend Class U_Header
         ' The settings are saved under the current application user's ID, so each user keeps their
         ' own saved modes.
         My.MyDbSettingsProperty.DbSettings.SaveChanges(
-            New PelderixLibrary.ProjectTools.ApplicationSettings.SaveSettingArgs With {
-            .UserID = PelderixLibrary.ProjectTools.AppData.M_AppData.uApp.UserID
+            New GssLibrary.ProjectTools.ApplicationSettings.SaveSettingArgs With {
+            .UserID = GssLibrary.ProjectTools.AppData.M_AppData.uApp.UserID
             })
 
     End Sub

@@ -1,5 +1,5 @@
 Partial Class U_Header
-    Inherits PelderixLibrary.Controls.Content.ContentBaseTypes.PelderixHeaderBase
+    Inherits GssLibrary.Controls.Content.ContentBaseTypes.GssHeaderBase
 
 #Region " ControlNames "
     ''' <summary>

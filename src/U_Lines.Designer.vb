@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class U_Lines
-    Inherits PelderixLibrary.Controls.Content.ContentBaseTypes.PelderixLinesBase
+    Inherits GssLibrary.Controls.Content.ContentBaseTypes.GssLinesBase
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -97,9 +97,9 @@ Partial Class U_Lines
         Me.ProgressPanel1 = New DevExpress.XtraWaitForm.ProgressPanel()
         Me.prgLoading = New DevExpress.XtraWaitForm.ProgressPanel()
         Me.PopupMenu1 = New DevExpress.XtraBars.PopupMenu(Me.components)
-        Me.U_LookupProjectNumber = New PelderixLibrary.Lookup.Controls.PelderixLookupControl()
-        Me.U_LookupProjectPhase = New PelderixLibrary.Lookup.Controls.PelderixLookupControl()
-        Me.PelderixTranslationProvider1 = New PelderixLibrary.Translation.PelderixTranslationProvider(Me.components)
+        Me.U_LookupProjectNumber = New GssLibrary.Lookup.Controls.GssLookupControl()
+        Me.U_LookupProjectPhase = New GssLibrary.Lookup.Controls.GssLookupControl()
+        Me.GssTranslationProvider1 = New GssLibrary.Translation.GssTranslationProvider(Me.components)
         CType(Me.RepositoryItemDateEdit1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.RepositoryItemDateEdit1.CalendarTimeProperties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.BarManager1, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -129,7 +129,7 @@ Partial Class U_Lines
         Me.DueDate.FieldName = "Scheduling.DueDate"
         Me.DueDate.Name = "DueDate"
         Me.DueDate.OptionsColumn.AllowSort = DevExpress.Utils.DefaultBoolean.[False]
-        Me.PelderixTranslationProvider1.GetTranslations(Me.DueDate).Add(CType(resources.GetObject("DueDate"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.DueDate).Add(CType(resources.GetObject("DueDate"), GssLibrary.Translation.GssTranslationObject))
         Me.DueDate.Visible = True
         Me.DueDate.VisibleIndex = 13
         '
@@ -322,7 +322,7 @@ Partial Class U_Lines
         Me.DisplayPart.Caption = "Part Number"
         Me.DisplayPart.FieldName = "DisplayPart"
         Me.DisplayPart.Name = "DisplayPart"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.DisplayPart).Add(CType(resources.GetObject("DisplayPart"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.DisplayPart).Add(CType(resources.GetObject("DisplayPart"), GssLibrary.Translation.GssTranslationObject))
         Me.DisplayPart.Visible = True
         Me.DisplayPart.VisibleIndex = 1
         '
@@ -331,7 +331,7 @@ Partial Class U_Lines
         Me.DisplayRev.Caption = "Rev"
         Me.DisplayRev.FieldName = "DisplayRev"
         Me.DisplayRev.Name = "DisplayRev"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.DisplayRev).Add(CType(resources.GetObject("DisplayRev"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.DisplayRev).Add(CType(resources.GetObject("DisplayRev"), GssLibrary.Translation.GssTranslationObject))
         Me.DisplayRev.Visible = True
         Me.DisplayRev.VisibleIndex = 2
         '
@@ -356,7 +356,7 @@ Partial Class U_Lines
         Me.LocationCode.Caption = "Loc"
         Me.LocationCode.FieldName = "Part.LocationCode"
         Me.LocationCode.Name = "LocationCode"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.LocationCode).Add(CType(resources.GetObject("LocationCode"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.LocationCode).Add(CType(resources.GetObject("LocationCode"), GssLibrary.Translation.GssTranslationObject))
         Me.LocationCode.Visible = True
         Me.LocationCode.VisibleIndex = 3
         '
@@ -365,7 +365,7 @@ Partial Class U_Lines
         Me.PartDescription.Caption = "Part Description"
         Me.PartDescription.FieldName = "Part.Description.Primary"
         Me.PartDescription.Name = "PartDescription"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.PartDescription).Add(CType(resources.GetObject("PartDescription"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.PartDescription).Add(CType(resources.GetObject("PartDescription"), GssLibrary.Translation.GssTranslationObject))
         Me.PartDescription.Visible = True
         Me.PartDescription.VisibleIndex = 4
         '
@@ -374,7 +374,7 @@ Partial Class U_Lines
         Me.ProductLine.Caption = "PL"
         Me.ProductLine.FieldName = "Part.Information.ProductLine.ProductLineCode"
         Me.ProductLine.Name = "ProductLine"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.ProductLine).Add(CType(resources.GetObject("ProductLine"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.ProductLine).Add(CType(resources.GetObject("ProductLine"), GssLibrary.Translation.GssTranslationObject))
         Me.ProductLine.Visible = True
         Me.ProductLine.VisibleIndex = 5
         '
@@ -383,7 +383,7 @@ Partial Class U_Lines
         Me.SortCode.Caption = "Sort Code"
         Me.SortCode.FieldName = "Part.UserDefined.SortCode"
         Me.SortCode.Name = "SortCode"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.SortCode).Add(CType(resources.GetObject("SortCode"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.SortCode).Add(CType(resources.GetObject("SortCode"), GssLibrary.Translation.GssTranslationObject))
         Me.SortCode.Visible = True
         Me.SortCode.VisibleIndex = 6
         '
@@ -392,7 +392,7 @@ Partial Class U_Lines
         Me.QtyOnHand.Caption = "Quantity On Hand"
         Me.QtyOnHand.FieldName = "Part.InventoryStatus.OnHand"
         Me.QtyOnHand.Name = "QtyOnHand"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.QtyOnHand).Add(CType(resources.GetObject("QtyOnHand"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.QtyOnHand).Add(CType(resources.GetObject("QtyOnHand"), GssLibrary.Translation.GssTranslationObject))
         Me.QtyOnHand.Visible = True
         Me.QtyOnHand.VisibleIndex = 7
         '
@@ -401,7 +401,7 @@ Partial Class U_Lines
         Me.SalesOrderNumber.Caption = "Sales Order"
         Me.SalesOrderNumber.FieldName = "SalesOrderLine.SalesOrderNumber"
         Me.SalesOrderNumber.Name = "SalesOrderNumber"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.SalesOrderNumber).Add(CType(resources.GetObject("SalesOrderNumber"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.SalesOrderNumber).Add(CType(resources.GetObject("SalesOrderNumber"), GssLibrary.Translation.GssTranslationObject))
         Me.SalesOrderNumber.Visible = True
         Me.SalesOrderNumber.VisibleIndex = 8
         '
@@ -410,7 +410,7 @@ Partial Class U_Lines
         Me.SOLineNumber.Caption = "Line"
         Me.SOLineNumber.FieldName = "SalesOrderLine.SalesOrderLineNumber"
         Me.SOLineNumber.Name = "SOLineNumber"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.SOLineNumber).Add(CType(resources.GetObject("SOLineNumber"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.SOLineNumber).Add(CType(resources.GetObject("SOLineNumber"), GssLibrary.Translation.GssTranslationObject))
         Me.SOLineNumber.Visible = True
         Me.SOLineNumber.VisibleIndex = 9
         '
@@ -419,7 +419,7 @@ Partial Class U_Lines
         Me.BOMReviewed.Caption = "BOM Reviewed"
         Me.BOMReviewed.FieldName = "Information.IsReviewed"
         Me.BOMReviewed.Name = "BOMReviewed"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.BOMReviewed).Add(CType(resources.GetObject("BOMReviewed"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.BOMReviewed).Add(CType(resources.GetObject("BOMReviewed"), GssLibrary.Translation.GssTranslationObject))
         Me.BOMReviewed.Visible = True
         Me.BOMReviewed.VisibleIndex = 10
         '
@@ -428,7 +428,7 @@ Partial Class U_Lines
         Me.RouterReviewed.Caption = "Router Reviewed"
         Me.RouterReviewed.FieldName = "Router.Information.IsComplete"
         Me.RouterReviewed.Name = "RouterReviewed"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.RouterReviewed).Add(CType(resources.GetObject("RouterReviewed"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.RouterReviewed).Add(CType(resources.GetObject("RouterReviewed"), GssLibrary.Translation.GssTranslationObject))
         Me.RouterReviewed.Visible = True
         Me.RouterReviewed.VisibleIndex = 11
         '
@@ -437,7 +437,7 @@ Partial Class U_Lines
         Me.RouterInactive.Caption = "Router Inactive"
         Me.RouterInactive.FieldName = "Router.Information.IsInactive"
         Me.RouterInactive.Name = "RouterInactive"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.RouterInactive).Add(CType(resources.GetObject("RouterInactive"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.RouterInactive).Add(CType(resources.GetObject("RouterInactive"), GssLibrary.Translation.GssTranslationObject))
         Me.RouterInactive.Visible = True
         Me.RouterInactive.VisibleIndex = 12
         '
@@ -447,7 +447,7 @@ Partial Class U_Lines
         Me.RunQty.ColumnEdit = Me.RepositorytxtNumOnly
         Me.RunQty.FieldName = "Scheduling.Quantity.Run"
         Me.RunQty.Name = "RunQty"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.RunQty).Add(CType(resources.GetObject("RunQty"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.RunQty).Add(CType(resources.GetObject("RunQty"), GssLibrary.Translation.GssTranslationObject))
         Me.RunQty.Visible = True
         Me.RunQty.VisibleIndex = 14
         '
@@ -465,7 +465,7 @@ Partial Class U_Lines
         Me.WOCreated.Caption = "WO Created"
         Me.WOCreated.FieldName = "Information.CreatedWorkOrder"
         Me.WOCreated.Name = "WOCreated"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.WOCreated).Add(CType(resources.GetObject("WOCreated"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.WOCreated).Add(CType(resources.GetObject("WOCreated"), GssLibrary.Translation.GssTranslationObject))
         Me.WOCreated.Visible = True
         Me.WOCreated.VisibleIndex = 15
         '
@@ -475,7 +475,7 @@ Partial Class U_Lines
         Me.Priority.ColumnEdit = Me.RepositoryPriorityCode
         Me.Priority.FieldName = "Scheduling.PriorityCode"
         Me.Priority.Name = "Priority"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.Priority).Add(CType(resources.GetObject("Priority"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.Priority).Add(CType(resources.GetObject("Priority"), GssLibrary.Translation.GssTranslationObject))
         Me.Priority.Visible = True
         Me.Priority.VisibleIndex = 16
         '
@@ -491,35 +491,35 @@ Partial Class U_Lines
         Me.ShortQty.Caption = "Short Quantity"
         Me.ShortQty.FieldName = "Information.ShortQuantity"
         Me.ShortQty.Name = "ShortQty"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.ShortQty).Add(CType(resources.GetObject("ShortQty"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.ShortQty).Add(CType(resources.GetObject("ShortQty"), GssLibrary.Translation.GssTranslationObject))
         '
         'NextSupplyQty
         '
         Me.NextSupplyQty.Caption = "Next Supply Quantity"
         Me.NextSupplyQty.FieldName = "Information.NextSupplyQuantity"
         Me.NextSupplyQty.Name = "NextSupplyQty"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.NextSupplyQty).Add(CType(resources.GetObject("NextSupplyQty"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.NextSupplyQty).Add(CType(resources.GetObject("NextSupplyQty"), GssLibrary.Translation.GssTranslationObject))
         '
         'NextSupplyDate
         '
         Me.NextSupplyDate.Caption = "Next Supply Date"
         Me.NextSupplyDate.FieldName = "Information.NextSupplyDate"
         Me.NextSupplyDate.Name = "NextSupplyDate"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.NextSupplyDate).Add(CType(resources.GetObject("NextSupplyDate"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.NextSupplyDate).Add(CType(resources.GetObject("NextSupplyDate"), GssLibrary.Translation.GssTranslationObject))
         '
         'WorkOrder
         '
         Me.WorkOrder.Caption = "Work Order"
         Me.WorkOrder.FieldName = "WorkOrder.WorkOrderNumber"
         Me.WorkOrder.Name = "WorkOrder"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.WorkOrder).Add(CType(resources.GetObject("WorkOrder"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.WorkOrder).Add(CType(resources.GetObject("WorkOrder"), GssLibrary.Translation.GssTranslationObject))
         '
         'WorkOrderSuffix
         '
         Me.WorkOrderSuffix.Caption = "Work Order Suffix"
         Me.WorkOrderSuffix.FieldName = "WorkOrder.WorkOrderSuffix"
         Me.WorkOrderSuffix.Name = "WorkOrderSuffix"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.WorkOrderSuffix).Add(CType(resources.GetObject("WorkOrderSuffix"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.WorkOrderSuffix).Add(CType(resources.GetObject("WorkOrderSuffix"), GssLibrary.Translation.GssTranslationObject))
         '
         'ProjectNumber
         '
@@ -530,7 +530,7 @@ Partial Class U_Lines
         Me.ProjectNumber.Name = "ProjectNumber"
         Me.ProjectNumber.OptionsColumn.ReadOnly = True
         Me.ProjectNumber.ShowButtonMode = DevExpress.XtraGrid.Views.Base.ShowButtonModeEnum.ShowAlways
-        Me.PelderixTranslationProvider1.GetTranslations(Me.ProjectNumber).Add(CType(resources.GetObject("ProjectNumber"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.ProjectNumber).Add(CType(resources.GetObject("ProjectNumber"), GssLibrary.Translation.GssTranslationObject))
         '
         'cmdProjectNumberLookUpGrid
         '
@@ -545,7 +545,7 @@ Partial Class U_Lines
         Me.ProjectPhase.FieldName = "ProjectPhase.ProjectPhaseCode"
         Me.ProjectPhase.Name = "ProjectPhase"
         Me.ProjectPhase.ShowButtonMode = DevExpress.XtraGrid.Views.Base.ShowButtonModeEnum.ShowAlways
-        Me.PelderixTranslationProvider1.GetTranslations(Me.ProjectPhase).Add(CType(resources.GetObject("ProjectPhase"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.ProjectPhase).Add(CType(resources.GetObject("ProjectPhase"), GssLibrary.Translation.GssTranslationObject))
         '
         'cmdProjectPhaseLookUpGrid
         '
@@ -558,70 +558,70 @@ Partial Class U_Lines
         Me.LeadTime.Caption = "Lead Time"
         Me.LeadTime.FieldName = "Part.Scheduling.LeadTime"
         Me.LeadTime.Name = "LeadTime"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.LeadTime).Add(CType(resources.GetObject("LeadTime"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.LeadTime).Add(CType(resources.GetObject("LeadTime"), GssLibrary.Translation.GssTranslationObject))
         '
         'UnitMeasure
         '
         Me.UnitMeasure.Caption = "Unit of Measure"
         Me.UnitMeasure.FieldName = "Part.Information.UnitOfMeasure.UnitOfMeasureCode"
         Me.UnitMeasure.Name = "UnitMeasure"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.UnitMeasure).Add(CType(resources.GetObject("UnitMeasure"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.UnitMeasure).Add(CType(resources.GetObject("UnitMeasure"), GssLibrary.Translation.GssTranslationObject))
         '
         'CustomerPO
         '
         Me.CustomerPO.Caption = "Customer PO"
         Me.CustomerPO.FieldName = "SalesOrder.Information.CustomerPurchaseOrderNumber"
         Me.CustomerPO.Name = "CustomerPO"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.CustomerPO).Add(CType(resources.GetObject("CustomerPO"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.CustomerPO).Add(CType(resources.GetObject("CustomerPO"), GssLibrary.Translation.GssTranslationObject))
         '
         'CustomerNumber
         '
         Me.CustomerNumber.Caption = "Customer No"
         Me.CustomerNumber.FieldName = "Customer.CustomerNumber"
         Me.CustomerNumber.Name = "CustomerNumber"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.CustomerNumber).Add(CType(resources.GetObject("CustomerNumber"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.CustomerNumber).Add(CType(resources.GetObject("CustomerNumber"), GssLibrary.Translation.GssTranslationObject))
         '
         'CustomerName
         '
         Me.CustomerName.Caption = "Customer Name"
         Me.CustomerName.FieldName = "Customer.Billing.Address.Name"
         Me.CustomerName.Name = "CustomerName"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.CustomerName).Add(CType(resources.GetObject("CustomerName"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.CustomerName).Add(CType(resources.GetObject("CustomerName"), GssLibrary.Translation.GssTranslationObject))
         '
         'ReorderPoint
         '
         Me.ReorderPoint.Caption = "Reorder Point"
         Me.ReorderPoint.FieldName = "Part.InventoryStatus.Reorder"
         Me.ReorderPoint.Name = "ReorderPoint"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.ReorderPoint).Add(CType(resources.GetObject("ReorderPoint"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.ReorderPoint).Add(CType(resources.GetObject("ReorderPoint"), GssLibrary.Translation.GssTranslationObject))
         '
         'OnOrderWO
         '
         Me.OnOrderWO.Caption = "On Order Work Order"
         Me.OnOrderWO.FieldName = "Part.InventoryStatus.OnOrderWorkOrder"
         Me.OnOrderWO.Name = "OnOrderWO"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.OnOrderWO).Add(CType(resources.GetObject("OnOrderWO"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.OnOrderWO).Add(CType(resources.GetObject("OnOrderWO"), GssLibrary.Translation.GssTranslationObject))
         '
         'OnOrderPO
         '
         Me.OnOrderPO.Caption = "On Order Purchase Order"
         Me.OnOrderPO.FieldName = "Part.InventoryStatus.OnOrderPurchaseOrder"
         Me.OnOrderPO.Name = "OnOrderPO"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.OnOrderPO).Add(CType(resources.GetObject("OnOrderPO"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.OnOrderPO).Add(CType(resources.GetObject("OnOrderPO"), GssLibrary.Translation.GssTranslationObject))
         '
         'Required
         '
         Me.Required.Caption = "Required"
         Me.Required.FieldName = "Part.InventoryStatus.Required"
         Me.Required.Name = "Required"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.Required).Add(CType(resources.GetObject("Required"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.Required).Add(CType(resources.GetObject("Required"), GssLibrary.Translation.GssTranslationObject))
         '
         'Net
         '
         Me.Net.Caption = "Net"
         Me.Net.FieldName = "InventoryStatus.Net"
         Me.Net.Name = "Net"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.Net).Add(CType(resources.GetObject("Net"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.Net).Add(CType(resources.GetObject("Net"), GssLibrary.Translation.GssTranslationObject))
         '
         'btnSingleEdit
         '
@@ -691,8 +691,8 @@ Partial Class U_Lines
         Me.prgLoading.Size = New System.Drawing.Size(851, 492)
         Me.prgLoading.TabIndex = 14
         Me.prgLoading.Text = "Loading Data"
-        Me.PelderixTranslationProvider1.GetTranslations(Me.prgLoading).Add(CType(resources.GetObject("prgLoading"), PelderixLibrary.Translation.PelderixTranslationObject))
-        Me.PelderixTranslationProvider1.GetTranslations(Me.prgLoading).Add(CType(resources.GetObject("prgLoading1"), PelderixLibrary.Translation.PelderixTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.prgLoading).Add(CType(resources.GetObject("prgLoading"), GssLibrary.Translation.GssTranslationObject))
+        Me.GssTranslationProvider1.GetTranslations(Me.prgLoading).Add(CType(resources.GetObject("prgLoading1"), GssLibrary.Translation.GssTranslationObject))
         Me.prgLoading.Visible = False
         '
         'PopupMenu1
@@ -714,7 +714,7 @@ Partial Class U_Lines
         Me.U_LookupProjectNumber.LookupSize = New System.Drawing.Size(0, 0)
         Me.U_LookupProjectNumber.Multiselect = False
         Me.U_LookupProjectNumber.Name = "U_LookupProjectNumber"
-        Me.U_LookupProjectNumber.PreferredMode = PelderixLibrary.Lookup.PreferredModes.Attached
+        Me.U_LookupProjectNumber.PreferredMode = GssLibrary.Lookup.PreferredModes.Attached
         Me.U_LookupProjectNumber.RefreshButtonVisible = Microsoft.VisualBasic.TriState.UseDefault
         Me.U_LookupProjectNumber.ShowAppendToggle = False
         Me.U_LookupProjectNumber.ShowKeepOpenToggle = False
@@ -736,7 +736,7 @@ Partial Class U_Lines
         Me.U_LookupProjectPhase.LookupSize = New System.Drawing.Size(0, 0)
         Me.U_LookupProjectPhase.Multiselect = False
         Me.U_LookupProjectPhase.Name = "U_LookupProjectPhase"
-        Me.U_LookupProjectPhase.PreferredMode = PelderixLibrary.Lookup.PreferredModes.Attached
+        Me.U_LookupProjectPhase.PreferredMode = GssLibrary.Lookup.PreferredModes.Attached
         Me.U_LookupProjectPhase.RefreshButtonVisible = Microsoft.VisualBasic.TriState.UseDefault
         Me.U_LookupProjectPhase.ShowAppendToggle = False
         Me.U_LookupProjectPhase.ShowKeepOpenToggle = False
@@ -845,8 +845,8 @@ Partial Class U_Lines
     Friend WithEvents ProductLine As DevExpress.XtraGrid.Columns.GridColumn
     Friend WithEvents PopupMenu1 As DevExpress.XtraBars.PopupMenu
     Friend WithEvents BarButtonItem1 As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents U_LookupProjectNumber As PelderixLibrary.Lookup.Controls.PelderixLookupControl
-    Friend WithEvents U_LookupProjectPhase As PelderixLibrary.Lookup.Controls.PelderixLookupControl
+    Friend WithEvents U_LookupProjectNumber As GssLibrary.Lookup.Controls.GssLookupControl
+    Friend WithEvents U_LookupProjectPhase As GssLibrary.Lookup.Controls.GssLookupControl
     Friend WithEvents cmdProjectNumberLookUpGrid As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents cmdProjectPhaseLookUpGrid As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents BarHeaderItem2 As DevExpress.XtraBars.BarHeaderItem
@@ -855,5 +855,5 @@ Partial Class U_Lines
     Friend WithEvents RepositoryPriorityCode As DevExpress.XtraEditors.Repository.RepositoryItemTextEdit
     Friend WithEvents DisplayPart As DevExpress.XtraGrid.Columns.GridColumn
     Friend WithEvents DisplayRev As DevExpress.XtraGrid.Columns.GridColumn
-    Friend WithEvents PelderixTranslationProvider1 As PelderixLibrary.Translation.PelderixTranslationProvider
+    Friend WithEvents GssTranslationProvider1 As GssLibrary.Translation.GssTranslationProvider
 End Class

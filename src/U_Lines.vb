@@ -1,22 +1,22 @@
-Imports PelderixLibrary.Controls.Content.ContentBaseTypes
-Imports PelderixLibrary.Permissions
-Imports PelderixLibrary.Controls
-Imports PelderixLibrary.Controls.UiHelpers.Grids
-Imports PelderixLibrary.Shared.Utils
-Imports PelderixLibrary.Icons
-Imports PelderixLibrary.Lookup
-Imports PelderixLibrary.Translation
-Imports PelderixLibrary.ProjectTools.AppData
+Imports GssLibrary.Controls.Content.ContentBaseTypes
+Imports GssLibrary.Permissions
+Imports GssLibrary.Controls
+Imports GssLibrary.Controls.UiHelpers.Grids
+Imports GssLibrary.Shared.Utils
+Imports GssLibrary.Icons
+Imports GssLibrary.Lookup
+Imports GssLibrary.Translation
+Imports GssLibrary.ProjectTools.AppData
 Imports AutoWOGeneration.UI.Logging
 Imports AutoWOGeneration.UI.Security
 
 Friend Class U_Lines
-    Inherits PelderixLinesBase
+    Inherits GssLinesBase
 
 #Region " Declarations "
     Public Event SetFunctionLinkVisibility(ByVal sender As Object, ByVal e As UiEvents.KeyValueEventArgs)
 
-    Private PelderixCompanyOptions As Interfaces.DataModel.iPelderixCompanyOptions
+    Private GssCompanyOptions As Interfaces.DataModel.iGssCompanyOptions
     Private WithEvents _form As Form1
 #End Region
 
@@ -24,7 +24,7 @@ Friend Class U_Lines
     ''' _form is assigned last. Handlers that call _form.GetAutoWORepo depend on construction having
     ''' finished.
     ''' </summary>
-    Public Sub New(ByVal form As PelderixLibrary.Controls.Content.ContentBaseTypes.IPelderixForm)
+    Public Sub New(ByVal form As GssLibrary.Controls.Content.ContentBaseTypes.IGssForm)
 
         'This call is required by the Windows Form Designer.
         InitializeComponent()
@@ -38,7 +38,7 @@ Friend Class U_Lines
         SetViewConditions()
 
         'The Workorder grid settings will be owned by this usercontrol
-        Dim argsAO As New PelderixLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Grid.GridSettingsArgs With {.GridID = "dgvSingleView", .ColumnPropertiesToSave = {"Caption"}} 'NOTE: Making the Caption the only column property we are going to save.....not sure if we should save all the same properties we save in the Lines grid (layout manager options?)
+        Dim argsAO As New GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Grid.GridSettingsArgs With {.GridID = "dgvSingleView", .ColumnPropertiesToSave = {"Caption"}} 'NOTE: Making the Caption the only column property we are going to save.....not sure if we should save all the same properties we save in the Lines grid (layout manager options?)
         ' Only the Caption column property is registered for saving under the ID "dgvSingleView".
         Form1.GridSettings.AddManagedObject(dgvAutoWO, argsAO)
         _form = form
@@ -46,7 +46,7 @@ Friend Class U_Lines
 
 #Region "Initialize Component Procedures"
     Private Sub SetViewConditions()
-        M_LoggingHelper.DL("U_Lines.SetViewConditions- Setting up conditional formatting", PelderixLibrary.ProjectTools.Logging.DebugLevelType.Verbose, Nothing)
+        M_LoggingHelper.DL("U_Lines.SetViewConditions- Setting up conditional formatting", GssLibrary.ProjectTools.Logging.DebugLevelType.Verbose, Nothing)
         ' The part opens Supply and Demand only when its cell is styled as a link (CellIsALink).
         ' Without this permission, clicking the part does nothing.
         If AutoWOGeneration.UI.Security.FunctionalSecurity.AllowInventoryView Then
@@ -60,9 +60,9 @@ Friend Class U_Lines
     End Sub
 
     Private Sub InitializeImages()
-        Me.cmdBarExport.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_export_color")
-        Me.cmdBarPopOut.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_undock_color")
-        Me.btnSingleEdit.Buttons.First.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_edit_color")
+        Me.cmdBarExport.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_export_color")
+        Me.cmdBarPopOut.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_undock_color")
+        Me.btnSingleEdit.Buttons.First.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_edit_color")
     End Sub
 
     Private Sub ApplySettings()
@@ -102,9 +102,9 @@ Friend Class U_Lines
         ' A Static local in an instance method is kept per U_Lines instance. Translations are
         ' applied once per panel, and later TranslationsLoaded events do nothing.
         Static bApply As Boolean = True
-        If PelderixTranslationProvider.IsInitialized AndAlso bApply Then
+        If GssTranslationProvider.IsInitialized AndAlso bApply Then
             bApply = False
-            PelderixTranslationProvider1.ApplyTranslations(True)
+            GssTranslationProvider1.ApplyTranslations(True)
         End If
     End Sub
 
@@ -180,12 +180,12 @@ Friend Class U_Lines
         Me.dgvAutoWO.Columns("Information.IsSelected").OptionsColumn.ShowInCustomizationForm = False
         ' Company options are loaded here and also read by GridView_RowCellClick.
         ' AssignPropertiesToGrid must therefore run before a part link is clicked.
-        PelderixCompanyOptions = New DataModel.CompanyOptionsRepo
-        If Not PelderixCompanyOptions.UseRev Then
+        GssCompanyOptions = New DataModel.CompanyOptionsRepo
+        If Not GssCompanyOptions.UseRev Then
             Me.dgvAutoWO.Columns("DisplayRev").Visible = False
             Me.dgvAutoWO.Columns("DisplayRev").OptionsColumn.ShowInCustomizationForm = False
         End If
-        If Not PelderixCompanyOptions.UseMultipleLocations Then
+        If Not GssCompanyOptions.UseMultipleLocations Then
             Me.dgvAutoWO.Columns("Part.LocationCode").Visible = False
             Me.dgvAutoWO.Columns("Part.LocationCode").OptionsColumn.ShowInCustomizationForm = False
         End If
@@ -240,7 +240,7 @@ Friend Class U_Lines
                 ' Phases are listed per project, so a blank project number stops the phase lookup
                 ' with a warning.
                 If autowoData.AutoWOObject(rowIndex).Project.ProjectNumber.Trim = "" Then
-                    Dim info = New Alerts.PelderixAlertInfo("Invalid Input",
+                    Dim info = New Alerts.GssAlertInfo("Invalid Input",
                                         "A project number must be entered to select its phases.",
                                                         New Alerts.SvgImageArguments("icon_warning_black"))
                     info.PopupDurationInMS = 5000
@@ -259,8 +259,8 @@ Friend Class U_Lines
             ' Environment variables set here are inherited by the process started below. This is
             ' how the part, revision and location reach SupplyAndDemand.exe.
             Environment.SetEnvironmentVariable("PARTNUMBER", autowoData.AutoWOObject(rowIndex).Part.PartNumber)
-            If Me.PelderixCompanyOptions.UseRev Then Environment.SetEnvironmentVariable("PARTNUMBERREVISION", autowoData.AutoWOObject(rowIndex).Part.PartNumberRevision)
-            If Me.PelderixCompanyOptions.UseMultipleLocations Then Environment.SetEnvironmentVariable("LOCATIONCODE", autowoData.AutoWOObject(rowIndex).Part.LocationCode)
+            If Me.GssCompanyOptions.UseRev Then Environment.SetEnvironmentVariable("PARTNUMBERREVISION", autowoData.AutoWOObject(rowIndex).Part.PartNumberRevision)
+            If Me.GssCompanyOptions.UseMultipleLocations Then Environment.SetEnvironmentVariable("LOCATIONCODE", autowoData.AutoWOObject(rowIndex).Part.LocationCode)
 
             Try
                 ' The program is expected at GSSTEMP\bin\SupplyAndDemand.exe. A blank GSSTEMP
@@ -277,8 +277,8 @@ Friend Class U_Lines
                 End If
             Catch ex As Exception
                 Alerts.NotificationManager.ShowNotification(
-                    New Alerts.PelderixAlertInfo(String.Format(PelderixLibrary.Translation.PelderixTranslationProvider.GetTranslation(473206, "Process Start Failed")),
-                                            String.Format(PelderixLibrary.Translation.PelderixTranslationProvider.GetTranslation(987303, "Unable to start Supply And Demand process.")),
+                    New Alerts.GssAlertInfo(String.Format(GssLibrary.Translation.GssTranslationProvider.GetTranslation(473206, "Process Start Failed")),
+                                            String.Format(GssLibrary.Translation.GssTranslationProvider.GetTranslation(987303, "Unable to start Supply And Demand process.")),
                                             New Alerts.SvgImageArguments("icon_warning_black")))
 
 
@@ -315,8 +315,8 @@ Friend Class U_Lines
                 If ((autowoData.AutoWOObject(rowIndex).Scheduling.DueDate = Date.MinValue) Or (autowoData.AutoWOObject(rowIndex).Scheduling.DueDate = #01/01/1900#) Or (autowoData.AutoWOObject(rowIndex).Scheduling.Quantity.Run = "0")) Then
                     'must provide the due date and quantity greater than 0.  
                     If Not bAlertDisplayed Then
-                        Dim info = New Alerts.PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"),
-                                        PelderixTranslationProvider.GetTranslation(799042, "Due date And quantity must be entered."),
+                        Dim info = New Alerts.GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"),
+                                        GssTranslationProvider.GetTranslation(799042, "Due date And quantity must be entered."),
                                                            New Alerts.SvgImageArguments("icon_warning_black"))
                         info.PopupDurationInMS = 5000
                         Alerts.NotificationManager.ShowNotification(info)
@@ -328,8 +328,8 @@ Friend Class U_Lines
                     view.UnselectRow(e.ControllerRow)
                 ElseIf autowoData.AutoWOObject(rowIndex).Router.Information.IsInactive Then
                     If Not bAlertDisplayed Then
-                        Dim info = New Alerts.PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"),
-                                        PelderixTranslationProvider.GetTranslation(799010, "Router Is Inactive."),
+                        Dim info = New Alerts.GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"),
+                                        GssTranslationProvider.GetTranslation(799010, "Router Is Inactive."),
                                                 New Alerts.SvgImageArguments("icon_warning_black"))
                         info.PopupDurationInMS = 5000
                         Alerts.NotificationManager.ShowNotification(info)
@@ -338,7 +338,7 @@ Friend Class U_Lines
                     view.UnselectRow(e.ControllerRow)
                 ElseIf autowoData.AutoWOObject(rowIndex).Information.CreatedWorkOrder Then
                     If Not bAlertDisplayed Then
-                        Dim info = New Alerts.PelderixAlertInfo(PelderixTranslationProvider.GetTranslation(302006, "Invalid Input"),
+                        Dim info = New Alerts.GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"),
                                         "Work Order already created.  Must copy the  line before another work order can be created.",
                                                 New Alerts.SvgImageArguments("icon_warning_black"))
                         info.PopupDurationInMS = 5000
@@ -428,11 +428,11 @@ Friend Class U_Lines
         ' clears it, and SelectionChanged rejects it.
         newItemWrapper.Scheduling.DueDate = #01/01/1900#
 
-        If PelderixLibrary.ProjectTools.PelderixDataHelpers.PartsHelper.UseLongPart Then
-            newItemWrapper.DisplayPart = PelderixLibrary.ProjectTools.PelderixDataHelpers.PartsHelper.GetDisplayPart(
+        If GssLibrary.ProjectTools.GssDataHelpers.PartsHelper.UseLongPart Then
+            newItemWrapper.DisplayPart = GssLibrary.ProjectTools.GssDataHelpers.PartsHelper.GetDisplayPart(
                 newItemWrapper.Part.PartNumber,
                 newItemWrapper.Part.PartNumberRevision)
-            newItemWrapper.DisplayRev = PelderixLibrary.ProjectTools.PelderixDataHelpers.PartsHelper.GetDisplayRev(
+            newItemWrapper.DisplayRev = GssLibrary.ProjectTools.GssDataHelpers.PartsHelper.GetDisplayRev(
                 newItemWrapper.Part.PartNumber,
                 newItemWrapper.Part.PartNumberRevision)
         Else
@@ -555,7 +555,7 @@ Friend Class U_Lines
     ''' The selection column is left out of the export.
     ''' </summary>
     Private Sub cmdBarExport_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles cmdBarExport.ItemClick
-        M_LoggingHelper.DL("U_Lines.ExportGrids- Exporting the grids", PelderixLibrary.ProjectTools.Logging.DebugLevelType.Normal, Nothing)
+        M_LoggingHelper.DL("U_Lines.ExportGrids- Exporting the grids", GssLibrary.ProjectTools.Logging.DebugLevelType.Normal, Nothing)
 
         Dim exportOptions As New PelderixGridExportOptions
         exportOptions.ColumnsToHide = {Me.colSelect}.ToList()
@@ -613,10 +613,10 @@ Friend Class U_Lines
     ''' UTF-8. A missing or blank layout leaves the grid unchanged.
     ''' </summary>
     Friend Sub ChangeView(ByVal viewInfo As Descriptors.ViewInfo)
-        M_LoggingHelper.DL($"U_Lines.ChangeView- Changing the view to '{viewInfo?.Caption}'.", PelderixLibrary.ProjectTools.Logging.DebugLevelType.Normal, Nothing)
+        M_LoggingHelper.DL($"U_Lines.ChangeView- Changing the view to '{viewInfo?.Caption}'.", GssLibrary.ProjectTools.Logging.DebugLevelType.Normal, Nothing)
         ' For strings, comparing with Nothing also matches an empty string.
         If viewInfo IsNot Nothing AndAlso viewInfo.GridSettingsSerialized <> Nothing AndAlso viewInfo.GridSettingsSerialized.Trim <> String.Empty Then
-            M_LoggingHelper.DL("U_Lines.ChangeView- Grid settings found, applying.", PelderixLibrary.ProjectTools.Logging.DebugLevelType.Normal, Nothing)
+            M_LoggingHelper.DL("U_Lines.ChangeView- Grid settings found, applying.", GssLibrary.ProjectTools.Logging.DebugLevelType.Normal, Nothing)
             Dim gv As DevExpress.XtraGrid.Views.Grid.GridView = GetActiveGridView()
             gv.GridControl.SuspendLayout()
             gv.OptionsLayout.StoreAllOptions = True
@@ -662,7 +662,7 @@ Friend Class U_Lines
                                    "", "~~~~~~~")
         End If
 
-        Dim dtSettingsPT As New PelderixLibrary.Lookup.PelderixLookupPopulateFromDataTableSettings With {.DataTable = dt}
+        Dim dtSettingsPT As New GssLibrary.Lookup.GssLookupPopulateFromDataTableSettings With {.DataTable = dt}
         U_LookupProjectNumber.LookupBasisSettings = dtSettingsPT
         U_LookupProjectNumber.AssociatedControl = dgAutoWO
         U_LookupProjectNumber.Multiselect = False
@@ -703,7 +703,7 @@ Friend Class U_Lines
         End Select
     End Sub
 
-    Private Sub OpenProjectNumberLookupHandler(ByVal sender As PelderixLibrary.Lookup.Controls.PelderixLookupControl, ByVal e As PelderixLibrary.Lookup.Controls.PelderixLookupReturnEventArgs) Handles U_LookupProjectNumber.SelectionMade
+    Private Sub OpenProjectNumberLookupHandler(ByVal sender As GssLibrary.Lookup.Controls.GssLookupControl, ByVal e As GssLibrary.Lookup.Controls.GssLookupReturnEventArgs) Handles U_LookupProjectNumber.SelectionMade
         If U_LookupProjectNumber.AssociatedControl Is dgAutoWO Then
 
             ' Takes the third column of the first returned row, so it depends on the column order
@@ -765,7 +765,7 @@ Friend Class U_Lines
                                dgvAutoWO.GetRowCellValue(iCurrentRowIndex, "Project.ProjectNumber"), "", dgvAutoWO.GetRowCellValue(iCurrentRowIndex, "Project.ProjectNumber"),
                                 "~~~~")
 
-        Dim dtSettingsPT As New PelderixLibrary.Lookup.PelderixLookupPopulateFromDataTableSettings With {.DataTable = dt}
+        Dim dtSettingsPT As New GssLibrary.Lookup.GssLookupPopulateFromDataTableSettings With {.DataTable = dt}
         U_LookupProjectPhase.LookupBasisSettings = dtSettingsPT
         U_LookupProjectPhase.AssociatedControl = dgAutoWO
         U_LookupProjectPhase.Multiselect = False
@@ -801,7 +801,7 @@ Friend Class U_Lines
         End Select
     End Sub
 
-    Private Sub OpenProjectPhaseLookupHandler(ByVal sender As PelderixLibrary.Lookup.Controls.PelderixLookupControl, ByVal e As PelderixLibrary.Lookup.Controls.PelderixLookupReturnEventArgs) Handles U_LookupProjectPhase.SelectionMade
+    Private Sub OpenProjectPhaseLookupHandler(ByVal sender As GssLibrary.Lookup.Controls.GssLookupControl, ByVal e As GssLibrary.Lookup.Controls.GssLookupReturnEventArgs) Handles U_LookupProjectPhase.SelectionMade
         If U_LookupProjectPhase.AssociatedControl Is dgAutoWO Then
 
             ' Takes the second column of the first returned row of the dtProject Phase table.

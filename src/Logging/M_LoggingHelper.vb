@@ -1,5 +1,5 @@
-Imports PelderixLibrary.ProjectTools
-Imports PelderixLibrary.ProjectTools.Logging
+Imports GssLibrary.ProjectTools
+Imports GssLibrary.ProjectTools.Logging
 Imports System.Reflection
 Imports System.Runtime.CompilerServices
 Imports M_Logging
@@ -89,7 +89,7 @@ Namespace Logging
 
                 ' The console echo appears only when running in the IDE. It mirrors the committed
                 ' row for live debugging.
-                If PelderixLibrary.ProjectTools.VBHelper.M_VBHelper.InIDE Then
+                If GssLibrary.ProjectTools.VBHelper.M_VBHelper.InIDE Then
                     If objLog.DebugLevel >= debugLevel Then
                         Console.WriteLine($"(Caller) {fileNameWOExt}:{If(memberName Is Nothing, "", memberName)}:{sourceLineNumber} (Debug) {CInt(debugLevel)} (Description) {If(description Is Nothing, "", description)} (Exception) {If(exceptionString Is Nothing, "", exceptionString)}")
                     End If
@@ -332,7 +332,7 @@ Namespace Logging
         Public Function GetDebugLevelFromAppData() As Integer
             ' Maps the app data debug flag to 999, or to 0 when the flag is off or app data is not
             ' available.
-            If PelderixLibrary.ProjectTools.M_Main.IsAppDataInitialized AndAlso Not objLog.AppData Is Nothing AndAlso objLog.AppData.Debug Then
+            If GssLibrary.ProjectTools.M_Main.IsAppDataInitialized AndAlso Not objLog.AppData Is Nothing AndAlso objLog.AppData.Debug Then
                 GetDebugLevelFromAppData = 999
             Else
                 GetDebugLevelFromAppData = 0

@@ -1,8 +1,8 @@
 Imports DevExpress.XtraEditors
-Imports PelderixLibrary.Icons
-Imports PelderixLibrary.Localization
-Imports PelderixLibrary.ProjectTools.Logging
-Imports PelderixLibrary.ProjectTools.File_IO
+Imports GssLibrary.Icons
+Imports GssLibrary.Localization
+Imports GssLibrary.ProjectTools.Logging
+Imports GssLibrary.ProjectTools.File_IO
 Imports AutoWOGeneration.UI.Logging.M_LoggingHelper
 
 Namespace UI
@@ -37,10 +37,10 @@ Public Class FormExportStandardView
 
     Private Sub InitializeImages()
         DL("FormExportStandardView.InitializeImages- Initializing Images", DebugLevelType.Huge)
-        cmdExportXML.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_export_color")
-        cmdExportViewXML.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_export_color")
-        cmdExportRangeXML.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_export_color")
-        cmdCopyVbCode.ImageOptions.SvgImage = PelderixIcon.GetSvgImage("icon_copy_color")
+        cmdExportXML.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_export_color")
+        cmdExportViewXML.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_export_color")
+        cmdExportRangeXML.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_export_color")
+        cmdCopyVbCode.ImageOptions.SvgImage = GssIcon.GetSvgImage("icon_copy_color")
     End Sub
 
     Private Sub TxtLayoutID_EditValueChanging(sender As Object, e As DevExpress.XtraEditors.Controls.ChangingEventArgs) Handles txtViewID.EditValueChanging

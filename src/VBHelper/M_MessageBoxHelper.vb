@@ -106,7 +106,7 @@ Namespace VBHelper
             ' Built once from the program name and version, then reused. It applies whenever no
             ' caption is given.
             If DefaultMessageBoxCaption Is Nothing OrElse String.IsNullOrWhiteSpace(DefaultMessageBoxCaption) Then
-                DefaultMessageBoxCaption = $"{PelderixLibrary.ProjectTools.VBHelper.M_VBHelper.GetProgramInfo().Name} ({PelderixLibrary.ProjectTools.VBHelper.M_VBHelper.GetProgramInfo().Version.ToString})"
+                DefaultMessageBoxCaption = $"{GssLibrary.ProjectTools.VBHelper.M_VBHelper.GetProgramInfo().Name} ({GssLibrary.ProjectTools.VBHelper.M_VBHelper.GetProgramInfo().Version.ToString})"
             End If
 
             Dim cpt As String = caption

@@ -1,6 +1,6 @@
 Imports DevExpress.XtraEditors.DXErrorProvider
 Imports DevExpress.XtraEditors
-Imports PelderixLibrary.ProjectTools.PelderixDataHelpers
+Imports GssLibrary.ProjectTools.GssDataHelpers
 
 Namespace Validation
     Public Class LocationValidationRule : Inherits ValidationRule
