@@ -1654,7 +1654,7 @@ Partial Public Class Form1
         Me.Controls.Add(Me.barDockControlRight)
         Me.Controls.Add(Me.barDockControlBottom)
         Me.Controls.Add(Me.barDockControlTop)
-        Me.Icon = My.Resources.Resources.icon_pelderix
+        Me.Icon = My.Resources.Resources.icon_gss
         Me.MinimumSize = New System.Drawing.Size(1012, 759)
         Me.Name = "Form1"
         Me.Text = "Project Title"

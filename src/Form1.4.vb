@@ -154,11 +154,6 @@ Partial Public Class Form1
 
 #Region "Startup"
 
-    ''' <summary>
-    ''' Used by SetTitle to re-run itself on the UI thread through Invoke.
-    ''' </summary>
-    Delegate Sub SetTitle_Del()
-
     Protected Overrides Sub OnLoad(e As EventArgs)
         MyBase.OnLoad(e)
 

@@ -9,13 +9,10 @@ Partial Public Class Form1
     Inherits DevExpress.XtraEditors.XtraForm
     Implements IGssForm
 
-    Friend WithEvents GssDockManagerHelper1 As GssLibrary.Controls.Docking.GssDockManagerHelper
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents GssSearchBox1 As GssLibrary.Controls.Bar.GssSearchBox
-    Friend WithEvents GssLayoutButton1 As GssLibrary.Controls.Bar.GssLayoutButton
     Friend WithEvents RepositoryItemButtonEdit21 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit22 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit23 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
@@ -30,7 +27,6 @@ Partial Public Class Form1
     Friend WithEvents RepositoryItemButtonEdit30 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit31 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit32 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
-    Friend WithEvents GssExportButton1 As GssLibrary.Controls.Bar.GssExportButton
     Friend WithEvents RepositoryItemButtonEdit33 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit34 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit35 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
@@ -57,7 +53,6 @@ Partial Public Class Form1
     Friend WithEvents U_RightDock1 As U_RightDock
     Friend WithEvents U_LeftDock1 As Global.AutoWOGeneration.UI.UI.U_LeftDock
     Friend WithEvents RepositoryItemButtonEdit55 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
-    Friend WithEvents GssTranslationProvider1 As GssLibrary.Translation.GssTranslationProvider
     Friend WithEvents RepositoryItemButtonEdit56 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit57 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit
     Friend WithEvents RepositoryItemButtonEdit58 As DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit

@@ -173,8 +173,8 @@ Partial Class U_Settings
         '
         'tglWindowed
         '
-        Me.tglWindowed.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", My.MySettings.Default, "KeepOpenWindowDock", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.tglWindowed.EditValue = My.MySettings.Default.KeepOpenWindowDock
+        Me.tglWindowed.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", My.Settings, "KeepOpenWindowDock", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.tglWindowed.EditValue = My.Settings.KeepOpenWindowDock
         Me.tglWindowed.Location = New System.Drawing.Point(127, 87)
         Me.tglWindowed.Name = "tglWindowed"
         Me.tglWindowed.Properties.OffText = "Off"
@@ -198,8 +198,8 @@ Partial Class U_Settings
         '
         'tglAttached
         '
-        Me.tglAttached.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", My.MySettings.Default, "KeepOpenAttached", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.tglAttached.EditValue = My.MySettings.Default.KeepOpenAttached
+        Me.tglAttached.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", My.Settings, "KeepOpenAttached", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.tglAttached.EditValue = My.Settings.KeepOpenAttached
         Me.tglAttached.Location = New System.Drawing.Point(127, 59)
         Me.tglAttached.Name = "tglAttached"
         Me.tglAttached.Properties.OffText = "Off"
@@ -210,8 +210,8 @@ Partial Class U_Settings
         '
         'cboLookupDisplayMode
         '
-        Me.cboLookupDisplayMode.DataBindings.Add(New System.Windows.Forms.Binding("SelectedIndex", My.MySettings.Default, "PreferredLookupMode", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.cboLookupDisplayMode.EditValue = My.MySettings.Default.PreferredLookupMode
+        Me.cboLookupDisplayMode.DataBindings.Add(New System.Windows.Forms.Binding("SelectedIndex", My.Settings, "PreferredLookupMode", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.cboLookupDisplayMode.EditValue = My.Settings.PreferredLookupMode
         Me.cboLookupDisplayMode.Location = New System.Drawing.Point(127, 12)
         Me.cboLookupDisplayMode.Name = "cboLookupDisplayMode"
         Me.cboLookupDisplayMode.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})
@@ -301,8 +301,8 @@ Partial Class U_Settings
         '
         'tglAppearanceCollapseDock
         '
-        Me.tglAppearanceCollapseDock.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", My.MySettings.Default, "DockCollapsed", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.tglAppearanceCollapseDock.EditValue = My.MySettings.Default.DockCollapsed
+        Me.tglAppearanceCollapseDock.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", My.Settings, "DockCollapsed", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.tglAppearanceCollapseDock.EditValue = My.Settings.DockCollapsed
         Me.tglAppearanceCollapseDock.Location = New System.Drawing.Point(162, 36)
         Me.tglAppearanceCollapseDock.Name = "tglAppearanceCollapseDock"
         Me.tglAppearanceCollapseDock.Properties.OffText = "Opened"
@@ -313,8 +313,8 @@ Partial Class U_Settings
         '
         'cboAppearanceTheme
         '
-        Me.cboAppearanceTheme.DataBindings.Add(New System.Windows.Forms.Binding("SelectedIndex", My.MySettings.Default, "ThemeMode", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.cboAppearanceTheme.EditValue = My.MySettings.Default.ThemeMode
+        Me.cboAppearanceTheme.DataBindings.Add(New System.Windows.Forms.Binding("SelectedIndex", My.Settings, "ThemeMode", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.cboAppearanceTheme.EditValue = My.Settings.ThemeMode
         Me.cboAppearanceTheme.Location = New System.Drawing.Point(162, 12)
         Me.cboAppearanceTheme.Name = "cboAppearanceTheme"
         Me.cboAppearanceTheme.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})

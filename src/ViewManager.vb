@@ -47,7 +47,7 @@ Public Class ViewManager
 
 #Region "CurrentView"
 	Dim _CurrentView As Dictionary(Of Descriptors.NavigationInfo, Descriptors.ViewInfo)
-	Public Property CurrentView(navigation As Descriptors.NavigationInfo) As Descriptors.ViewInfo
+	Default Public Property CurrentView(navigation As Descriptors.NavigationInfo) As Descriptors.ViewInfo
 		Get
 			' Throws if LoadNavigation has not run yet, or if the navigation is not in
 			' NavigationCollection. Returns Nothing until a view is set for that navigation.

@@ -1,0 +1,437 @@
+' Stand-in for DevExpress.XtraEditors forms and simple controls: XtraForm, XtraUserControl, PanelControl,
+' GroupControl, LabelControl, SimpleButton, StyleController, XtraMessageBox, WindowsFormsSettings, enums and
+' format-condition rules. Each derives from the nearest Windows Forms control.
+Imports System.ComponentModel
+Imports DevExpress.Utils
+Imports DevExpress.XtraEditors.Controls
+
+Namespace DevExpress.XtraEditors
+
+    Public Enum ImageLocation
+        [Default] = 0
+        TopCenter = 1
+        TopLeft = 2
+        TopRight = 3
+        MiddleCenter = 4
+        MiddleLeft = 5
+        MiddleRight = 6
+        BottomCenter = 7
+        BottomLeft = 8
+        BottomRight = 9
+    End Enum
+
+    Public Enum PopupAnimation
+        [Default] = 0
+        System = 1
+        None = 2
+        Slide = 3
+        Fade = 4
+    End Enum
+
+    Public Enum AnimationMode
+        [Default] = 0
+        Auto = 1
+        Disabled = 2
+        EnableAll = 3
+    End Enum
+
+    Public Enum LabelAutoSizeMode
+        [Default] = 0
+        None = 1
+        Horizontal = 2
+        Vertical = 3
+    End Enum
+
+    Public Enum ScrollUIMode
+        [Default] = 0
+        Desktop = 1
+        Touch = 2
+        Fluent = 3
+    End Enum
+
+    ''' <summary>Application-wide editor settings; accepted and kept.</summary>
+    Public NotInheritable Class WindowsFormsSettings
+        Private Sub New()
+        End Sub
+        Public Shared Property AllowAutoScale As DefaultBoolean = DefaultBoolean.Default
+        Public Shared Property AllowDpiScale As Boolean = True
+        Public Shared Property AnimationMode As AnimationMode = AnimationMode.Default
+        Public Shared Property AllowHoverAnimation As DefaultBoolean = DefaultBoolean.Default
+        Public Shared Property PopupAnimation As PopupAnimation = PopupAnimation.Default
+        Public Shared Property DefaultFont As Font
+        Public Shared Property DefaultMenuFont As Font
+        Public Shared Property ScrollUIMode As ScrollUIMode
+        Public Shared Property ForceDirectXPaint As Boolean
+        Public Shared Property UseDXDialogs As DefaultBoolean
+        Public Shared Property AllowFormSkins As Boolean = True
+        Public Shared Sub SetDPIAware()
+        End Sub
+        Public Shared Sub EnableFormSkins()
+        End Sub
+        Public Shared Sub ForceDirectXPaintOn()
+        End Sub
+    End Class
+
+    ''' <summary>A form (Windows Forms Form). Takes the current skin palette's colours when it is created and
+    ''' whenever the palette changes.</summary>
+    Public Class XtraForm
+        Inherits Form
+
+        Public Sub New()
+            MyBase.New()
+            DevExpress.LookAndFeel.PaletteColors.Register(Me)
+        End Sub
+
+        Public ReadOnly Property LookAndFeel As DevExpress.LookAndFeel.UserLookAndFeel = New DevExpress.LookAndFeel.UserLookAndFeel(Me)
+        Public ReadOnly Property Appearance As New AppearanceObject()
+        Public ReadOnly Property IconOptions As New FormIconOptions()
+        Public Property FormBorderEffect As Object
+        Public Property AllowFormSkin As Boolean = True
+        Public Property ShowMdiChildCaptionInParentTitle As Boolean
+        Public Property HtmlText As String
+
+        Protected Overrides Sub OnLoad(e As EventArgs)
+            Appearance.ApplyTo(Me)
+            MyBase.OnLoad(e)
+        End Sub
+    End Class
+
+    Public Class FormIconOptions
+        Public Property Image As Image
+        Public Property SvgImage As DevExpress.Utils.Svg.SvgImage
+        Public Property Icon As Icon
+        Public Property ShowIcon As Boolean = True
+    End Class
+
+    ''' <summary>A user control (Windows Forms UserControl).</summary>
+    Public Class XtraUserControl
+        Inherits UserControl
+
+        Public Sub New()
+            MyBase.New()
+            AddHandler Appearance.Changed, Sub(s, e) Appearance.ApplyTo(Me)
+        End Sub
+
+        Public ReadOnly Property LookAndFeel As DevExpress.LookAndFeel.UserLookAndFeel = New DevExpress.LookAndFeel.UserLookAndFeel(Me)
+        Public ReadOnly Property Appearance As New AppearanceObject()
+        Public Property HtmlTemplates As Object
+    End Class
+
+    ''' <summary>A panel (Windows Forms Panel) with a DevExpress border style.</summary>
+    Public Class PanelControl
+        Inherits Panel
+        Implements ISupportInitialize
+
+        Private _borderStyle As BorderStyles
+
+        Public Sub New()
+            MyBase.New()
+            AddHandler Appearance.Changed, Sub(s, e) Appearance.ApplyTo(Me)
+        End Sub
+
+        Public Shadows Property BorderStyle As BorderStyles
+            Get
+                Return _borderStyle
+            End Get
+            Set(value As BorderStyles)
+                _borderStyle = value
+                MyBase.BorderStyle = If(value = BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+            End Set
+        End Property
+
+        Public ReadOnly Property Appearance As New AppearanceObject()
+        Public ReadOnly Property LookAndFeel As DevExpress.LookAndFeel.UserLookAndFeel = New DevExpress.LookAndFeel.UserLookAndFeel(Me)
+        Public Property ContentImage As Image
+        Public Property ContentImageAlignment As ContentAlignment
+        Public Property AllowTouchScroll As Boolean
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+    ''' <summary>A panel with a caption (Windows Forms GroupBox).</summary>
+    Public Class GroupControl
+        Inherits GroupBox
+        Implements ISupportInitialize
+
+        Public ReadOnly Property Appearance As New AppearanceObject()
+        Public ReadOnly Property AppearanceCaption As New AppearanceObject()
+        Public Property BorderStyle As BorderStyles
+        Public Property ShowCaption As Boolean = True
+        Public Property GroupStyle As GroupStyle
+        Public ReadOnly Property CustomHeaderButtons As New List(Of DevExpress.XtraEditors.ButtonPanel.IBaseButton)
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+    ''' <summary>A label (Windows Forms Label); Appearance font deltas and colours apply.</summary>
+    Public Class LabelControl
+        Inherits Label
+
+        Private _autoSizeMode As LabelAutoSizeMode
+
+        Public Sub New()
+            MyBase.New()
+            AutoSize = True
+            AddHandler Appearance.Changed, Sub(s, e) ApplyAppearance()
+        End Sub
+
+        Public ReadOnly Property Appearance As New AppearanceObject()
+        Public ReadOnly Property AppearanceHovered As New AppearanceObject()
+        Public ReadOnly Property AppearanceDisabled As New AppearanceObject()
+        Public Property StyleController As Object
+        Public Property AllowHtmlString As Boolean
+        Public Property LineVisible As Boolean
+        Public Property ShowLineShadow As Boolean
+        Public Property SuperTip As SuperToolTip
+        Public Property ImageOptions As New ImageOptions()
+        Public Property ImageAlignToText As ImageAlignToText
+        Public Property LineOrientation As Object
+        Public Property LineLocation As Object
+
+        Public Shadows Property AutoSizeMode As LabelAutoSizeMode
+            Get
+                Return _autoSizeMode
+            End Get
+            Set(value As LabelAutoSizeMode)
+                _autoSizeMode = value
+                AutoSize = value <> LabelAutoSizeMode.None AndAlso value <> LabelAutoSizeMode.Vertical
+            End Set
+        End Property
+
+        Private _baseFont As Font
+
+        Private Sub ApplyAppearance()
+            If _baseFont Is Nothing Then _baseFont = MyBase.Font
+            If Not Appearance.BackColor.IsEmpty Then BackColor = Appearance.BackColor
+            If Not Appearance.ForeColor.IsEmpty Then ForeColor = Appearance.ForeColor
+            If Appearance.Font IsNot Nothing OrElse Appearance.FontSizeDelta <> 0 OrElse Appearance.FontStyleDelta <> FontStyle.Regular Then
+                MyBase.Font = Appearance.GetFont(_baseFont)
+            End If
+            Select Case Appearance.TextOptions.HAlignment
+                Case HorzAlignment.Center : TextAlign = ContentAlignment.MiddleCenter
+                Case HorzAlignment.Far : TextAlign = ContentAlignment.MiddleRight
+                Case HorzAlignment.Near : TextAlign = ContentAlignment.MiddleLeft
+            End Select
+        End Sub
+    End Class
+
+    Public Class SimpleButtonImageOptions
+        Inherits ImageOptions
+        Public Property Location As ImageLocation
+        Public Property ImageToTextIndent As Integer
+    End Class
+
+    ''' <summary>A push button (Windows Forms Button).</summary>
+    Public Class SimpleButton
+        Inherits Button
+
+        Private _normalFore As Color = Color.Empty
+        Private _hover As Boolean
+
+        Public Sub New()
+            MyBase.New()
+            AddHandler Appearance.Changed, Sub(s, e) Appearance.ApplyTo(Me)
+        End Sub
+
+        Public ReadOnly Property ImageOptions As New SimpleButtonImageOptions()
+        Public ReadOnly Property Appearance As New AppearanceObject()
+        Public ReadOnly Property AppearanceHovered As New AppearanceObject()
+        Public ReadOnly Property AppearancePressed As New AppearanceObject()
+        Public ReadOnly Property AppearanceDisabled As New AppearanceObject()
+        Public ReadOnly Property LookAndFeel As DevExpress.LookAndFeel.UserLookAndFeel = New DevExpress.LookAndFeel.UserLookAndFeel(Me)
+        Public Property PaintStyle As PaintStyles
+        Public Property ButtonStyle As BorderStyles
+        Public Property SuperTip As SuperToolTip
+        Public Property StyleController As Object
+        Public Property AllowFocus As Boolean = True
+        Public Property ShowFocusRectangle As DefaultBoolean = DefaultBoolean.Default
+        Public Property AutoWidthInLayoutControl As Boolean
+        Public Property AllowHtmlDraw As DefaultBoolean
+        Public Property AllowGlyphSkinning As DefaultBoolean
+        Public Property ToolTip As String
+
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            MyBase.OnHandleCreated(e)
+            If ImageOptions.Image IsNot Nothing AndAlso Image Is Nothing Then
+                Image = ImageOptions.Image
+                TextImageRelation = TextImageRelation.ImageBeforeText
+            End If
+            If Not AllowFocus Then SetStyle(ControlStyles.Selectable, False)
+            If PaintStyle = PaintStyles.Light Then
+                FlatStyle = FlatStyle.Flat
+                FlatAppearance.BorderSize = 0
+            End If
+        End Sub
+
+        Protected Overrides Sub OnMouseEnter(e As EventArgs)
+            MyBase.OnMouseEnter(e)
+            If Not AppearanceHovered.ForeColor.IsEmpty AndAlso Not _hover Then
+                _hover = True
+                _normalFore = ForeColor
+                ForeColor = AppearanceHovered.ForeColor
+            End If
+        End Sub
+
+        Protected Overrides Sub OnMouseLeave(e As EventArgs)
+            MyBase.OnMouseLeave(e)
+            If _hover Then
+                _hover = False
+                ForeColor = _normalFore
+            End If
+        End Sub
+    End Class
+
+    ''' <summary>A check button (Windows Forms CheckBox with button appearance).</summary>
+    Public Class CheckButton
+        Inherits CheckBox
+        Public Sub New()
+            Appearance = System.Windows.Forms.Appearance.Button
+        End Sub
+        Public ReadOnly Property ImageOptions As New SimpleButtonImageOptions()
+        Public Property GroupIndex As Integer = -1
+    End Class
+
+    ''' <summary>Shared look for editors; kept.</summary>
+    Public Class StyleController
+        Inherits Component
+        Implements ISupportInitialize
+
+        Public Sub New()
+        End Sub
+        Public Sub New(container As IContainer)
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+
+        Public Property BorderStyle As BorderStyles
+        Public Property ButtonsStyle As BorderStyles
+        Public ReadOnly Property Appearance As New AppearanceObject()
+        Public ReadOnly Property AppearanceFocused As New AppearanceObject()
+        Public ReadOnly Property AppearanceDisabled As New AppearanceObject()
+        Public ReadOnly Property AppearanceDropDown As New AppearanceObject()
+        Public ReadOnly Property AppearanceReadOnly As New AppearanceObject()
+        Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel(Nothing)
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+    ''' <summary>Message box: shows a Windows Forms MessageBox and returns the user's answer.</summary>
+    Public NotInheritable Class XtraMessageBox
+        Private Sub New()
+        End Sub
+
+        Public Shared Property AllowHtmlText As Boolean
+        Public Shared Property SmartTextWrap As Boolean
+
+        Public Shared Function Show(text As String) As DialogResult
+            Return MessageBox.Show(text)
+        End Function
+        Public Shared Function Show(text As String, caption As String) As DialogResult
+            Return MessageBox.Show(text, caption)
+        End Function
+        Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons) As DialogResult
+            Return MessageBox.Show(text, caption, buttons)
+        End Function
+        Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
+            Return MessageBox.Show(text, caption, buttons, icon)
+        End Function
+        Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon, defaultButton As MessageBoxDefaultButton) As DialogResult
+            Return MessageBox.Show(text, caption, buttons, icon, defaultButton)
+        End Function
+        Public Shared Function Show(owner As IWin32Window, text As String) As DialogResult
+            Return MessageBox.Show(owner, text)
+        End Function
+        Public Shared Function Show(owner As IWin32Window, text As String, caption As String) As DialogResult
+            Return MessageBox.Show(owner, text, caption)
+        End Function
+        Public Shared Function Show(owner As IWin32Window, text As String, caption As String, buttons As MessageBoxButtons) As DialogResult
+            Return MessageBox.Show(owner, text, caption, buttons)
+        End Function
+        Public Shared Function Show(owner As IWin32Window, text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
+            Return MessageBox.Show(owner, text, caption, buttons, icon)
+        End Function
+    End Class
+
+    ' ---------------- Format-condition rules (used by the grid's FormatRules) ----------------
+
+    Public Enum FormatCondition
+        None = 0
+        Equal = 1
+        NotEqual = 2
+        Between = 3
+        NotBetween = 4
+        Less = 5
+        Greater = 6
+        GreaterOrEqual = 7
+        LessOrEqual = 8
+        Expression = 9
+    End Enum
+
+    Public MustInherit Class FormatConditionRuleBase
+        Public Property Tag As Object
+    End Class
+
+    Public MustInherit Class FormatConditionRuleAppearanceBase
+        Inherits FormatConditionRuleBase
+        Public ReadOnly Property Appearance As New AppearanceObjectEx()
+        Public Property PredefinedName As String = ""
+    End Class
+
+    ''' <summary>Rule "value compared with Value1 (and Value2)" or an expression; IsFit tells whether a value fits.</summary>
+    Public Class FormatConditionRuleValue
+        Inherits FormatConditionRuleAppearanceBase
+
+        Public Property Condition As FormatCondition
+        Public Property Value1 As Object
+        Public Property Value2 As Object
+        Public Property Expression As String = ""
+
+        Public Function IsFit(value As Object) As Boolean
+            Try
+                Select Case Condition
+                    Case FormatCondition.Equal : Return Object.Equals(Convert(value), Convert(Value1)) OrElse Compare(value, Value1) = 0
+                    Case FormatCondition.NotEqual : Return Compare(value, Value1) <> 0
+                    Case FormatCondition.Less : Return Compare(value, Value1) < 0
+                    Case FormatCondition.LessOrEqual : Return Compare(value, Value1) <= 0
+                    Case FormatCondition.Greater : Return Compare(value, Value1) > 0
+                    Case FormatCondition.GreaterOrEqual : Return Compare(value, Value1) >= 0
+                    Case FormatCondition.Between : Return Compare(value, Value1) >= 0 AndAlso Compare(value, Value2) <= 0
+                    Case FormatCondition.NotBetween : Return Compare(value, Value1) < 0 OrElse Compare(value, Value2) > 0
+                    Case Else : Return False
+                End Select
+            Catch
+                Return False
+            End Try
+        End Function
+
+        Private Shared Function Convert(v As Object) As Object
+            If v Is Nothing OrElse IsDBNull(v) Then Return Nothing
+            Return v
+        End Function
+
+        Private Shared Function Compare(a As Object, b As Object) As Integer
+            If a Is Nothing OrElse IsDBNull(a) Then Return If(b Is Nothing OrElse IsDBNull(b), 0, -1)
+            If b Is Nothing OrElse IsDBNull(b) Then Return 1
+            If IsNumeric(a) AndAlso IsNumeric(b) Then Return CDec(a).CompareTo(CDec(b))
+            If TypeOf a Is DateTime AndAlso TypeOf b Is DateTime Then Return CDate(a).CompareTo(CDate(b))
+            Return String.Compare(a.ToString(), b.ToString(), StringComparison.CurrentCulture)
+        End Function
+    End Class
+
+    Public Class FormatConditionRuleExpression
+        Inherits FormatConditionRuleAppearanceBase
+        Public Property Expression As String = ""
+    End Class
+
+End Namespace

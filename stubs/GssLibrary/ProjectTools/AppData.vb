@@ -1,0 +1,164 @@
+' Stand-in for GssLibrary.ProjectTools.AppData (the maker's application data): values come from the environment
+' variables named in DESIGN.md ("Settings the code names"); folders are created when missing.
+Imports System.IO
+
+Namespace GssLibrary.ProjectTools.AppData
+
+    Public Interface IAppData
+        Event ApplicationDataLoaded As EventHandler
+        Property Debug As Boolean
+        Property DefaultCoCode As String
+        Property User As String
+        Property UserID As Integer
+        Property Terminal As String
+        Property FileDir As String
+        Property GlobalDir As String
+        Property TempDir As String
+        Property ETCDir As String
+        Property PluginsDir As String
+        Property PelvitiaDir As String
+        Property MenuIPM As String
+        Property LC1 As String
+        Property LC2 As String
+        Property PID As Integer
+    End Interface
+
+    Public Enum AccentColors
+        Blue = 0
+        Green = 1
+        Orange = 2
+        Purple = 3
+        Red = 4
+        Teal = 5
+    End Enum
+
+    ''' <summary>Application data read from the environment.</summary>
+    Public Class AppDataBase
+        Implements IAppData
+
+        Public Event ApplicationDataLoaded As EventHandler Implements IAppData.ApplicationDataLoaded
+
+        Public Sub New()
+            Me.New(True, True)
+        End Sub
+
+        ''' <param name="loadNow">read the environment now</param>
+        ''' <param name="setAsDefault">make this the shared M_AppData.uApp</param>
+        Public Sub New(loadNow As Boolean, setAsDefault As Boolean)
+            If loadNow Then Load()
+            If setAsDefault Then M_AppData.uApp = Me
+        End Sub
+
+        Private Shared Function Env(name As String, Optional def As String = "") As String
+            Dim v = Environment.GetEnvironmentVariable(name)
+            If String.IsNullOrEmpty(v) Then Return def
+            Return v
+        End Function
+
+        Private Shared Function Trimmed(p As String) As String
+            Return System.Text.RegularExpressions.Regex.Replace(If(p, "").Trim, "[\\/]+$", "")
+        End Function
+
+        Private Shared Function EnsureDir(p As String) As String
+            Try
+                If p <> "" AndAlso Not Directory.Exists(p) Then Directory.CreateDirectory(p)
+            Catch
+            End Try
+            Return p
+        End Function
+
+        ''' <summary>(Re)reads every value from the environment and raises ApplicationDataLoaded.</summary>
+        Public Sub Load()
+            Dim home = Env("HOME", Path.GetTempPath)
+            GlobalDir = EnsureDir(Trimmed(Env("GLOBALDIR", Path.Combine(Path.GetTempPath, "gss"))))
+            EnsureDir(GlobalDir & "\Debug")
+            Dim gtemp = Env("GSSTEMP", "")
+            TempDir = EnsureDir(Trimmed(If(gtemp <> "", gtemp, GlobalDir & "\Temp")))
+            ETCDir = EnsureDir(GlobalDir & "\ETC")
+            PelvitiaDir = GlobalDir & "\BIN\Client"
+            PluginsDir = GlobalDir & "\BIN\Client\Plugins"
+            FileDir = GlobalDir & "\Files"
+            DBServer = Env("CDBSERVER", "127.0.0.1")
+            CommonDB = Env("COMMONDB", "autowo")
+            DefaultCoCode = Env("GS_CMPNY", "01")
+            User = Env("GS_USER", Env("USER", "USER"))
+            Dim uid As Integer = 0
+            Integer.TryParse(Env("GS_USERID", "1"), uid)
+            UserID = uid
+            Terminal = Env("GS_TRMNL", "0")
+            Dim dbg = Env("GSDEBUG", "0").Trim.ToUpperInvariant
+            Debug = (dbg = "1" OrElse dbg = "Y" OrElse dbg = "YES" OrElse dbg = "TRUE" OrElse (IsNumeric(dbg) AndAlso Val(dbg) > 0))
+            LC1 = Env("LC1", "1")
+            LC2 = Env("LC2", "1")
+            GSSSELID = Env("GSSSELID", "")
+            IPMNotify = Env("IPMNOTIFY", "")
+            InitialPath = Env("INITIALPATH", "")
+            MenuIPM = Env("MENUIPM", "")
+            Dim dark = Env("GSTHEMEDARK", "0")
+            ThemeIsDarkOrig = (dark = "1" OrElse dark.ToUpperInvariant = "TRUE")
+            ThemeIsDark = ThemeIsDarkOrig
+            AccentColor = AccentColors.Blue
+            IsRemote = (Env("GSREMOTE", "0") = "1")
+            IsInternal = (Env("GSINTERNAL", "0") = "1")
+            PID = Process.GetCurrentProcess.Id
+            IsLoaded = True
+            RaiseEvent ApplicationDataLoaded(Me, EventArgs.Empty)
+        End Sub
+
+        Public Property IsLoaded As Boolean
+        Public Property Debug As Boolean Implements IAppData.Debug
+        Public Property DefaultCoCode As String Implements IAppData.DefaultCoCode
+        Public Property User As String Implements IAppData.User
+        Public Property UserID As Integer Implements IAppData.UserID
+        Public Property Terminal As String Implements IAppData.Terminal
+        Public Property FileDir As String Implements IAppData.FileDir
+        Public Property GlobalDir As String Implements IAppData.GlobalDir
+        Public Property TempDir As String Implements IAppData.TempDir
+        Public Property ETCDir As String Implements IAppData.ETCDir
+        Public Property PluginsDir As String Implements IAppData.PluginsDir
+        Public Property PelvitiaDir As String Implements IAppData.PelvitiaDir
+        Public Property MenuIPM As String Implements IAppData.MenuIPM
+        Public Property LC1 As String Implements IAppData.LC1
+        Public Property LC2 As String Implements IAppData.LC2
+        Public Property PID As Integer Implements IAppData.PID
+        Public Property DBServer As String
+        Public Property CommonDB As String
+        Public Property GSSSELID As String
+        Public Property IPMNotify As String
+        Public Property InitialPath As String
+        Public Property ThemeIsDark As Boolean
+        Public Property ThemeIsDarkOrig As Boolean
+        Public Property AccentColor As AccentColors
+        Public Property IsRemote As Boolean
+        Public Property IsInternal As Boolean
+
+        ''' <summary>The debug folder: GlobalDir\Debug.</summary>
+        Public ReadOnly Property DebugDir As String
+            Get
+                Return GlobalDir & "\Debug"
+            End Get
+        End Property
+    End Class
+
+    Public Module M_AppData
+        Private _uApp As AppDataBase
+
+        ''' <summary>The process-wide application data; built from the environment on first use.</summary>
+        Public Property uApp As AppDataBase
+            Get
+                If _uApp Is Nothing Then _uApp = New AppDataBase(True, False)
+                Return _uApp
+            End Get
+            Set(value As AppDataBase)
+                _uApp = value
+            End Set
+        End Property
+
+        Public ReadOnly Property IsInitialized As Boolean
+            Get
+                Return _uApp IsNot Nothing
+            End Get
+        End Property
+    End Module
+
+End Namespace

@@ -1,0 +1,59 @@
+' Stand-in for the host program SupplyAndDemand.exe (GSSTEMP\bin\SupplyAndDemand.exe) that src/U_Lines.vb starts
+' when a part link is clicked. U_Lines passes the part through inherited environment variables: PARTNUMBER, and
+' PARTNUMBERREVISION / LOCATIONCODE when the company uses revisions / multiple locations. This program only shows
+' them in a small window (no supply and demand figures). It also writes one line with the values to standard output
+' and, when SUPPLYANDDEMAND_LOG names a file, appends that line to it (so a test can see what it was started with).
+
+Public Module SupplyAndDemandProgram
+
+    Public Sub Main()
+        Dim part As String = Environment.GetEnvironmentVariable("PARTNUMBER")
+        Dim rev As String = Environment.GetEnvironmentVariable("PARTNUMBERREVISION")
+        Dim loc As String = Environment.GetEnvironmentVariable("LOCATIONCODE")
+
+        Dim line As String = String.Format("PARTNUMBER={0};PARTNUMBERREVISION={1};LOCATIONCODE={2}", part, rev, loc)
+        Console.WriteLine("SupplyAndDemand (stand-in): " & line)
+        Dim logFile As String = Environment.GetEnvironmentVariable("SUPPLYANDDEMAND_LOG")
+        If Not String.IsNullOrWhiteSpace(logFile) Then
+            Try
+                System.IO.File.AppendAllText(logFile, line & Environment.NewLine)
+            Catch
+            End Try
+        End If
+
+        Application.EnableVisualStyles()
+        Application.Run(New SupplyAndDemandForm(part, rev, loc))
+    End Sub
+
+End Module
+
+Public Class SupplyAndDemandForm
+    Inherits Form
+
+    Public Sub New(part As String, rev As String, loc As String)
+        Text = "Supply and Demand - " & If(String.IsNullOrEmpty(part), "(no part)", part.Trim())
+        StartPosition = FormStartPosition.CenterScreen
+        ClientSize = New Size(380, 150)
+        FormBorderStyle = FormBorderStyle.FixedDialog
+        MaximizeBox = False
+
+        Dim grid As New TableLayoutPanel With {.Dock = DockStyle.Fill, .ColumnCount = 2, .RowCount = 4, .Padding = New Padding(10)}
+        grid.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 110))
+        grid.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 100))
+        AddRow(grid, 0, "Part Number", "txtPartNumber", part)
+        AddRow(grid, 1, "Revision", "txtRevision", rev)
+        AddRow(grid, 2, "Location", "txtLocation", loc)
+
+        Dim btnClose As New Button With {.Text = "Close", .Name = "btnClose", .Anchor = AnchorStyles.Right, .DialogResult = DialogResult.Cancel}
+        AddHandler btnClose.Click, Sub() Close()
+        grid.Controls.Add(btnClose, 1, 3)
+        CancelButton = btnClose
+        Controls.Add(grid)
+    End Sub
+
+    Private Shared Sub AddRow(grid As TableLayoutPanel, row As Integer, caption As String, name As String, value As String)
+        grid.Controls.Add(New Label With {.Text = caption & ":", .AutoSize = True, .Anchor = AnchorStyles.Left}, 0, row)
+        grid.Controls.Add(New TextBox With {.Name = name, .Text = If(value, ""), .ReadOnly = True, .Dock = DockStyle.Fill}, 1, row)
+    End Sub
+
+End Class
