@@ -15,6 +15,8 @@ export LC1=${LC1:-EN} LC2=${LC2:-EN} GSDEBUG=${GSDEBUG:-3}
 export GLOBALDIR=${GLOBALDIR:-$here/.run/global} GSSTEMP=${GSSTEMP:-$here/.run/temp}
 export MONO_IOMAP=all
 config=Debug
+# The relocated copy in <GLOBALDIR>\Debug\Bin finds the libraries in the build folder.
+export MONO_PATH=$here/src/bin/$config/net48
 
 # PostgreSQL on 127.0.0.1 only, with a login role for the program.
 pg_up() {

@@ -579,7 +579,7 @@ End Namespace
 Namespace DevExpress.XtraEditors.ButtonsPanelControl
 
     Public Class ButtonImageOptions
-        Inherits ImageOptions
+        Inherits ImageCollectionImageOptions
     End Class
 
     ''' <summary>A custom header button of a group box / layout group.</summary>

@@ -150,12 +150,8 @@ Namespace DevExpress.XtraGrid.Columns
                     _visibleIndex = -1
                 Else
                     _visible = True
-                    ' Moves the column to that place; the others keep their order.
-                    If View IsNot Nothing Then
-                        View.Columns.MoveVisible(Me, value)
-                    Else
-                        _visibleIndex = value
-                    End If
+                    ' Shown columns are ordered by this number (ties: collection order).
+                    _visibleIndex = value
                 End If
                 OnChanged(True)
             End Set
@@ -319,20 +315,6 @@ Namespace DevExpress.XtraGrid.Columns
             Return m + 1
         End Function
 
-        ''' <summary>Puts the column at the given place among the shown columns and renumbers them 0..n-1.</summary>
-        Friend Sub MoveVisible(col As GridColumn, index As Integer)
-            Dim order = GetVisibleOrder()
-            order.Remove(col)
-            If index > order.Count Then
-                ' Designer code sets indexes one by one; keep the requested number so later columns sort after it.
-                col.RawVisibleIndex = index
-                Return
-            End If
-            order.Insert(Math.Min(index, order.Count), col)
-            For i = 0 To order.Count - 1
-                order(i).RawVisibleIndex = i
-            Next
-        End Sub
     End Class
 
 End Namespace

@@ -3,6 +3,7 @@
 ' PARTNUMBERREVISION / LOCATIONCODE when the company uses revisions / multiple locations. This program only shows
 ' them in a small window (no supply and demand figures). It also writes one line with the values to standard output
 ' and, when SUPPLYANDDEMAND_LOG names a file, appends that line to it (so a test can see what it was started with).
+' When SUPPLYANDDEMAND_CLOSE_AFTER holds a number of milliseconds the window closes itself after that time (for tests).
 
 Public Module SupplyAndDemandProgram
 
@@ -22,7 +23,17 @@ Public Module SupplyAndDemandProgram
         End If
 
         Application.EnableVisualStyles()
-        Application.Run(New SupplyAndDemandForm(part, rev, loc))
+        Dim form As New SupplyAndDemandForm(part, rev, loc)
+        Dim closeAfter As Integer
+        If Integer.TryParse(Environment.GetEnvironmentVariable("SUPPLYANDDEMAND_CLOSE_AFTER"), closeAfter) AndAlso closeAfter > 0 Then
+            Dim timer As New Timer With {.Interval = closeAfter}
+            AddHandler timer.Tick, Sub()
+                                       timer.Stop()
+                                       form.Close()
+                                   End Sub
+            timer.Start()
+        End If
+        Application.Run(form)
     End Sub
 
 End Module

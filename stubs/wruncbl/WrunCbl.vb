@@ -13,7 +13,9 @@
 '   gets PROGRAM::<program> and the fields (from the input file and the job lines). With no ::OUTPUTFILE:: line it is
 '   <input file>.ret. With no input file (jobstream-only modes) Sys100 reads the launch file back, so RETURN-CODE::0
 '   is appended to the launch file.
-' Exit code 0 when the return file was written; 2 bad command line; 3 input or launch file missing; 4 bad header.
+' Exit code 0 when the return file was written; 2 bad command line; 3 input or launch file missing; 4 bad header;
+' 5 a file could not be read or written. One line on standard output (errors on standard error), also appended to
+' the trace file when a debug switch names one.
 
 Imports System.IO
 
@@ -54,12 +56,17 @@ Public Module WrunCbl
 
         Dim rc As Integer
         Dim report As String = ""
-        If kind = "SYS050" Then
-            If target.StartsWith("FILE:", StringComparison.OrdinalIgnoreCase) Then target = target.Substring(5)
-            rc = RunSys050(target, report)
-        Else
-            rc = RunSys100(target, Environment.GetEnvironmentVariable("GSSPARMFILE"), report)
-        End If
+        Try
+            If kind = "SYS050" Then
+                If target.StartsWith("FILE:", StringComparison.OrdinalIgnoreCase) Then target = target.Substring(5)
+                rc = RunSys050(target, report)
+            Else
+                rc = RunSys100(target, Environment.GetEnvironmentVariable("GSSPARMFILE"), report)
+            End If
+        Catch ex As Exception
+            report = ex.GetType().Name & ": " & ex.Message
+            rc = 5
+        End Try
 
         Dim line As String = String.Format("wruncbl (stand-in): {0} config={1} {2} rc={3}", kind, config, report, rc)
         If rc = 0 Then Console.WriteLine(line) Else Console.Error.WriteLine(line)
@@ -206,11 +213,15 @@ Public Module WrunCbl
             Return Nothing
         End Try
         For Each entry As String In entries
-            Dim name As String = IO.Path.GetFileName(entry)
-            If Not rest.StartsWith(name, StringComparison.Ordinal) Then Continue For
+            ' Without MONO_IOMAP a caller's dir\name is one file name holding a backslash; it arrives without it too.
+            Dim name As String = IO.Path.GetFileName(entry).Replace("\", "")
+            If name = "" OrElse Not rest.StartsWith(name, StringComparison.Ordinal) Then Continue For
             Dim tail As String = rest.Substring(name.Length)
             If tail = "" Then
-                If File.Exists(entry) Then Return entry
+                If File.Exists(entry) Then
+                    If entry.Contains("\") Then literalPaths = True
+                    Return entry
+                End If
             ElseIf Directory.Exists(entry) Then
                 Dim found As String = FindLost(entry, tail.TrimStart("/"c))
                 If found IsNot Nothing Then Return found

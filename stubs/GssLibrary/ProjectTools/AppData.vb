@@ -61,7 +61,8 @@ Namespace GssLibrary.ProjectTools.AppData
 
         Private Shared Function EnsureDir(p As String) As String
             Try
-                If p <> "" AndAlso Not Directory.Exists(p) Then Directory.CreateDirectory(p)
+                Dim n = File_IO.M_FileIO.NormalizePath(p)
+                If n <> "" AndAlso Not Directory.Exists(n) Then Directory.CreateDirectory(n)
             Catch
             End Try
             Return p

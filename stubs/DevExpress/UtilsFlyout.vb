@@ -1,0 +1,277 @@
+' Stand-in for DevExpress.Utils FlyoutPanel, DevExpress.Utils.Win (popup enums), DevExpress.Utils.Taskbar and
+' DevExpress.Utils.Controls: a FlyoutPanel shows its controls in a borderless popup window near its owner.
+Imports System.ComponentModel
+
+Namespace DevExpress.Utils.Win
+
+    Public Enum PopupToolWindowAnchor
+        Manual = 0
+        Left = 1
+        Top = 2
+        Right = 3
+        Bottom = 4
+        TopLeft = 5
+        TopRight = 6
+        Center = 7
+    End Enum
+
+    Public Enum PopupToolWindowAnimation
+        None = 0
+        Fade = 1
+        Slide = 2
+    End Enum
+
+End Namespace
+
+Namespace DevExpress.Utils.Controls
+
+    <Flags>
+    Public Enum SnapMode
+        None = 0
+        OwnerControl = 1
+        OwnerForm = 2
+        SnapForms = 4
+        Screen = 8
+        All = 15
+    End Enum
+
+End Namespace
+
+Namespace DevExpress.Utils.Taskbar
+
+    ''' <summary>Windows taskbar integration (progress, overlay); accepted and kept.</summary>
+    Public Class TaskbarAssistant
+        Inherits Component
+        Public Sub New()
+        End Sub
+        Public Sub New(container As IContainer)
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+        Public Property ParentControl As Control
+        Public Property ProgressMode As Object
+        Public Property ProgressCurrentValue As Integer
+        Public Property ProgressMaximumValue As Integer = 100
+        Public Property OverlayIcon As Image
+        Public Property IconsAssembly As String
+    End Class
+
+End Namespace
+
+Namespace DevExpress.Utils
+
+    Public Class FlyoutPanelOptions
+        Public Property AnchorType As DevExpress.Utils.Win.PopupToolWindowAnchor = DevExpress.Utils.Win.PopupToolWindowAnchor.Top
+        Public Property AnimationType As DevExpress.Utils.Win.PopupToolWindowAnimation
+        Public Property CloseOnOuterClick As Boolean = True
+        Public Property CloseOnHidingOwner As Boolean = True
+        Public Property HorzIndent As Integer
+        Public Property VertIndent As Integer
+        Public Property Location As Point
+    End Class
+
+    Public Class FlyoutPanelBeakPanelOptions
+        Public Property BeakLocation As BeakPanelBeakLocation
+        Public Property BackColor As Color = Color.Empty
+        Public Property BorderColor As Color = Color.Empty
+        Public Property CloseOnOuterClick As Boolean = True
+    End Class
+
+    Public Class FlyoutPanelButtonOptions
+        Public Property ButtonPanelHeight As Integer = 30
+        Public Property ShowButtonPanel As Boolean
+        Public Property ButtonPanelLocation As Object
+        Public ReadOnly Property Buttons As New List(Of DevExpress.XtraEditors.ButtonPanel.IBaseButton)
+    End Class
+
+    ''' <summary>A panel whose controls show in a popup window near OwnerControl (ShowPopup), or next to a screen
+    ''' rectangle (ShowBeakForm). It stays hidden in its designer parent until shown.</summary>
+    Public Class FlyoutPanel
+        Inherits DevExpress.XtraEditors.XtraUserControl
+        Implements ISupportInitialize
+
+        Private _popup As Form
+        Private _homeParent As Control
+        Private _homeBounds As Rectangle
+        Private _homeDock As DockStyle
+        Private _parentForm As Form
+
+        Public Event Shown As EventHandler
+        Public Event Hidden As EventHandler
+        Public Event Showing As EventHandler
+        Public Event Hiding As EventHandler
+
+        Public Sub New()
+            MyBase.New()
+            MyBase.Visible = False
+        End Sub
+
+        Public Property OwnerControl As Control
+        Public ReadOnly Property Options As New FlyoutPanelOptions()
+        Public ReadOnly Property OptionsBeakPanel As New FlyoutPanelBeakPanelOptions()
+        Public ReadOnly Property OptionsButtonPanel As New FlyoutPanelButtonOptions()
+        Public Property AnimationRate As Integer
+
+        ''' <summary>The form that owns the popup (defaults to the owner control's form).</summary>
+        Public Shadows Property ParentForm As Form
+            Get
+                If _parentForm IsNot Nothing Then Return _parentForm
+                If OwnerControl IsNot Nothing Then Return OwnerControl.FindForm()
+                Return MyBase.ParentForm
+            End Get
+            Set(value As Form)
+                _parentForm = value
+            End Set
+        End Property
+
+        Public ReadOnly Property IsPopupOpen As Boolean
+            Get
+                Return _popup IsNot Nothing AndAlso _popup.Visible
+            End Get
+        End Property
+
+        Public Sub ShowPopup()
+            ShowPopup(False)
+        End Sub
+
+        Public Sub ShowPopup(immediate As Boolean)
+            Dim owner = If(OwnerControl, CType(ParentForm, Control))
+            Dim r As Rectangle
+            If owner IsNot Nothing AndAlso owner.IsHandleCreated Then
+                r = owner.RectangleToScreen(owner.ClientRectangle)
+            Else
+                r = Screen.PrimaryScreen.WorkingArea
+            End If
+            Dim loc As Point
+            Select Case Options.AnchorType
+                Case DevExpress.Utils.Win.PopupToolWindowAnchor.Manual
+                    loc = If(owner IsNot Nothing AndAlso owner.IsHandleCreated, owner.PointToScreen(Options.Location), Options.Location)
+                Case DevExpress.Utils.Win.PopupToolWindowAnchor.Left
+                    loc = New Point(r.Left, r.Top + (r.Height - Height) \ 2)
+                Case DevExpress.Utils.Win.PopupToolWindowAnchor.Right
+                    loc = New Point(r.Right - Width, r.Top + (r.Height - Height) \ 2)
+                Case DevExpress.Utils.Win.PopupToolWindowAnchor.Bottom
+                    loc = New Point(r.Left + (r.Width - Width) \ 2, r.Bottom - Height)
+                Case DevExpress.Utils.Win.PopupToolWindowAnchor.TopLeft
+                    loc = New Point(r.Left, r.Top)
+                Case DevExpress.Utils.Win.PopupToolWindowAnchor.TopRight
+                    loc = New Point(r.Right - Width, r.Top)
+                Case DevExpress.Utils.Win.PopupToolWindowAnchor.Center
+                    loc = New Point(r.Left + (r.Width - Width) \ 2, r.Top + (r.Height - Height) \ 2)
+                Case Else
+                    loc = New Point(r.Left + (r.Width - Width) \ 2, r.Top)
+            End Select
+            loc.Offset(Options.HorzIndent, Options.VertIndent)
+            ShowAt(loc)
+        End Sub
+
+        Public Sub ShowBeakForm()
+            Dim owner = OwnerControl
+            If owner IsNot Nothing AndAlso owner.IsHandleCreated Then
+                ShowBeakForm(owner.RectangleToScreen(owner.ClientRectangle))
+            Else
+                ShowPopup()
+            End If
+        End Sub
+
+        Public Sub ShowBeakForm(immediate As Boolean)
+            ShowBeakForm()
+        End Sub
+
+        Public Sub ShowBeakForm(screenPoint As Point)
+            ShowBeakForm(New Rectangle(screenPoint, Size.Empty))
+        End Sub
+
+        Public Sub ShowBeakForm(screenPoint As Point, immediate As Boolean)
+            ShowBeakForm(screenPoint)
+        End Sub
+
+        ''' <summary>Shows the popup beside the given screen rectangle; the beak location tells which side of the
+        ''' popup points at it (Top: popup below, Bottom: above, Left: to the right, Right: to the left).</summary>
+        Public Sub ShowBeakForm(screenBounds As Rectangle)
+            Dim loc As Point
+            Select Case OptionsBeakPanel.BeakLocation
+                Case BeakPanelBeakLocation.Bottom
+                    loc = New Point(screenBounds.Left + screenBounds.Width \ 2 - Width \ 2, screenBounds.Top - Height)
+                Case BeakPanelBeakLocation.Left
+                    loc = New Point(screenBounds.Right, screenBounds.Top + screenBounds.Height \ 2 - Height \ 2)
+                Case BeakPanelBeakLocation.Right
+                    loc = New Point(screenBounds.Left - Width, screenBounds.Top + screenBounds.Height \ 2 - Height \ 2)
+                Case Else
+                    loc = New Point(screenBounds.Left + screenBounds.Width \ 2 - Width \ 2, screenBounds.Bottom)
+            End Select
+            ShowAt(loc)
+        End Sub
+
+        Private Sub ShowAt(screenLocation As Point)
+            HidePopup()
+            RaiseEvent Showing(Me, EventArgs.Empty)
+            ' Keep the popup on the screen.
+            Dim wa = Screen.FromPoint(screenLocation).WorkingArea
+            screenLocation.X = Math.Max(wa.Left, Math.Min(screenLocation.X, wa.Right - Width))
+            screenLocation.Y = Math.Max(wa.Top, Math.Min(screenLocation.Y, wa.Bottom - Height))
+
+            _homeParent = Parent
+            _homeBounds = Bounds
+            _homeDock = Dock
+            Dim f As New Form With {
+                .FormBorderStyle = FormBorderStyle.None,
+                .ShowInTaskbar = False,
+                .StartPosition = FormStartPosition.Manual,
+                .ClientSize = Size,
+                .Location = screenLocation,
+                .KeyPreview = True}
+            If Not OptionsBeakPanel.BackColor.IsEmpty Then f.BackColor = OptionsBeakPanel.BackColor
+            _popup = f
+            Parent = f
+            Dock = DockStyle.Fill
+            MyBase.Visible = True
+            AddHandler f.Deactivate, Sub(s, e)
+                                         If Options.CloseOnOuterClick AndAlso OptionsBeakPanel.CloseOnOuterClick Then HidePopup()
+                                     End Sub
+            AddHandler f.KeyDown, Sub(s, e)
+                                      If e.KeyCode = Keys.Escape Then HidePopup()
+                                  End Sub
+            Dim owner = ParentForm
+            If owner IsNot Nothing AndAlso Not owner.IsDisposed Then f.Show(owner) Else f.Show()
+            f.Location = screenLocation
+            RaiseEvent Shown(Me, EventArgs.Empty)
+        End Sub
+
+        ''' <summary>Closes the popup; the panel goes back (hidden) to where it was.</summary>
+        Public Sub HidePopup()
+            If _popup Is Nothing Then Return
+            RaiseEvent Hiding(Me, EventArgs.Empty)
+            Dim f = _popup
+            _popup = Nothing
+            MyBase.Visible = False
+            Dock = _homeDock
+            Parent = _homeParent
+            Bounds = _homeBounds
+            Try
+                f.Close()
+                f.Dispose()
+            Catch
+            End Try
+            RaiseEvent Hidden(Me, EventArgs.Empty)
+        End Sub
+
+        Public Sub HidePopup(immediate As Boolean)
+            HidePopup()
+        End Sub
+
+        Public Sub HideBeakForm()
+            HidePopup()
+        End Sub
+
+        Public Sub HideBeakForm(immediate As Boolean)
+            HidePopup()
+        End Sub
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+    End Class
+
+End Namespace

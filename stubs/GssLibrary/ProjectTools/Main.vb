@@ -1,0 +1,38 @@
+' Stand-in for GssLibrary.ProjectTools.M_Main (the maker's library start-up): keeps the program's log and app data.
+Namespace GssLibrary.ProjectTools
+
+    Public NotInheritable Class M_Main
+        Private Sub New()
+        End Sub
+
+        Public Shared Property Log As Logging.IGssLogging
+        Public Shared Property AppData As AppData.IAppData
+
+        Public Shared ReadOnly Property IsAppDataInitialized As Boolean
+            Get
+                Return AppData IsNot Nothing
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property IsInitialized As Boolean
+            Get
+                Return Log IsNot Nothing
+            End Get
+        End Property
+
+        ''' <summary>Hands the program's log and application data to the library; starts the IPM listener.</summary>
+        Public Shared Sub Initialize(log As Logging.IGssLogging, appData As AppData.IAppData,
+                                     Optional programName As String = Nothing, Optional programTitle As String = Nothing,
+                                     Optional useVisualStyles As TriState = TriState.UseDefault)
+            M_Main.Log = log
+            Logging.M_GssLog.LibraryLog = log
+            If appData IsNot Nothing Then
+                M_Main.AppData = appData
+                If TypeOf appData Is AppData.AppDataBase Then ProjectTools.AppData.M_AppData.uApp = DirectCast(appData, AppData.AppDataBase)
+            End If
+            Dim ipm = ProjectTools.IPM.M_IPM.FIPMH
+            Logging.M_GssLog.LibDL($"GssLibrary initialized; IPM handle {ipm.GetHandle}", Logging.DebugLevelType.Info)
+        End Sub
+    End Class
+
+End Namespace
