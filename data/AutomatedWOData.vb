@@ -26,6 +26,17 @@ Namespace AutoWOGeneration.DataModel
         ''' the user's earlier lines with them (sequence 1..n) and sets AutoWORepo to the user's new lines.
         ''' </summary>
         Public Sub GetAutomatedWOInfo(args As List(Of Object))
+            Try
+                Generate(args)
+            Catch ex As Exception
+                ' The form awaits this on a worker thread and shows "No Work Orders generated" for Nothing.
+                Me.AutoWORepo = Nothing
+                Failed("GetAutomatedWOInfo", ex)
+            End Try
+        End Sub
+
+        Private Sub Generate(args As List(Of Object))
+            LastError = Nothing
             Dim c As WOGenerationCriteria = WOGenerationCriteria.FromArgs(args)
             Dim db As GSSEO.DataAccess.DB = If(c.CoCode.Trim() = "", New GSSEO.DataAccess.DB(), New GSSEO.DataAccess.DB(c.CoCode.Trim()))
             Dim options As New CompanyOptionsRepo(db)
@@ -33,7 +44,7 @@ Namespace AutoWOGeneration.DataModel
 
             db.RunInTransaction(
                 Sub(tx As GSSEO.DataAccess.DB)
-                    tx.ExecuteNonQuery("DELETE FROM automated_work_orders WHERE user_name = @user", "@user", c.User)
+                    AutomatedWorkOrder.DeleteForUser(tx, c.User)
                     Dim seq As Integer = 0
                     For Each pl In lines
                         seq += 1
@@ -104,6 +115,7 @@ Namespace AutoWOGeneration.DataModel
         End Function
 
         Private Function CreateWorkOrders(coCode As String, program As String, user As String, multiPart As Boolean) As Integer
+            LastError = Nothing
             If IsBlank(coCode) OrElse IsBlank(program) OrElse IsBlank(user) Then Return WOResultCode.InvalidParameters
             Try
                 Dim db As New GSSEO.DataAccess.DB(coCode.Trim())
@@ -111,7 +123,9 @@ Namespace AutoWOGeneration.DataModel
                 If repo.AutoWOObject.Count = 0 Then Return WOResultCode.NoLines
                 Dim selected = repo.AutoWOObject.Where(Function(x) x.Information.IsSelected).ToList()
                 If selected.Count = 0 Then Return WOResultCode.NothingSelected
-                Dim toCreate = selected.Where(Function(x) Not x.Information.CreatedWorkOrder AndAlso x.Scheduling.Quantity.Run > 0).ToList()
+                ' A line can become a work order when none was created for it yet and it has a run quantity and a due date.
+                Dim toCreate = selected.Where(Function(x) Not x.Information.CreatedWorkOrder AndAlso x.Scheduling.Quantity.Run > 0 AndAlso
+                                                  x.Scheduling.DueDate > New Date(1900, 1, 1)).ToList()
                 If toCreate.Count = 0 Then Return WOResultCode.NothingCreated
 
                 db.RunInTransaction(
@@ -132,7 +146,7 @@ Namespace AutoWOGeneration.DataModel
                                 "VALUES (@wo, @sfx, @part, @rev, @loc, @qty, 0, @due, @prio, @proj, @phase, 'O', @user)",
                                 "@wo", number, "@sfx", sfx, "@part", line.Part.PartNumber, "@rev", If(line.Part.PartNumberRevision, ""),
                                 "@loc", If(line.Part.LocationCode, ""), "@qty", CDec(line.Scheduling.Quantity.Run),
-                                "@due", DueOrToday(line.Scheduling.DueDate), "@prio", CInt(Val(line.Scheduling.PriorityCode)),
+                                "@due", line.Scheduling.DueDate.Date, "@prio", CInt(line.Scheduling.PriorityCode),
                                 "@proj", If(line.Project.ProjectNumber, "").Trim(), "@phase", If(line.ProjectPhase.ProjectPhaseCode, "").Trim(),
                                 "@user", user)
                             line.WorkOrder.WorkOrderNumber = number
@@ -143,9 +157,6 @@ Namespace AutoWOGeneration.DataModel
                             line.Update()
                         Next
                     End Sub)
-                For Each line In toCreate
-                    line.Database = db
-                Next
                 Return WOResultCode.Done
             Catch ex As Exception
                 Return Failed(If(multiPart, "MultiPartsWorkOrders", "ScheduleSelectedWO"), ex)
@@ -157,6 +168,7 @@ Namespace AutoWOGeneration.DataModel
         ''' to a text file in the user's temp folder and marks those lines printed.
         ''' </summary>
         Public Function PrintWorkOrders(coCode As String, program As String, user As String) As Integer
+            LastError = Nothing
             If IsBlank(coCode) OrElse IsBlank(program) OrElse IsBlank(user) Then Return WOResultCode.InvalidParameters
             Try
                 Dim db As New GSSEO.DataAccess.DB(coCode.Trim())
@@ -169,10 +181,20 @@ Namespace AutoWOGeneration.DataModel
                 sb.AppendLine($"Automated Work Order Generation - company {coCode.Trim()} - user {user} - {Date.Now:yyyy-MM-dd HH:mm:ss}")
                 sb.AppendLine(String.Join(vbTab, "Work Order", "Suffix", "Part", "Revision", "Location", "Quantity", "Due Date", "Priority"))
                 For Each line In created
-                    sb.AppendLine(String.Join(vbTab, line.WorkOrder.WorkOrderNumber, line.WorkOrder.WorkOrderSuffix, line.Part.PartNumber,
-                                              line.Part.PartNumberRevision, line.Part.LocationCode,
-                                              CDec(line.Scheduling.Quantity.Run).ToString("0.####", Globalization.CultureInfo.InvariantCulture),
-                                              CDate(line.Scheduling.DueDate).ToString("yyyy-MM-dd"), CStr(line.Scheduling.PriorityCode)))
+                    ' The work order as it was created; the line's own values when the work order row is gone.
+                    Dim wo As DataRow = db.GetDataRow(
+                        "SELECT part_number, part_revision, location_code, quantity, due_date, priority FROM work_orders " &
+                        "WHERE work_order_number = @wo AND work_order_suffix = @sfx",
+                        "@wo", line.WorkOrder.WorkOrderNumber.Trim(), "@sfx", If(line.WorkOrder.WorkOrderSuffix, "").Trim())
+                    Dim part As String = line.Part.PartNumber, rev As String = line.Part.PartNumberRevision, loc As String = line.Part.LocationCode
+                    Dim qty As Decimal = line.Scheduling.Quantity.Run, due As Date = line.Scheduling.DueDate, prio As Integer = line.Scheduling.PriorityCode
+                    If wo IsNot Nothing Then
+                        part = CStr(wo("part_number")).Trim() : rev = CStr(wo("part_revision")).Trim() : loc = CStr(wo("location_code")).Trim()
+                        qty = CDec(wo("quantity")) : due = CDate(wo("due_date")) : prio = CInt(wo("priority"))
+                    End If
+                    sb.AppendLine(String.Join(vbTab, line.WorkOrder.WorkOrderNumber, line.WorkOrder.WorkOrderSuffix, part, rev, loc,
+                                              qty.ToString("0.####", Globalization.CultureInfo.InvariantCulture),
+                                              due.ToString("yyyy-MM-dd"), prio.ToString()))
                 Next
                 Dim path As String = IO.Path.Combine(UserTempFolder(), $"AutoWO_{SafeName(user)}_{Date.Now:yyyyMMdd_HHmmss_fff}.txt")
                 IO.File.WriteAllText(path, sb.ToString())
@@ -193,15 +215,10 @@ Namespace AutoWOGeneration.DataModel
                 Dim n As Object = tx.ExecuteScalar(
                     "UPDATE company_options SET next_work_order_number = next_work_order_number + 1 RETURNING next_work_order_number - 1")
                 If n Is Nothing Then Throw New InvalidOperationException("company_options has no row")
-                Dim number As String = CInt(n).ToString()
+                Dim number As String = CInt(n).ToString("000000")
                 Dim exists As Object = tx.ExecuteScalar("SELECT 1 FROM work_orders WHERE work_order_number = @wo LIMIT 1", "@wo", number)
                 If exists Is Nothing Then Return number
             Loop
-        End Function
-
-        Private Shared Function DueOrToday(d As Date) As Date
-            If d <= New Date(1900, 1, 1) Then Return Date.Today
-            Return d.Date
         End Function
 
         Private Shared Function IsBlank(s As String) As Boolean

@@ -25,6 +25,7 @@ Imports GssLibrary.ProjectTools.AppData
 Imports GssLibrary.ProjectTools.Logging
 Imports GssLibrary.Translation
 Imports GssLibrary.Shared
+Imports EventArgs = System.EventArgs
 Imports GssLibrary.Shared.Hotkeys
 Imports GssLibrary.Controls.Alerts.IconProvider
 Imports GssLibrary.Controls.EmailFromTemplate

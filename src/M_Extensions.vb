@@ -9,6 +9,7 @@ Friend Module M_Extensions
     ''' ByRef means the caller's string is changed as well. Runs of quotes collapse repeatedly, e.g.
     ''' four quotes become two and then one.
     ''' </summary>
+    <Runtime.CompilerServices.Extension()>
     Friend Function XmlRestoreEscapedCharacters(ByRef filterString As String) As String
         While filterString.Contains("''")
             filterString = filterString.Replace("''", "'")

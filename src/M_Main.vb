@@ -74,7 +74,7 @@ Public Class M_Main
         End If
 
         '-- Strip off .dll filename extension
-        Dim DllName As String = (VBHelper.Split(args.Name, ","))(0).Trim
+        Dim DllName As String = (GssLibrary.ProjectTools.VBHelper.Split(args.Name, ","))(0).Trim
 
         'Skip resources
         If DllName.ToLower.EndsWith(".resources") Then
@@ -117,7 +117,7 @@ Public Class M_Main
             Case Else
                 ' Search order is the program folder, PelvitiaDir, PluginsDir, then
                 ' GlobalDir\BIN\Client. The first file that exists wins.
-                Dim tFilePath As String = File_IO.GetFilePath(VBHelper.GetProgramInfo.Location)
+                Dim tFilePath As String = File_IO.GetFilePath(GssLibrary.ProjectTools.VBHelper.GetProgramInfo.Location)
 
                 Dim tTestPaths As New List(Of String)
 
@@ -157,7 +157,7 @@ Public Class M_Main
         DevExpress.UserSkins.BonusSkins.Register()
         DevExpress.Skins.SkinManager.Default.RegisterAssembly(GetType(DevExpress.UserSkins.GssVectorSkinLight).Assembly)
 
-        If VBHelper.InIDE Then
+        If GssLibrary.ProjectTools.VBHelper.InIDE Then
             Environment.SetEnvironmentVariable("CDBSERVER", "dbserver.example")
             Environment.SetEnvironmentVariable("COMMONDB", "COMMON158")
         End If
@@ -182,7 +182,7 @@ Public Class M_Main
         InitializeTranslations()
 
         'Move the program to temp and restart it
-        If Not VBHelper.InIDE AndAlso MoveToTempAndRestart(RequiredFiles:=lRequiredFiles) Then
+        If Not GssLibrary.ProjectTools.VBHelper.InIDE AndAlso MoveToTempAndRestart(RequiredFiles:=lRequiredFiles) Then
             ' The wait dialog opened in MoveToTempAndRestart is closed before exiting.
             M_WaitDialogManager.SplashScreenManager.CloseWaitDialog()
             Return -1
@@ -199,15 +199,13 @@ Public Class M_Main
         AttachToGSSMenu(IPM.FIPMH)
 
         'Auto-set Environment info for debugging in Studio
-        If VBHelper.InIDE Then
+        If GssLibrary.ProjectTools.VBHelper.InIDE Then
             Environment.SetEnvironmentVariable("GS_CMPNY", uApp.DefaultCoCode)
             Environment.SetEnvironmentVariable("GSDEBUG", "1")
         End If
 
         ' Attached through the type, so it applies to every DXErrorProvider in the process.
-        With DevExpress.XtraEditors.DXErrorProvider.DXErrorProvider
-            AddHandler .GetErrorIcon, AddressOf GetErrorIconHandler
-        End With
+        AddHandler DevExpress.XtraEditors.DXErrorProvider.DXErrorProvider.GetErrorIcon, AddressOf GetErrorIconHandler
 
         Return Defs.ExitCode
     End Function
@@ -293,14 +291,14 @@ Public Class M_Main
     End Sub
 
     Public Shared Sub SetupLogging(uApp As AppData.IAppData)
-        Dim tLogName As String = $"{VBHelper.GetProgramInfo.Name}[Now]"
+        Dim tLogName As String = $"{GssLibrary.ProjectTools.VBHelper.GetProgramInfo.Name}[Now]"
 
         ' When uApp is Nothing, Nothing is passed for Debug.
         Dim tBaseDebugLevel As Integer = Logging.M_LoggingHelper.GetDebugLevelFromAppData(uApp?.Debug)
 
         Dim tDebugLevelFilepath As String = Logging.M_LoggingHelper.GetDebugLevelFilepath()
         Dim tDebugLevel As Integer = Logging.M_LoggingHelper.GetDebugLevel(tBaseDebugLevel, tDebugLevelFilepath)
-        Logging.M_LoggingHelper.SetupLog(Logging.objLog, tLogName, True, tDebugLevel, uApp:=uApp)
+        Logging.M_LoggingHelper.SetupLog(Logging.objLog, tLogName, True, tDebugLevel, appData:=uApp)
     End Sub
 
     ''' <summary>
@@ -374,7 +372,7 @@ Public Class M_Main
 
         Catch ex As Exception
             Logging.RaiseException(ex, $"Error during menu restart", DebugLevelType.unHandledEx)
-            If VBHelper.InIDE Then Stop
+            If GssLibrary.ProjectTools.VBHelper.InIDE Then Stop
         End Try
 
         Return False
@@ -391,7 +389,7 @@ Public Class M_Main
         ' Matches LMODE:<digits> as a whole word anywhere in the command line, e.g. "LMODE:1 /x".
         Dim myRegex As New Text.RegularExpressions.Regex("\bLMODE\:\d+\b")
         ' Under the IDE, the program is treated as already relocated.
-        If VBHelper.InIDE OrElse myRegex.IsMatch(tCommand) Then
+        If GssLibrary.ProjectTools.VBHelper.InIDE OrElse myRegex.IsMatch(tCommand) Then
             Return True
         Else
             Return False
@@ -480,7 +478,7 @@ Public Class M_Main
         ' Without a menu window handle, nothing is registered.
         If GssLibrary.ProjectTools.IPM.F_IPM.GetMenuIPMhWnd = "" Then Exit Sub '-- No Menu
 
-        If AssemblyName = "" Then AssemblyName = File_IO.GetFileName(VBHelper.GetProgramInfo.Location)
+        If AssemblyName = "" Then AssemblyName = File_IO.GetFileName(GssLibrary.ProjectTools.VBHelper.GetProgramInfo.Location)
         If ProgramTitle = "" Then ProgramTitle = AssemblyName
 
         'Clear the appdata PID variable for the next IPM.  It will change upon child process creation.
@@ -493,8 +491,8 @@ Public Class M_Main
                          AssemblyName,
                          ProgramTitle,
                          "",
-                         VBHelper.Split(Environ("GSSSELID"), ":")(0),
-                         VBHelper.Split(Environ("GSSSELID"), ":")(1)},
+                         GssLibrary.ProjectTools.VBHelper.Split(Environ("GSSSELID"), ":")(0),
+                         GssLibrary.ProjectTools.VBHelper.Split(Environ("GSSSELID"), ":")(1)},
                          5000)
 
         ' The call in Initialize leaves this False, so it never sends the theme IPM.

@@ -85,7 +85,7 @@ Public Class U_Settings
                 Me.lblDevAvailHooksTitle.Text = ProjectTranslationManager.Translations.AvailableHooks
 
                 'Populate hooks
-                Me.PopulateHooks(UI.Defs.M_Defs.HookNumbers.GetHooks)
+                Me.PopulateHooks(Defs.M_Defs.HookNumbers.GetHooks)
             End If
         Else
             ' Translations not yet loaded
@@ -249,13 +249,13 @@ Public Class U_Settings
 
     Public Event SettingsEvent(ByVal sender As Object, ByVal e As System.ComponentModel.PropertyChangedEventArgs)
 
-    Friend Sub PopulateHooks(ByVal getHooks As IEnumerable(Of UI.Defs.M_Defs.HookInfo))
+    Friend Sub PopulateHooks(ByVal getHooks As IEnumerable(Of Defs.M_Defs.HookInfo))
 
         Logging.M_LoggingHelper.DL("U_Settings.PopulateHooks- Populating hooks from HookInfo list.", GssLibrary.ProjectTools.Logging.DebugLevelType.Info, Nothing)
 
         Dim lstItems As New List(Of DevExpress.XtraBars.Ribbon.RecentPinItem)
 
-        For Each oHook As UI.Defs.M_Defs.HookInfo In getHooks
+        For Each oHook As Defs.M_Defs.HookInfo In getHooks
             If oHook.ShowInSettings Then
                 Logging.M_LoggingHelper.DL(String.Format("U_Settings.PopulateHooks- Adding item for '{0} - {1}'.", oHook.HookNumber, oHook.Title), GssLibrary.ProjectTools.Logging.DebugLevelType.Debug, Nothing)
 

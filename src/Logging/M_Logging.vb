@@ -17,6 +17,13 @@ Partial Public Module M_Logging
         ''' files.
         ''' </summary>
         Public Const LogVersion As Integer = 4
+
+        ''' <summary>
+        ''' Program type IDs written into every log file name and header.
+        ''' </summary>
+        Public Enum ProgramTypes
+            NT_Program = 1
+        End Enum
         Protected printLock As New Object
 
 #Region "IGssLogging Members"
@@ -1062,7 +1069,7 @@ Partial Public Module M_Logging
 
 #Region "Public GSS API"
 
-        Public Sub Add(ByVal item As LogHeader)
+        Public Sub Add(ByVal item As LogHeader) Implements ICollection(Of LogHeader).Add
             Try
                 If Not IsCommittedException() Then
                     ' Duplicate names are detected after trimming and ignoring case.
@@ -1536,7 +1543,7 @@ Partial Public Module M_Logging
 
 #Region "Public GSS API"
 
-        Public Sub Add(ByVal item As LogLineParameter)
+        Public Sub Add(ByVal item As LogLineParameter) Implements ICollection(Of LogLineParameter).Add
             Try
                 If Not IsCommittedException() Then
                     If Not items.Exists(Function(h) h.Name.Trim.ToUpper = item.Name.Trim.ToUpper) Then
@@ -1550,7 +1557,7 @@ Partial Public Module M_Logging
             End Try
         End Sub
 
-        Public Sub Add(ByVal name As String, ByVal dataType As LogDataType, Optional ByVal grouped As Boolean = False, Optional ByRef errorMessage As String = Nothing)
+        Public Sub Add(ByVal name As String, Optional ByVal dataType As LogDataType = LogDataType.StringValue, Optional ByVal grouped As Boolean = False, Optional ByRef errorMessage As String = Nothing)
             Dim index As Integer = -1
             Try
                 If Not TryGetIndexOfField(name, index) Then

@@ -55,7 +55,7 @@ Namespace Logging
             objLog.Parameters.Add("Last Action")
             objLog.Parameters.Add("Module")
             ' LineNo is numeric. DL writes -1 into it when no caller line number is supplied.
-            objLog.Parameters.Add("LineNo", LogDataType.Number)
+            objLog.Parameters.Add("LineNo", LogDataType.IntegerValue)
             objLog.Parameters.Add("Exception")
         End Sub
 

@@ -6,6 +6,7 @@ Imports AutoWOGeneration.UI.Logging
 Imports GssLibrary.ProjectTools.ApplicationSettings
 Imports GssLibrary.GssDialog
 Imports GssLibrary.Shared
+Imports EventArgs = System.EventArgs
 Imports GssLibrary.Shared.Utils
 Imports GssLibrary.Translation
 Imports GssLibrary.Controls.UiHelpers.Validation

@@ -235,6 +235,7 @@ Namespace DevExpress.XtraEditors
 
         Private _normalFore As Color = Color.Empty
         Private _hover As Boolean
+        Private Shared ReadOnly SharedToolTip As New System.Windows.Forms.ToolTip()
 
         Public Sub New()
             MyBase.New()
@@ -265,6 +266,8 @@ Namespace DevExpress.XtraEditors
                 TextImageRelation = TextImageRelation.ImageBeforeText
             End If
             If Not AllowFocus Then SetStyle(ControlStyles.Selectable, False)
+            Dim tip = If(SuperTip?.ToText(), ToolTip)
+            If Not String.IsNullOrEmpty(tip) Then SharedToolTip.SetToolTip(Me, tip)
             If PaintStyle = PaintStyles.Light Then
                 FlatStyle = FlatStyle.Flat
                 FlatAppearance.BorderSize = 0

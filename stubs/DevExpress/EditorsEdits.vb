@@ -41,6 +41,8 @@ Namespace DevExpress.XtraEditors
                 AddHandler InnerControl.MouseDown, Sub(s, e) OnMouseDown(e)
             End If
             Size = New Size(100, 20)
+            ' Tab goes straight to the inner control; Focus() on the editor forwards to it.
+            TabStop = False
         End Sub
 
         ''' <summary>The settings object behind Properties (typed Properties live on each editor).</summary>
@@ -96,6 +98,13 @@ Namespace DevExpress.XtraEditors
         Protected Function SetEditValue(value As Object) As Boolean
             If IsDBNull(value) Then value = Nothing
             If Object.Equals(_editValue, value) Then Return True
+            If _properties.IsLoading Then
+                ' Designer initialisation: take the value without raising events.
+                _editValue = value
+                UpdateInnerFromValue()
+                SyncValueState()
+                Return True
+            End If
             Dim args As New ChangingEventArgs(_editValue, value)
             RaiseEvent EditValueChanging(Me, args)
             If SourceItem IsNot Nothing Then SourceItem.RaiseEditValueChanging(Me, args)
@@ -116,6 +125,10 @@ Namespace DevExpress.XtraEditors
             If SourceItem IsNot Nothing Then SourceItem.RaiseEditValueChanged(Me, EventArgs.Empty)
             RaiseEvent Modified(Me, EventArgs.Empty)
             RaisePropertyChanged("EditValue")
+        End Sub
+
+        ''' <summary>Brings value-derived state (selected index, checked state ...) up to date without raising events.</summary>
+        Protected Overridable Sub SyncValueState()
         End Sub
 
         Protected Sub RaisePropertyChanged(name As String)
@@ -380,7 +393,7 @@ Namespace DevExpress.XtraEditors
     Public Class ButtonEdit
         Inherits TextEdit
 
-        Private ReadOnly _buttons As New List(Of Button)
+        Private ReadOnly _buttons As New List(Of EditorButtonControl)
 
         Public Event ButtonClick As ButtonPressedEventHandler
         Public Event ButtonPressed As ButtonPressedEventHandler
@@ -409,11 +422,11 @@ Namespace DevExpress.XtraEditors
             _buttons.Clear()
             For Each eb In Properties.Buttons
                 If Not eb.Visible Then Continue For
-                Dim btn As New Button With {.FlatStyle = FlatStyle.Flat, .TabStop = False, .Tag = eb, .Enabled = eb.Enabled,
-                                            .Margin = Padding.Empty, .Padding = Padding.Empty, .Text = eb.GetDisplayText()}
+                Dim btn As New EditorButtonControl With {.FlatStyle = FlatStyle.Flat, .TabStop = False, .Tag = eb, .Enabled = eb.Enabled,
+                                            .Margin = Padding.Empty, .Padding = Padding.Empty, .Glyph = eb.GetDisplayText()}
                 btn.FlatAppearance.BorderSize = 1
                 Dim img = eb.ImageOptions.Image
-                If img IsNot Nothing Then btn.Image = img : btn.Text = eb.Caption
+                If img IsNot Nothing Then btn.Image = img
                 AddHandler btn.Click, AddressOf InnerButtonClick
                 _buttons.Add(btn)
                 Controls.Add(btn)
@@ -427,7 +440,7 @@ Namespace DevExpress.XtraEditors
         End Sub
 
         Private Sub InnerButtonClick(sender As Object, e As EventArgs)
-            Dim eb = TryCast(DirectCast(sender, Button).Tag, EditorButton)
+            Dim eb = TryCast(DirectCast(sender, Control).Tag, EditorButton)
             If eb Is Nothing OrElse Not eb.Enabled Then Return
             PerformClick(eb)
         End Sub
@@ -465,6 +478,22 @@ Namespace DevExpress.XtraEditors
                 Dim btn = _buttons.FirstOrDefault(Function(b) b.Tag Is bi.Button)
                 If btn IsNot Nothing Then btn.Bounds = bi.Bounds
             Next
+        End Sub
+    End Class
+
+    ''' <summary>The small button drawn for an EditorButton: its caption or sign centred without padding.</summary>
+    Friend Class EditorButtonControl
+        Inherits Button
+
+        ''' <summary>Caption or sign drawn centred (the Button's own Text stays empty: too little room for its padding).</summary>
+        Public Property Glyph As String = ""
+
+        Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            If Image Is Nothing AndAlso Glyph <> "" Then
+                TextRenderer.DrawText(e.Graphics, Glyph, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText),
+                                      TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPadding Or TextFormatFlags.SingleLine)
+            End If
         End Sub
     End Class
 
@@ -672,6 +701,10 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
+        Protected Overrides Sub SyncValueState()
+            _lastIndex = SelectedIndex
+        End Sub
+
         Protected Overrides Sub OnEditValueChanged()
             MyBase.OnEditValueChanged()
             Dim i = SelectedIndex
@@ -726,6 +759,7 @@ Namespace DevExpress.XtraEditors
             TextBox.AcceptsReturn = True
             TextBox.ScrollBars = ScrollBars.Vertical
             TextBox.WordWrap = True
+            PerformLayout()
         End Sub
 
         Protected Overrides Function CreateProperties() As RepositoryItem
@@ -768,7 +802,9 @@ Namespace DevExpress.XtraEditors
         Public Sub New()
             MyBase.New()
             SetEditValueSilently(False)
+            ' Mono raises only CheckedChanged when Checked is set, so listen to both.
             AddHandler CheckBox.CheckStateChanged, AddressOf InnerCheckChanged
+            AddHandler CheckBox.CheckedChanged, AddressOf InnerCheckChanged
             ApplyProperties()
         End Sub
 
@@ -844,6 +880,10 @@ Namespace DevExpress.XtraEditors
             Finally
                 Updating = False
             End Try
+        End Sub
+
+        Protected Overrides Sub SyncValueState()
+            _lastState = CheckState
         End Sub
 
         Protected Overrides Sub OnEditValueChanged()
@@ -948,6 +988,10 @@ Namespace DevExpress.XtraEditors
             Finally
                 Updating = False
             End Try
+        End Sub
+
+        Protected Overrides Sub SyncValueState()
+            _lastOn = IsOn
         End Sub
 
         Protected Overrides Sub OnEditValueChanged()

@@ -121,10 +121,23 @@ Namespace DevExpress.XtraEditors.Repository
             RaiseEvent EditValueChanged(sender, e)
         End Sub
 
+        Private _initCount As Integer
+
+        ''' <summary>True between BeginInit and EndInit (designer initialisation): editors raise no value events then.</summary>
+        <Browsable(False)>
+        Public ReadOnly Property IsLoading As Boolean
+            Get
+                Return _initCount > 0
+            End Get
+        End Property
+
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+            _initCount += 1
         End Sub
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
+            If _initCount > 0 Then _initCount -= 1
+            If _initCount = 0 Then OnPropertiesChanged()
         End Sub
 
         Public Sub BeginUpdate()

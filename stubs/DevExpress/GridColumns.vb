@@ -57,13 +57,20 @@ Namespace DevExpress.XtraGrid.Columns
         Private _visibleIndex As Integer = -1
         Private _width As Integer = 75
         Private _columnEdit As DevExpress.XtraEditors.Repository.RepositoryItem
-        Friend View As DevExpress.XtraGrid.Views.Base.ColumnView
+        Friend _view As DevExpress.XtraGrid.Views.Base.ColumnView
         Friend SortDirection As GridColumnSortOrder = GridColumnSortOrder.None
         Friend SortIdx As Integer = -1
 
         Public Sub New()
             OptionsColumn.Owner = Me
         End Sub
+
+        ''' <summary>The view the column belongs to.</summary>
+        Public ReadOnly Property View As DevExpress.XtraGrid.Views.Base.ColumnView
+            Get
+                Return _view
+            End Get
+        End Property
 
         Public Property Name As String = ""
         Public Property Tag As Object
@@ -276,20 +283,20 @@ Namespace DevExpress.XtraGrid.Columns
 
         Protected Overrides Sub InsertItem(index As Integer, item As GridColumn)
             MyBase.InsertItem(index, item)
-            item.View = _view
+            item._view = _view
             _view?.OnColumnChanged(item, True)
         End Sub
 
         Protected Overrides Sub RemoveItem(index As Integer)
             Dim c = Me(index)
             MyBase.RemoveItem(index)
-            c.View = Nothing
+            c._view = Nothing
             _view?.OnColumnChanged(c, True)
         End Sub
 
         Protected Overrides Sub ClearItems()
             For Each c In Me
-                c.View = Nothing
+                c._view = Nothing
             Next
             MyBase.ClearItems()
             _view?.OnColumnChanged(Nothing, True)

@@ -521,6 +521,13 @@ Namespace DevExpress.Utils
     ''' <summary>Named SVG images, reachable by name or index.</summary>
     Public Class SvgImageCollection
         Inherits Component
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
         Private ReadOnly _names As New List(Of String)
         Private ReadOnly _images As New List(Of DevExpress.Utils.Svg.SvgImage)
 

@@ -46,7 +46,8 @@ Namespace GSSEO
 
         Protected Shared Function Dec(ByVal v As Object) As Decimal
             If v Is Nothing OrElse v Is DBNull.Value Then Return 0D
-            Return Convert.ToDecimal(v)
+            ' Without trailing zeros of the column's scale (10.0000 -> 10).
+            Return Convert.ToDecimal(v) / 1.0000000000000000000000000000D
         End Function
 
         Protected Shared Function Int(ByVal v As Object) As Integer

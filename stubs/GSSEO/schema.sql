@@ -94,7 +94,7 @@ CREATE TABLE company_options (
     use_multiple_locations          boolean       NOT NULL DEFAULT false,
     multi_part_option               boolean       NOT NULL DEFAULT false,
     default_scheduling_priority     integer       NOT NULL DEFAULT 50,
-    standard_day_length_hours       numeric(6,2)  NOT NULL DEFAULT 8,
+    standard_day_length_hours       numeric  NOT NULL DEFAULT 8,
     work_order_numbering            integer       NOT NULL DEFAULT 1,
     next_work_order_number          integer       NOT NULL DEFAULT 1
 );
@@ -127,10 +127,10 @@ CREATE TABLE parts (
     source                  char(1)       NOT NULL DEFAULT 'S' CHECK (source IN ('S','J','P')),
     is_inventory            boolean       NOT NULL DEFAULT true,
     lead_time_days          integer       NOT NULL DEFAULT 0,
-    reorder_point           numeric(14,4) NOT NULL DEFAULT 0,
-    order_quantity          numeric(14,4) NOT NULL DEFAULT 0,
-    max_detail_quantity     numeric(14,4) NOT NULL DEFAULT 0,
-    on_hand                 numeric(14,4) NOT NULL DEFAULT 0,
+    reorder_point           numeric NOT NULL DEFAULT 0,
+    order_quantity          numeric NOT NULL DEFAULT 0,
+    max_detail_quantity     numeric NOT NULL DEFAULT 0,
+    on_hand                 numeric NOT NULL DEFAULT 0,
     PRIMARY KEY (part_number, part_revision, location_code)
 );
 
@@ -158,8 +158,8 @@ CREATE TABLE sales_order_lines (
     part_number         varchar(30)   NOT NULL,
     part_revision       varchar(6)    NOT NULL DEFAULT '',
     location_code       varchar(3)    NOT NULL,
-    quantity_ordered    numeric(14,4) NOT NULL DEFAULT 0,
-    quantity_shipped    numeric(14,4) NOT NULL DEFAULT 0,
+    quantity_ordered    numeric NOT NULL DEFAULT 0,
+    quantity_shipped    numeric NOT NULL DEFAULT 0,
     due_date            date          NOT NULL,
     status              char(1)       NOT NULL DEFAULT 'O',
     PRIMARY KEY (sales_order_number, line_number)
@@ -171,8 +171,8 @@ CREATE TABLE sales_order_ship_schedules (
     line_number         integer       NOT NULL,
     schedule_number     integer       NOT NULL,
     ship_date           date          NOT NULL,
-    quantity            numeric(14,4) NOT NULL DEFAULT 0,
-    quantity_shipped    numeric(14,4) NOT NULL DEFAULT 0,
+    quantity            numeric NOT NULL DEFAULT 0,
+    quantity_shipped    numeric NOT NULL DEFAULT 0,
     PRIMARY KEY (sales_order_number, line_number, schedule_number),
     FOREIGN KEY (sales_order_number, line_number) REFERENCES sales_order_lines
 );
@@ -184,8 +184,8 @@ CREATE TABLE purchase_order_lines (
     part_number             varchar(30)   NOT NULL,
     part_revision           varchar(6)    NOT NULL DEFAULT '',
     location_code           varchar(3)    NOT NULL,
-    quantity_ordered        numeric(14,4) NOT NULL DEFAULT 0,
-    quantity_received       numeric(14,4) NOT NULL DEFAULT 0,
+    quantity_ordered        numeric NOT NULL DEFAULT 0,
+    quantity_received       numeric NOT NULL DEFAULT 0,
     due_date                date          NOT NULL,
     status                  char(1)       NOT NULL DEFAULT 'O',
     PRIMARY KEY (purchase_order_number, line_number)
@@ -213,8 +213,8 @@ CREATE TABLE work_orders (
     part_number         varchar(30)   NOT NULL,
     part_revision       varchar(6)    NOT NULL DEFAULT '',
     location_code       varchar(3)    NOT NULL,
-    quantity            numeric(14,4) NOT NULL DEFAULT 0,
-    quantity_completed  numeric(14,4) NOT NULL DEFAULT 0,
+    quantity            numeric NOT NULL DEFAULT 0,
+    quantity_completed  numeric NOT NULL DEFAULT 0,
     due_date            date          NOT NULL,
     priority            integer       NOT NULL DEFAULT 50,
     project_number      varchar(10)   NOT NULL DEFAULT '',
@@ -253,14 +253,14 @@ CREATE TABLE automated_work_orders (
     created_work_order          boolean       NOT NULL DEFAULT false,
     is_printed                  boolean       NOT NULL DEFAULT false,
     is_reviewed                 boolean       NOT NULL DEFAULT false,
-    short_quantity              numeric(14,4) NOT NULL DEFAULT 0,
-    next_supply_quantity        numeric(14,4) NOT NULL DEFAULT 0,
+    short_quantity              numeric NOT NULL DEFAULT 0,
+    next_supply_quantity        numeric NOT NULL DEFAULT 0,
     next_supply_date            date          NOT NULL DEFAULT '1900-01-01',
     -- Scheduling
     due_date                    date          NOT NULL DEFAULT '1900-01-01',
     priority_code               integer       NOT NULL DEFAULT 0,
-    run_quantity                numeric(14,4) NOT NULL DEFAULT 0,
-    required_quantity           numeric(14,4) NOT NULL DEFAULT 0,
+    run_quantity                numeric NOT NULL DEFAULT 0,
+    required_quantity           numeric NOT NULL DEFAULT 0,
     -- Part
     part_number                 varchar(30)   NOT NULL DEFAULT '',
     part_revision               varchar(6)    NOT NULL DEFAULT '',
@@ -270,13 +270,13 @@ CREATE TABLE automated_work_orders (
     unit_of_measure             varchar(4)    NOT NULL DEFAULT '',
     sort_code                   varchar(12)   NOT NULL DEFAULT '',
     lead_time_days              integer       NOT NULL DEFAULT 0,
-    on_hand                     numeric(14,4) NOT NULL DEFAULT 0,
-    on_order_work_order         numeric(14,4) NOT NULL DEFAULT 0,
-    on_order_purchase_order     numeric(14,4) NOT NULL DEFAULT 0,
-    reorder_point               numeric(14,4) NOT NULL DEFAULT 0,
-    part_required               numeric(14,4) NOT NULL DEFAULT 0,
+    on_hand                     numeric NOT NULL DEFAULT 0,
+    on_order_work_order         numeric NOT NULL DEFAULT 0,
+    on_order_purchase_order     numeric NOT NULL DEFAULT 0,
+    reorder_point               numeric NOT NULL DEFAULT 0,
+    part_required               numeric NOT NULL DEFAULT 0,
     -- InventoryStatus
-    net_quantity                numeric(14,4) NOT NULL DEFAULT 0,
+    net_quantity                numeric NOT NULL DEFAULT 0,
     -- Router
     router_is_complete          boolean       NOT NULL DEFAULT false,
     router_is_inactive          boolean       NOT NULL DEFAULT false,

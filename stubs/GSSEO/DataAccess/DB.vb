@@ -60,16 +60,12 @@ Namespace GSSEO.DataAccess
 
             ' Check at once, so a missing or unreachable database fails here with a clear message.
             Dim found As Object
-            Try
-                Using cn = OpenConnection()
-                    Using cmd As New NpgsqlCommand("SELECT 1 FROM information_schema.schemata WHERE schema_name = @s", cn)
-                        cmd.Parameters.AddWithValue("s", SchemaName)
-                        found = cmd.ExecuteScalar()
-                    End Using
+            Using cn = OpenConnection()
+                Using cmd As New NpgsqlCommand("SELECT 1 FROM information_schema.schemata WHERE schema_name = @s", cn)
+                    cmd.Parameters.AddWithValue("s", SchemaName)
+                    found = cmd.ExecuteScalar()
                 End Using
-            Catch ex As DatabaseUnavailableException
-                Throw
-            End Try
+            End Using
             If found Is Nothing Then
                 Throw New DatabaseUnavailableException(String.Format("Company '{0}' does not exist in database '{1}' on host {2} (schema {3} is missing; load stubs/GSSEO/schema.sql and sample.sql).", _coCode, DatabaseName, Host, SchemaName))
             End If
@@ -111,7 +107,9 @@ Namespace GSSEO.DataAccess
                 cn.Open()
             Catch ex As Exception
                 cn.Dispose()
-                Throw New DatabaseUnavailableException(String.Format("Cannot open the company database '{0}' on host {1} as user '{2}': {3} (check CDBSERVER, COMMONDB, PGUSER, PGPASSWORD and that PostgreSQL is running).", DatabaseName, Host, UserName, ex.Message), ex)
+                Dim cause As String = ex.Message
+                If ex.InnerException IsNot Nothing Then cause &= ": " & ex.InnerException.Message
+                Throw New DatabaseUnavailableException(String.Format("Cannot open the company database '{0}' on host {1} as user '{2}': {3} (check CDBSERVER, COMMONDB, PGUSER, PGPASSWORD and that PostgreSQL is running).", DatabaseName, Host, UserName, cause), ex)
             End Try
             Return cn
         End Function

@@ -89,22 +89,42 @@ Namespace GssLibrary.ProjectTools.AppData
             Terminal = Env("GS_TRMNL", "0")
             Dim dbg = Env("GSDEBUG", "0").Trim.ToUpperInvariant
             Debug = (dbg = "1" OrElse dbg = "Y" OrElse dbg = "YES" OrElse dbg = "TRUE" OrElse (IsNumeric(dbg) AndAlso Val(dbg) > 0))
-            LC1 = Env("LC1", "1")
-            LC2 = Env("LC2", "1")
+            LanguageCode1 = Env("LC1", "1").Trim
+            LanguageCode2 = Env("LC2", LanguageCode1).Trim
+            LC1 = LanguageNumber(LanguageCode1)
+            LC2 = LanguageNumber(LanguageCode2)
             GSSSELID = Env("GSSSELID", "")
             IPMNotify = Env("IPMNOTIFY", "")
             InitialPath = Env("INITIALPATH", "")
-            MenuIPM = Env("MENUIPM", "")
+            MenuIPM = Env("MENUIPM", "0")
             Dim dark = Env("GSTHEMEDARK", "0")
             ThemeIsDarkOrig = (dark = "1" OrElse dark.ToUpperInvariant = "TRUE")
             ThemeIsDark = ThemeIsDarkOrig
             AccentColor = AccentColors.Blue
             IsRemote = (Env("GSREMOTE", "0") = "1")
-            IsInternal = (Env("GSINTERNAL", "0") = "1")
+            Dim internalEnv = Env("GSINTERNAL", "")
+            _isInternal = If(internalEnv = "", CType(Nothing, Boolean?), internalEnv = "1")
             PID = Process.GetCurrentProcess.Id
             IsLoaded = True
             RaiseEvent ApplicationDataLoaded(Me, EventArgs.Empty)
         End Sub
+
+        ''' <summary>Number of a language code: digits stay, EN 1, FR 2, ES 3, DE 4, anything else 1.</summary>
+        Public Shared Function LanguageNumber(code As String) As String
+            Dim c = If(code, "").Trim.ToUpperInvariant
+            Dim n As Integer
+            If Integer.TryParse(c, n) Then Return n.ToString
+            Select Case c
+                Case "FR" : Return "2"
+                Case "ES" : Return "3"
+                Case "DE" : Return "4"
+            End Select
+            Return "1"
+        End Function
+
+        ''' <summary>The language codes as given in LC1 / LC2 (e.g. "EN" or "1").</summary>
+        Public Property LanguageCode1 As String
+        Public Property LanguageCode2 As String
 
         Public Property IsLoaded As Boolean
         Public Property Debug As Boolean Implements IAppData.Debug
@@ -131,7 +151,25 @@ Namespace GssLibrary.ProjectTools.AppData
         Public Property ThemeIsDarkOrig As Boolean
         Public Property AccentColor As AccentColors
         Public Property IsRemote As Boolean
+        Private _isInternal As Boolean?
+        ''' <summary>Internal (maker's) user: env GSINTERNAL=1/0, else users.is_internal of UserID in the database (read once).</summary>
         Public Property IsInternal As Boolean
+            Get
+                If _isInternal Is Nothing Then
+                    Try
+                        Dim v = M_GssDb.Scalar("SELECT is_internal FROM public.users WHERE user_id = @u", "@u", UserID)
+                        _isInternal = (v IsNot Nothing AndAlso Not TypeOf v Is DBNull AndAlso CBool(v))
+                    Catch ex As Exception
+                        Logging.M_GssLog.LibDL("users.is_internal could not be read", Logging.DebugLevelType.Debug, ex)
+                        _isInternal = False
+                    End Try
+                End If
+                Return _isInternal.Value
+            End Get
+            Set(value As Boolean)
+                _isInternal = value
+            End Set
+        End Property
 
         ''' <summary>The debug folder: GlobalDir\Debug.</summary>
         Public ReadOnly Property DebugDir As String
@@ -160,6 +198,21 @@ Namespace GssLibrary.ProjectTools.AppData
                 Return _uApp IsNot Nothing
             End Get
         End Property
+
+        ''' <summary>The value of a "NAME::value" line of a launch/parameter text ("" when absent).</summary>
+        Public Function GetPEValue(text As String, fieldName As String) As String
+            Dim m = System.Text.RegularExpressions.Regex.Match(If(text, ""), "^\s*" & System.Text.RegularExpressions.Regex.Escape(fieldName) & "::(.*?)\s*$",
+                                                                System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Multiline)
+            Return If(m.Success, m.Groups(1).Value, "")
+        End Function
+
+        ''' <summary>The numeric value of a "NAME::value" line (0 when absent or not a number).</summary>
+        Public Function GetPENumeric(text As String, fieldName As String) As Integer
+            Dim v = GetPEValue(text, fieldName).Trim
+            Dim n As Integer
+            If Integer.TryParse(v, n) Then Return n
+            Return 0
+        End Function
     End Module
 
 End Namespace

@@ -1,0 +1,521 @@
+' Stand-in for DevExpress XtraBars.Docking (DockManager, DockPanel, ControlContainer) and XtraBars.Docking2010
+' (DocumentManager with its views, group header button arguments, FlyoutDialog): dock panels are plain panels docked
+' on the form's edges, the document manager is a plain container, FlyoutDialog.Show is a modal dialog.
+Imports System.ComponentModel
+Imports DevExpress.Utils
+
+Namespace DevExpress.XtraBars.Docking
+
+    Public Enum DockingStyle
+        Float = 0
+        Top = 1
+        Bottom = 2
+        Left = 3
+        Right = 4
+        Fill = 5
+    End Enum
+
+    Public Enum DockVisibility
+        Visible = 0
+        Hidden = 1
+        AutoHide = 2
+    End Enum
+
+    Public Class DockingOptions
+        Public Property AllowRestoreToAutoHideContainer As Boolean
+        Public Property FloatOnDblClick As Boolean = True
+        Public Property HideImmediatelyOnAutoHide As Boolean
+        Public Property ShowCaptionImage As Boolean
+        Public Property ShowMaximizeButton As Boolean = True
+        Public Property ShowCloseButton As Boolean = True
+        Public Property ShowAutoHideButton As Boolean = True
+        Public Property ShowMinimizeButton As Boolean
+        Public Property AllowDockToCenter As DefaultBoolean
+        Public Property AllowFloating As Boolean = True
+        Public Property CloseActiveTabOnly As Boolean = True
+        Public Property DockPanelInTabContainerTabRegion As Object
+        Public Property SnapMode As Object
+        Public Property TabbedPanelTabStyle As Object
+    End Class
+
+    Public Class DockPanelOptions
+        Public Property AllowFloating As Boolean = True
+        Public Property AllowDockFill As Boolean = True
+        Public Property AllowDockLeft As Boolean = True
+        Public Property AllowDockRight As Boolean = True
+        Public Property AllowDockTop As Boolean = True
+        Public Property AllowDockBottom As Boolean = True
+        Public Property AllowDockAsTabbedDocument As Boolean = True
+        Public Property ShowCloseButton As Boolean = True
+        Public Property ShowAutoHideButton As Boolean = True
+        Public Property ShowMaximizeButton As Boolean = True
+        Public Property FloatOnDblClick As Boolean = True
+        Public Property ResizeDirection As Object
+    End Class
+
+    ''' <summary>The client area of a dock panel.</summary>
+    <ToolboxItem(False)>
+    Public Class ControlContainer
+        Inherits Panel
+    End Class
+
+    ''' <summary>A panel docked on an edge of the manager's form, with a caption strip on top.</summary>
+    <ToolboxItem(False)>
+    Public Class DockPanel
+        Inherits Panel
+
+        Private _dock As DockingStyle = DockingStyle.Left
+        Private _visibility As DockVisibility = DockVisibility.Visible
+        Private ReadOnly _caption As New Label()
+
+        Public Event VisibilityChanged As EventHandler
+        Public Event ClosingPanel As CancelEventHandler
+        Public Event ClosedPanel As EventHandler
+
+        Public Sub New()
+            _caption.Dock = DockStyle.Top
+            _caption.Height = 22
+            _caption.TextAlign = ContentAlignment.MiddleLeft
+            _caption.Padding = New Padding(4, 0, 0, 0)
+            _caption.Font = New Font(SystemFonts.DefaultFont, FontStyle.Bold)
+            ControlContainer = New ControlContainer() With {.Dock = DockStyle.Fill}
+            Controls.Add(ControlContainer)
+            Controls.Add(_caption)
+            Width = 200
+            Height = 200
+        End Sub
+
+        Public Property DockManager As DockManager
+        Public ReadOnly Property ControlContainer As ControlContainer
+        Public ReadOnly Property Options As New DockPanelOptions()
+        Public Property ID As Guid = Guid.NewGuid()
+        Public Property OriginalSize As Size
+        Public Property SavedDock As DockingStyle
+        Public Property SavedIndex As Integer
+        Public Property FloatLocation As Point
+        Public Property FloatSize As Size
+        Public Property Hint As String = ""
+        Public Property TabText As String = ""
+        Public Property Tabbed As Boolean
+        Public Property ImageOptions As New ImageOptions()
+        Public ReadOnly Property Appearance As New AppearanceObject()
+
+        Public Property ShowCaption As Boolean
+            Get
+                Return _caption.Visible
+            End Get
+            Set(value As Boolean)
+                _caption.Visible = value
+            End Set
+        End Property
+
+        Public Overrides Property Text As String
+            Get
+                Return MyBase.Text
+            End Get
+            Set(value As String)
+                MyBase.Text = value
+                _caption.Text = value
+            End Set
+        End Property
+
+        Public Property DockedAs As DockingStyle
+            Get
+                Return _dock
+            End Get
+            Set(value As DockingStyle)
+                _dock = value
+                Select Case value
+                    Case DockingStyle.Top : Dock = DockStyle.Top
+                    Case DockingStyle.Bottom : Dock = DockStyle.Bottom
+                    Case DockingStyle.Left : Dock = DockStyle.Left
+                    Case DockingStyle.Right : Dock = DockStyle.Right
+                    Case DockingStyle.Fill : Dock = DockStyle.Fill
+                    Case Else : Dock = DockStyle.None
+                End Select
+            End Set
+        End Property
+
+        Public Property Visibility As DockVisibility
+            Get
+                Return _visibility
+            End Get
+            Set(value As DockVisibility)
+                _visibility = value
+                Visible = value <> DockVisibility.Hidden
+                RaiseEvent VisibilityChanged(Me, EventArgs.Empty)
+            End Set
+        End Property
+
+        Public Sub Show()
+            Visibility = DockVisibility.Visible
+        End Sub
+
+        Public Sub HidePanel()
+            Visibility = DockVisibility.Hidden
+        End Sub
+
+        Public Sub Close()
+            Dim c As New CancelEventArgs()
+            RaiseEvent ClosingPanel(Me, c)
+            If c.Cancel Then Return
+            Visibility = DockVisibility.Hidden
+            RaiseEvent ClosedPanel(Me, EventArgs.Empty)
+        End Sub
+    End Class
+
+    ''' <summary>Keeps the dock panels of a form; AddPanel docks a new panel on the form's edge.</summary>
+    Public Class DockManager
+        Inherits Component
+        Implements ISupportInitialize
+
+        Private _form As Control
+
+        Public Event ActivePanelChanged As EventHandler
+        Public Event VisibilityChanged As EventHandler
+
+        Public Sub New()
+        End Sub
+        Public Sub New(container As IContainer)
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+
+        Public ReadOnly Property DockingOptions As New DockingOptions()
+        Public ReadOnly Property TopZIndexControls As New System.Collections.Specialized.StringCollection()
+        Public ReadOnly Property Panels As New List(Of DockPanel)
+        Public Property MenuManager As Object
+        Public Property Style As DevExpress.XtraBars.Docking2010.Views.DockingViewStyle
+        Public Property Images As Object
+        Public Property Controller As Object
+        Public Property ActivePanel As DockPanel
+        Public Property AutoHideSpeed As Integer = 1
+        Public Property Tag As Object
+
+        Public Property Form As Control
+            Get
+                Return _form
+            End Get
+            Set(value As Control)
+                _form = value
+            End Set
+        End Property
+
+        Public ReadOnly Property RootPanels As IList(Of DockPanel)
+            Get
+                Return Panels
+            End Get
+        End Property
+
+        Public Function AddPanel(dock As DockingStyle) As DockPanel
+            Dim p As New DockPanel() With {.DockManager = Me}
+            p.DockedAs = dock
+            Panels.Add(p)
+            If _form IsNot Nothing Then
+                _form.Controls.Add(p)
+                p.BringToFront()
+            End If
+            Return p
+        End Function
+
+        Public Sub RemovePanel(p As DockPanel)
+            If p Is Nothing Then Return
+            Panels.Remove(p)
+            If p.Parent IsNot Nothing Then p.Parent.Controls.Remove(p)
+        End Sub
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+        Public Sub BeginUpdate()
+        End Sub
+        Public Sub EndUpdate()
+        End Sub
+        Public Sub ForceInitialize()
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraBars.Docking2010
+
+    Public Enum ButtonStyle
+        PushButton = 0
+        CheckButton = 1
+    End Enum
+
+    ''' <summary>Arguments of a group header button event (checked / unchecked / click).</summary>
+    Public Class BaseButtonEventArgs
+        Inherits DevExpress.XtraEditors.ButtonPanel.BaseButtonEventArgs
+        Public Sub New(button As DevExpress.XtraEditors.ButtonPanel.IBaseButton)
+            MyBase.New(button)
+        End Sub
+    End Class
+
+    Public Delegate Sub BaseButtonEventHandler(sender As Object, e As BaseButtonEventArgs)
+
+    ''' <summary>Shows documents in the client control; here a plain holder of the client control and views.</summary>
+    Public Class DocumentManager
+        Inherits Component
+        Implements ISupportInitialize
+
+        Private _view As DevExpress.XtraBars.Docking2010.Views.BaseView
+
+        Public Event ViewChanged As EventHandler
+
+        Public Sub New()
+        End Sub
+        Public Sub New(container As IContainer)
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+
+        Public Property ClientControl As Control
+        Public Property ContainerControl As Control
+        Public Property MdiParent As Form
+        Public Property MenuManager As Object
+        Public Property BarAndDockingController As Object
+        Public Property ShowThumbnailsInTaskBar As DefaultBoolean
+        Public Property Tag As Object
+        Public ReadOnly Property ViewCollection As New ViewCollection()
+
+        Public Property View As DevExpress.XtraBars.Docking2010.Views.BaseView
+            Get
+                Return _view
+            End Get
+            Set(value As DevExpress.XtraBars.Docking2010.Views.BaseView)
+                _view = value
+                If value IsNot Nothing Then
+                    value.Manager = Me
+                    If Not ViewCollection.Contains(value) Then ViewCollection.Add(value)
+                End If
+                RaiseEvent ViewChanged(Me, EventArgs.Empty)
+            End Set
+        End Property
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+        Public Sub BeginUpdate()
+        End Sub
+        Public Sub EndUpdate()
+        End Sub
+    End Class
+
+    Public Class ViewCollection
+        Inherits System.Collections.ObjectModel.Collection(Of DevExpress.XtraBars.Docking2010.Views.BaseView)
+        Public Sub AddRange(views As IEnumerable(Of DevExpress.XtraBars.Docking2010.Views.BaseView))
+            For Each v In views
+                If v IsNot Nothing AndAlso Not Contains(v) Then Add(v)
+            Next
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraBars.Docking2010.Views
+
+    Public Enum DockingViewStyle
+        [Default] = 0
+        Classic = 1
+        Light = 2
+    End Enum
+
+    Public Enum ViewType
+        Tabbed = 0
+        NativeMdi = 1
+        WindowsUI = 2
+        Widget = 3
+        NoDocuments = 4
+    End Enum
+
+    ''' <summary>A view of a document manager; the stand-in keeps its settings only.</summary>
+    Public MustInherit Class BaseView
+        Inherits Component
+        Implements ISupportInitialize
+
+        Public Sub New()
+        End Sub
+        Public Sub New(container As IContainer)
+            If container IsNot Nothing Then container.Add(Me)
+        End Sub
+
+        Public Property Manager As DocumentManager
+        Public Property Caption As String = ""
+        Public Property Tag As Object
+        Public Property UseLoadingIndicator As DefaultBoolean
+        Public Property UseDocumentSelector As DefaultBoolean
+        Public Property FloatingDocumentContainer As Object
+        Public ReadOnly Property Documents As New List(Of Object)
+        Public ReadOnly Property AppearanceCaption As New AppearanceObject()
+        Public MustOverride ReadOnly Property Type As ViewType
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+        Public Sub BeginUpdate()
+        End Sub
+        Public Sub EndUpdate()
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraBars.Docking2010.Views.NoDocuments
+
+    Public Class NoDocumentsView
+        Inherits DevExpress.XtraBars.Docking2010.Views.BaseView
+
+        Public Sub New()
+        End Sub
+        Public Sub New(container As IContainer)
+            MyBase.New(container)
+        End Sub
+
+        Public Overrides ReadOnly Property Type As DevExpress.XtraBars.Docking2010.Views.ViewType
+            Get
+                Return DevExpress.XtraBars.Docking2010.Views.ViewType.NoDocuments
+            End Get
+        End Property
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraBars.Docking2010.Views.Widget
+
+    Public Enum LayoutMode
+        StackLayout = 0
+        TableLayout = 1
+        FlowLayout = 2
+        FreeLayout = 3
+    End Enum
+
+    Public Class WidgetView
+        Inherits DevExpress.XtraBars.Docking2010.Views.BaseView
+
+        Public Sub New()
+        End Sub
+        Public Sub New(container As IContainer)
+            MyBase.New(container)
+        End Sub
+
+        Public Property LayoutMode As LayoutMode
+        Public Property AllowDocumentStateChangeAnimation As DefaultBoolean
+        Public Property DocumentSpacing As Integer
+        Public ReadOnly Property StackGroups As New List(Of Object)
+
+        Public Overrides ReadOnly Property Type As DevExpress.XtraBars.Docking2010.Views.ViewType
+            Get
+                Return DevExpress.XtraBars.Docking2010.Views.ViewType.Widget
+            End Get
+        End Property
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraBars.Docking2010.Views.WindowsUI
+
+    Public Enum FlyoutStyle
+        MessageBox = 0
+        Popup = 1
+    End Enum
+
+    Public Class FlyoutProperties
+        Public Property Alignment As ContentAlignment = ContentAlignment.MiddleCenter
+        Public Property Style As FlyoutStyle
+        Public Property Caption As String = ""
+        Public Property Description As String = ""
+        Public Property ButtonSize As Size
+        Public Property AllowHtmlDraw As DefaultBoolean
+        Public ReadOnly Property Appearance As New AppearanceObject()
+        Public ReadOnly Property AppearanceCaption As New AppearanceObject()
+        Public ReadOnly Property AppearanceDescription As New AppearanceObject()
+    End Class
+
+    Public Class FlyoutAction
+        Public Property Caption As String = ""
+        Public Property Description As String = ""
+        Public Property Image As Image
+        Public ReadOnly Property Commands As New List(Of Object)
+    End Class
+
+End Namespace
+
+Namespace DevExpress.XtraBars.Docking2010.Customization
+
+    ''' <summary>Shows a control in a modal borderless window centred on the owner; returns when it closes.
+    ''' The control goes back to its former parent afterwards.</summary>
+    Public NotInheritable Class FlyoutDialog
+        Private Sub New()
+        End Sub
+
+        Public Shared Function Show(owner As Control, content As Control) As DialogResult
+            Return Show(owner, content, Nothing)
+        End Function
+
+        Public Shared Function Show(owner As Control, action As DevExpress.XtraBars.Docking2010.Views.WindowsUI.FlyoutAction) As DialogResult
+            Dim text = If(action Is Nothing, "", action.Caption & If(String.IsNullOrEmpty(action.Description), "", vbCrLf & vbCrLf & action.Description))
+            Return MessageBox.Show(If(owner IsNot Nothing, owner.FindForm(), Nothing), text, If(action Is Nothing, "", action.Caption))
+        End Function
+
+        Public Shared Function Show(owner As Control, content As Control, props As DevExpress.XtraBars.Docking2010.Views.WindowsUI.FlyoutProperties) As DialogResult
+            If content Is Nothing Then Return DialogResult.None
+            Dim ownerForm As Form = If(TryCast(owner, Form), If(owner IsNot Nothing, owner.FindForm(), Nothing))
+            Dim oldParent = content.Parent
+            Dim oldIndex = If(oldParent IsNot Nothing, oldParent.Controls.GetChildIndex(content), -1)
+            Dim oldDock = content.Dock
+            Dim oldBounds = content.Bounds
+            Dim oldVisible = content.Visible
+
+            Using dlg As New Form()
+                dlg.FormBorderStyle = FormBorderStyle.None
+                dlg.ShowInTaskbar = False
+                dlg.StartPosition = FormStartPosition.Manual
+                dlg.KeyPreview = True
+                dlg.Text = If(props IsNot Nothing, props.Caption, "")
+                dlg.Padding = New Padding(1)
+                dlg.BackColor = SystemColors.ControlDark
+                Dim inner As New Panel() With {.Dock = DockStyle.Fill}
+                If props IsNot Nothing AndAlso Not props.Appearance.BackColor.IsEmpty Then inner.BackColor = props.Appearance.BackColor Else inner.BackColor = SystemColors.Control
+                dlg.Controls.Add(inner)
+                Dim sz = content.Size
+                If sz.Width < 50 Then sz.Width = 400
+                If sz.Height < 50 Then sz.Height = 300
+                If ownerForm IsNot Nothing Then
+                    sz.Width = Math.Min(sz.Width, Math.Max(200, ownerForm.ClientSize.Width))
+                    sz.Height = Math.Min(sz.Height, Math.Max(150, ownerForm.ClientSize.Height))
+                End If
+                dlg.ClientSize = New Size(sz.Width + 2, sz.Height + 2)
+                If ownerForm IsNot Nothing Then
+                    Dim r = ownerForm.Bounds
+                    dlg.Location = New Point(r.X + Math.Max(0, (r.Width - dlg.Width) \ 2), r.Y + Math.Max(0, (r.Height - dlg.Height) \ 2))
+                Else
+                    dlg.StartPosition = FormStartPosition.CenterScreen
+                End If
+                AddHandler dlg.KeyDown, Sub(s, e)
+                                            If e.KeyCode = Keys.Escape Then dlg.Close()
+                                        End Sub
+                If oldParent IsNot Nothing Then oldParent.Controls.Remove(content)
+                content.Dock = DockStyle.Fill
+                content.Visible = True
+                inner.Controls.Add(content)
+                Dim result As DialogResult
+                Try
+                    result = If(ownerForm IsNot Nothing AndAlso ownerForm.Visible, dlg.ShowDialog(ownerForm), dlg.ShowDialog())
+                Finally
+                    inner.Controls.Remove(content)
+                    content.Dock = oldDock
+                    If oldParent IsNot Nothing AndAlso Not oldParent.IsDisposed Then
+                        oldParent.Controls.Add(content)
+                        If oldIndex >= 0 Then oldParent.Controls.SetChildIndex(content, oldIndex)
+                        If oldDock = DockStyle.None Then content.Bounds = oldBounds
+                    End If
+                    content.Visible = oldVisible
+                End Try
+                Return result
+            End Using
+        End Function
+    End Class
+
+End Namespace
