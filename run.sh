@@ -20,11 +20,9 @@ export MONO_PATH=$here/src/bin/$config/net48
 
 # PostgreSQL on 127.0.0.1 only, with a login role for the program.
 pg_up() {
-  if ! pg_lsclusters -h 2>/dev/null | grep -q online; then
-    pg_ctlcluster 15 main start
-  fi
-  su postgres -c "psql -qtAc \"SELECT 1 FROM pg_roles WHERE rolname='$PGUSER'\"" | grep -q 1 ||
-    su postgres -c "psql -qc \"CREATE ROLE $PGUSER LOGIN CREATEDB PASSWORD '$PGPASSWORD'\""
+  pg_ctlcluster 15 main status >/dev/null 2>&1 || pg_ctlcluster 15 main start
+  runuser -u postgres -- psql -U postgres -qtAc "SELECT 1 FROM pg_roles WHERE rolname='$PGUSER'" | grep -q 1 ||
+    runuser -u postgres -- psql -U postgres -qc "CREATE ROLE \"$PGUSER\" LOGIN CREATEDB PASSWORD '$PGPASSWORD'"
 }
 
 # A new database from stubs/GSSEO/schema.sql and sample.sql, when it does not exist yet.
@@ -49,7 +47,7 @@ hosts() {
   cp stubs/wruncbl/bin/$config/net48/wruncbl.exe "$GLOBALDIR/wrun/"
   cp stubs/SupplyAndDemand/bin/$config/net48/SupplyAndDemand.exe "$GSSTEMP/bin/"
   cp stubs/GabRunner/bin/$config/net48/GabRunner.exe "$GLOBALDIR/GAB/"
-  cp stubs/GabRunner/scripts/* "$GLOBALDIR/GAB/" 2>/dev/null || true
+  cp stubs/GabRunner/sample/*.sh "$GLOBALDIR/GAB/"
 }
 
 pg_up

@@ -351,7 +351,7 @@ Partial Public Class Form1
         ' non-critical error with the hook number instead of propagating.
         Try
             ' Update hook description to what user clicked
-            GssLibrary.Controls.GAB.GAB.Hooks.Find(Function(h As Hook) h.ID = CShort(hookNum.HookNumber)).Description = item.Caption
+            GssLibrary.Controls.GAB.GAB.Hooks.Find(Function(h As Hook) h.ID = CInt(hookNum.HookNumber)).Description = item.Caption
             ' The hook's description is set to the clicked caption just before this call, so the
             ' run carries the script name the user saw.
             InvokeHook(hookNum.HookNumber, New HookFileHeader(Nothing, Me, "", RuntimeType.Unassigned, Nothing, -1, HooksAndScriptsHelper.PassedVariables, False, False, Nothing, False, -1), Nothing, Nothing, HooksAndScriptsHelper.IgnoreList, Nothing)

@@ -96,10 +96,12 @@ Friend Module M_ExportGridHelper
             M_LoggingHelper.DL($"M_ExportGridHelper.ExportGridsToExcel- Opening: {filePath}", DebugLevelType.DebugInfo)
             Process.Start(filePath)
         Else
-            With New GssAlertInfo(GssTranslationProvider.GetTranslation(233808, "Export Complete"), GssTranslationProvider.GetTranslation(241702, "The grids were exported successfully. Click here to open the file."), New SvgImageArguments("icon_export_black")) With {.OnClickHandler = AddressOf NotificationClickedHandler}
+            Dim exportAlert As New GssAlertInfo(GssTranslationProvider.GetTranslation(233808, "Export Complete"), GssTranslationProvider.GetTranslation(241702, "The grids were exported successfully. Click here to open the file."), New SvgImageArguments("icon_export_black")) With {.OnClickHandler = AddressOf NotificationClickedHandler}
+            With exportAlert
                 ' The path is kept in Tag so the click handler can open the saved file.
                 .Tag = filePath
             End With
+            GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(exportAlert)
         End If
 
         Return True

@@ -14,6 +14,21 @@ Friend Class U_Content
 
 #Region "Fields - Private"
 
+    ''' <summary>
+    ''' The header and lines this content was built with, as the program's own types.
+    ''' </summary>
+    Friend Shadows ReadOnly Property Header As U_Header
+        Get
+            Return DirectCast(MyBase.Header, U_Header)
+        End Get
+    End Property
+
+    Friend Shadows ReadOnly Property Lines As U_Lines
+        Get
+            Return DirectCast(MyBase.Lines, U_Lines)
+        End Get
+    End Property
+
     Private _userHasViewLinkPermission As Boolean
     Private _itemLinkDataExists As Boolean
 

@@ -810,7 +810,7 @@ Namespace DevExpress.XtraBars.Navigation
 
         Private Sub DrawElementRow(g As Graphics, r As Row, rr As Rectangle, fore As Color)
             Dim el = r.Element
-            If el Is _selected AndAlso r.Kind = RowKind.Item Then
+            If el Is _selected AndAlso (AllowItemSelection OrElse Focused) Then
                 Using sb As New SolidBrush(Color.FromArgb(70, SystemColors.Highlight))
                     g.FillRectangle(sb, rr)
                 End Using

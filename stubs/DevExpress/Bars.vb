@@ -409,6 +409,7 @@ Namespace DevExpress.XtraBars
             Else
                 v.Alignment = If(_alignment = BarItemLinkAlignment.Far OrElse _alignment = BarItemLinkAlignment.Right, ToolStripItemAlignment.Right, ToolStripItemAlignment.Left)
             End If
+            v.AutoToolTip = False
             Dim tip = _hint
             If _superTip IsNot Nothing Then
                 Try
@@ -416,7 +417,7 @@ Namespace DevExpress.XtraBars
                 Catch
                 End Try
             End If
-            v.ToolTipText = If(String.IsNullOrEmpty(tip), _caption, tip)
+            v.ToolTipText = If(String.IsNullOrEmpty(tip), If(String.IsNullOrEmpty(_caption), Name, ""), tip)
             Dim img As Image = Nothing
             Try
                 img = ImageOptions.GetImage()
@@ -720,6 +721,7 @@ Namespace DevExpress.XtraBars
                 v.Alignment = If(Alignment = BarItemLinkAlignment.Far OrElse Alignment = BarItemLinkAlignment.Right, ToolStripItemAlignment.Right, ToolStripItemAlignment.Left)
             End If
             v.ToolTipText = If(String.IsNullOrEmpty(Hint), Caption, Hint)
+            v.AutoToolTip = False
         End Sub
     End Class
 

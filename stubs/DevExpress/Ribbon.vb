@@ -531,6 +531,7 @@ Namespace DevExpress.XtraBars.Ribbon
             If panel Is Nothing Then Return
             ' Stack the controls.
             Dim pad = panel.PanelPadding
+            If pad = System.Windows.Forms.Padding.Empty Then pad = New Padding(20, 16, 8, 16)
             Dim y = pad.Top + _content.AutoScrollPosition.Y
             Dim x0 = pad.Left
             Dim w = Math.Max(100, _content.ClientSize.Width - pad.Left - Math.Max(pad.Right, 8))

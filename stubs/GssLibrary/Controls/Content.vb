@@ -170,41 +170,6 @@ Namespace GssLibrary.Controls.Content.ContentBaseTypes
         End Sub
     End Class
 
-    ''' <summary>Shared helper: a base member reaching the program's own same-named (non-public) member of a derived class.</summary>
-    Friend Module M_DerivedMembers
-
-        Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly
-
-        ''' <summary>Calls the most derived method called name (declared below baseType, not an override of it). False when none.</summary>
-        Friend Function CallDerived(target As Object, baseType As Type, name As String, ByRef result As Object, ParamArray args() As Object) As Boolean
-            Dim t = target.GetType()
-            While t IsNot Nothing AndAlso t IsNot baseType
-                For Each m In t.GetMethods(Flags)
-                    If m.Name <> name OrElse m.GetParameters().Length <> args.Length Then Continue For
-                    If m.IsVirtual AndAlso m.GetBaseDefinition().DeclaringType.IsAssignableFrom(baseType) Then Continue For
-                    Try
-                        result = m.Invoke(target, args)
-                    Catch ex As TargetInvocationException When ex.InnerException IsNot Nothing
-                        Throw ex.InnerException
-                    End Try
-                    Return True
-                Next
-                t = t.BaseType
-            End While
-            Return False
-        End Function
-
-        Friend Function DerivedField(target As Object, baseType As Type, name As String) As FieldInfo
-            Dim t = target.GetType()
-            While t IsNot Nothing AndAlso t IsNot baseType
-                Dim f = t.GetField(name, Flags)
-                If f IsNot Nothing Then Return f
-                t = t.BaseType
-            End While
-            Return Nothing
-        End Function
-    End Module
-
     ''' <summary>Base of a content's header: a user control holding the main layout control.</summary>
     Public Class GssHeaderBase
         Inherits DevExpress.XtraEditors.XtraUserControl
@@ -250,12 +215,6 @@ Namespace GssLibrary.Controls.Content.ContentBaseTypes
             Return result
         End Function
 
-        ''' <summary>Applies a saved search mode: the program's header defines its own ApplySearchMode; this reaches it.</summary>
-        Public Overridable Sub ApplySearchMode(ModeID As Integer)
-            Dim r As Object = Nothing
-            CallDerived(Me, GetType(GssHeaderBase), NameOf(ApplySearchMode), r, ModeID)
-        End Sub
-
         ''' <summary>Runs once, the first time the control loads.</summary>
         Protected Overridable Sub OnFirstLoad()
         End Sub
@@ -279,7 +238,6 @@ Namespace GssLibrary.Controls.Content.ContentBaseTypes
         Private _firstLoadDone As Boolean
         Private _popoutButton As DevExpress.XtraBars.BarButtonItem
         Private _mainMenuBar As DevExpress.XtraBars.Bar
-        Private _bFirstLoad As Boolean
         Private _popForm As Form
         Private _dockParent As Control
         Private _dockIndex As Integer
@@ -343,38 +301,6 @@ Namespace GssLibrary.Controls.Content.ContentBaseTypes
                 Return _popForm
             End Get
         End Property
-
-        ''' <summary>True while rows are being restored; the program's lines keep their own flag, which this reaches.</summary>
-        Public Property bFirstLoad As Boolean
-            Get
-                Dim f = DerivedField(Me, GetType(GssLinesBase), NameOf(bFirstLoad))
-                If f IsNot Nothing Then Return CBool(f.GetValue(Me))
-                Return _bFirstLoad
-            End Get
-            Set(value As Boolean)
-                _bFirstLoad = value
-                Dim f = DerivedField(Me, GetType(GssLinesBase), NameOf(bFirstLoad))
-                If f IsNot Nothing Then f.SetValue(Me, value)
-            End Set
-        End Property
-
-        ''' <summary>Clears the lines' grid (the program's lines define it; this reaches theirs).</summary>
-        Public Overridable Sub ClearResultsGrid()
-            Dim r As Object = Nothing
-            CallDerived(Me, GetType(GssLinesBase), NameOf(ClearResultsGrid), r)
-        End Sub
-
-        ''' <summary>Fills the lines' grid from data (the program's lines define it; this reaches theirs).</summary>
-        Public Overridable Sub PopulateGrid(data As Object)
-            Dim r As Object = Nothing
-            CallDerived(Me, GetType(GssLinesBase), NameOf(PopulateGrid), r, data)
-        End Sub
-
-        ''' <summary>Restores the selected rows from data (the program's lines define it; this reaches theirs).</summary>
-        Public Overridable Sub SetSelectedRows(data As Object)
-            Dim r As Object = Nothing
-            CallDerived(Me, GetType(GssLinesBase), NameOf(SetSelectedRows), r, data)
-        End Sub
 
         ''' <summary>Called when the lines are docked back (True) or popped out (False).</summary>
         Public Overridable Sub SetDockedUI(IsDocked As Boolean)
