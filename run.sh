@@ -22,7 +22,8 @@ export MONO_PATH=$here/src/bin/$config/net48
 pg_up() {
   pg_ctlcluster 15 main status >/dev/null 2>&1 || pg_ctlcluster 15 main start
   runuser -u postgres -- psql -U postgres -qtAc "SELECT 1 FROM pg_roles WHERE rolname='$PGUSER'" | grep -q 1 ||
-    runuser -u postgres -- psql -U postgres -qc "CREATE ROLE \"$PGUSER\" LOGIN CREATEDB PASSWORD '$PGPASSWORD'"
+    runuser -u postgres -- psql -U postgres -qc "CREATE ROLE \"$PGUSER\""
+  runuser -u postgres -- psql -U postgres -qc "ALTER ROLE \"$PGUSER\" LOGIN CREATEDB PASSWORD '$PGPASSWORD'"
 }
 
 # A new database from stubs/GSSEO/schema.sql and sample.sql, when it does not exist yet.

@@ -835,7 +835,7 @@ Namespace DevExpress.XtraBars.Navigation
                 ownFont = New Font(baseFont.FontFamily, baseFont.Size + 1.0F, baseFont.Style)
                 f = ownFont
             End If
-            Dim txtColor As Color = If(el.Enabled, If(el.Appearance.Normal.ForeColor.IsEmpty, fore, el.Appearance.Normal.ForeColor), SystemColors.GrayText)
+            Dim txtColor As Color = If(el.Enabled AndAlso Enabled, If(el.Appearance.Normal.ForeColor.IsEmpty, fore, el.Appearance.Normal.ForeColor), SystemColors.GrayText)
 
             If _state = AccordionControlState.Minimized Then
                 Dim letter = If(String.IsNullOrEmpty(el.Text), "?", el.Text.Substring(0, 1).ToUpperInvariant())
@@ -1089,6 +1089,11 @@ Namespace DevExpress.XtraBars.Navigation
         Protected Overrides Sub OnSizeChanged(e As EventArgs)
             MyBase.OnSizeChanged(e)
             If _updateCount = 0 Then Relayout()
+        End Sub
+
+        Protected Overrides Sub OnEnabledChanged(e As EventArgs)
+            MyBase.OnEnabledChanged(e)
+            Invalidate()
         End Sub
 
         Protected Overrides Sub OnFontChanged(e As EventArgs)

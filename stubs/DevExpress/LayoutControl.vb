@@ -366,6 +366,22 @@ Namespace DevExpress.XtraLayout
             Return measured
         End Function
 
+        ''' <summary>Labels of sibling items that start at the same designer X share one width (as the real
+        ''' control aligns the labels in a group).</summary>
+        Private Function AlignedLabelWidth(lci As LayoutControlItem) As Integer
+            Dim own = LabelWidth(lci)
+            If lci.TextAlignMode <> TextAlignModeItem.UseParentOptions OrElse lci.Parent Is Nothing Then Return own
+            Dim w = own
+            For Each sib In lci.Parent.Items
+                Dim s2 = TryCast(sib, LayoutControlItem)
+                If s2 Is Nothing OrElse s2 Is lci OrElse Not s2.IsShown OrElse Not s2.TextVisible OrElse s2.Text = "" Then Continue For
+                If s2.TextAlignMode <> TextAlignModeItem.UseParentOptions OrElse s2.TextLocation = DevExpress.Utils.Locations.Top Then Continue For
+                If s2.Location.X <> lci.Location.X Then Continue For
+                w = Math.Max(w, LabelWidth(s2))
+            Next
+            Return w
+        End Function
+
         Private Sub PlaceControlItem(lci As LayoutControlItem, r As Rectangle)
             Dim inner As New Rectangle(r.X + lci.Padding.Left, r.Y + lci.Padding.Top, Math.Max(1, r.Width - lci.Padding.Width), Math.Max(1, r.Height - lci.Padding.Height))
             Dim ctrlRect = inner
@@ -375,7 +391,7 @@ Namespace DevExpress.XtraLayout
                     _labels.Add(Tuple.Create(lci.Text, New Rectangle(inner.X, inner.Y, inner.Width, th), CObj(lci)))
                     ctrlRect = New Rectangle(inner.X, inner.Y + th + 2, inner.Width, Math.Max(1, inner.Height - th - 2))
                 Else
-                    Dim lw = LabelWidth(lci)
+                    Dim lw = AlignedLabelWidth(lci)
                     Dim dist = Math.Max(0, lci.TextToControlDistance)
                     _labels.Add(Tuple.Create(lci.Text, New Rectangle(inner.X, inner.Y, lw + 2, inner.Height), CObj(lci)))
                     ctrlRect = New Rectangle(inner.X + lw + dist, inner.Y, Math.Max(1, inner.Width - lw - dist), inner.Height)

@@ -113,6 +113,7 @@ Namespace DevExpress.XtraLayout
     Public Class BaseLayoutItem
         Inherits Component
         Implements IBindableComponent
+        Implements ISupportInitialize
 
         Private _text As String = ""
         Private _visibility As LayoutVisibility = LayoutVisibility.Always
@@ -324,10 +325,10 @@ Namespace DevExpress.XtraLayout
             Owner?.OnItemChanged(relayout)
         End Sub
 
-        Public Sub BeginInit()
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
 
-        Public Sub EndInit()
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
 
         Public Sub HideToCustomization()

@@ -36,14 +36,14 @@ Namespace GSSEO.Support
         End Sub
 
         ''' <summary>
-        ''' Columns PRODUCTLINECODE (0), INFORMATION-DESCRIPTION (1), ordered by code.
+        ''' Columns COMPANYCODE (0), PRODUCTLINECODE (1, src reads the code there), INFORMATION-DESCRIPTION (2), ordered by code.
         ''' parameters: begin code, end code (text order, inclusive; blank = no bound). The mode is accepted (src passes 6).
         ''' </summary>
         Public Function ToDataTable(ByVal tableName As String, ByVal mode As Integer, ByVal ParamArray parameters() As Object) As DataTable
             Return Fill(tableName,
-                "SELECT product_line_code AS ""PRODUCTLINECODE"", description AS ""INFORMATION-DESCRIPTION"" FROM product_lines " &
+                "SELECT CAST(@co AS text) AS ""COMPANYCODE"", product_line_code AS ""PRODUCTLINECODE"", description AS ""INFORMATION-DESCRIPTION"" FROM product_lines " &
                 "WHERE (@b = '' OR product_line_code COLLATE ""C"" >= @b) AND (@e = '' OR product_line_code COLLATE ""C"" <= @e) ORDER BY product_line_code",
-                "@b", Arg(parameters, 0), "@e", Arg(parameters, 1))
+                "@co", Db.CompanyCode, "@b", Arg(parameters, 0), "@e", Arg(parameters, 1))
         End Function
     End Class
 
@@ -80,14 +80,14 @@ Namespace GSSEO.Inventory
         End Sub
 
         ''' <summary>
-        ''' Columns PARTSORTCODE (0), INFORMATION-DESCRIPTION (1), ordered by code.
+        ''' Columns COMPANYCODE (0), PARTSORTCODE (1, src reads the code there), INFORMATION-DESCRIPTION (2), ordered by code.
         ''' parameters: begin code, end code (blank = no bound). The mode is accepted (src passes 2).
         ''' </summary>
         Public Function ToDataTable(ByVal tableName As String, ByVal mode As Integer, ByVal ParamArray parameters() As Object) As DataTable
             Return Fill(tableName,
-                "SELECT sort_code AS ""PARTSORTCODE"", description AS ""INFORMATION-DESCRIPTION"" FROM part_sorts " &
+                "SELECT CAST(@co AS text) AS ""COMPANYCODE"", sort_code AS ""PARTSORTCODE"", description AS ""INFORMATION-DESCRIPTION"" FROM part_sorts " &
                 "WHERE (@b = '' OR sort_code COLLATE ""C"" >= @b) AND (@e = '' OR sort_code COLLATE ""C"" <= @e) ORDER BY sort_code",
-                "@b", Arg(parameters, 0), "@e", Arg(parameters, 1))
+                "@co", Db.CompanyCode, "@b", Arg(parameters, 0), "@e", Arg(parameters, 1))
         End Function
     End Class
 
