@@ -10,8 +10,8 @@ mode=${1:-start}
 
 export CDBSERVER=${CDBSERVER:-127.0.0.1}
 export PGUSER=${PGUSER:-autowo} PGPASSWORD=${PGPASSWORD:-autowo}
-export GS_CMPNY=${GS_CMPNY:-01} GS_USER=${GS_USER:-planner} GS_USERID=${GS_USERID:-1} GS_TRMNL=${GS_TRMNL:-T1}
-export LC1=${LC1:-EN} LC2=${LC2:-EN} GSDEBUG=${GSDEBUG:-3}
+export GS_CMPNY=${GS_CMPNY:-01} GS_USER=${GS_USER:-planner} GS_USERID=${GS_USERID:-1} GS_TRMNL=${GS_TRMNL:-1}
+export LC1=${LC1:-1} LC2=${LC2:-1} GSDEBUG=${GSDEBUG:-3}
 export GLOBALDIR=${GLOBALDIR:-$here/.run/global} GSSTEMP=${GSSTEMP:-$here/.run/temp}
 export MONO_IOMAP=all
 config=Debug

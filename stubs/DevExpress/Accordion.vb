@@ -60,7 +60,7 @@ Namespace DevExpress.XtraBars.Navigation
 
     Public Delegate Sub AccordionControlElementEventHandler(sender As Object, e As AccordionControlElementEventArgs)
 
-    ''' <summary>A click on an element. MouseArgs is Nothing for a keyboard click.</summary>
+    ''' <summary>A click on an element (keyboard and code clicks carry mouse arguments at the row's centre).</summary>
     Public Class ElementClickEventArgs
         Inherits AccordionControlElementEventArgs
         Public Sub New(element As AccordionControlElement, button As MouseButtons, mouseArgs As MouseEventArgs)
@@ -1011,8 +1011,18 @@ Namespace DevExpress.XtraBars.Navigation
 
         ''' <summary>Raises ElementClick; unless handled, a left click expands/collapses a group or selects an
         ''' item, and raises the element's Click.</summary>
-        Friend Sub PerformElementClick(el As AccordionControlElement, button As MouseButtons, mouseArgs As MouseEventArgs)
+        Public Sub PerformElementClick(el As AccordionControlElement, Optional button As MouseButtons = MouseButtons.Left)
+            PerformElementClick(el, button, Nothing)
+        End Sub
+
+        ''' <summary>As a mouse click on the element's row; a keyboard or code click gets mouse arguments at the row's centre.</summary>
+        Public Sub PerformElementClick(el As AccordionControlElement, button As MouseButtons, mouseArgs As MouseEventArgs)
             If el Is Nothing OrElse Not el.Enabled OrElse TypeOf el Is AccordionControlSeparator Then Return
+            If mouseArgs Is Nothing Then
+                Dim r = _rows.FirstOrDefault(Function(x) x.Element Is el)
+                Dim pt = If(r Is Nothing, Point.Empty, New Point(ContentWidth \ 2, r.Top - Offset + r.Height \ 2))
+                mouseArgs = New MouseEventArgs(button, 1, pt.X, pt.Y, 0)
+            End If
             Dim args As New ElementClickEventArgs(el, button, mouseArgs)
             OnElementClick(args)
             If args.Handled Then Return

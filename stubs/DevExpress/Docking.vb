@@ -493,6 +493,7 @@ Namespace DevExpress.XtraBars.Docking2010.Customization
                 Else
                     dlg.StartPosition = FormStartPosition.CenterScreen
                 End If
+                AddHandler dlg.Shown, Sub(s, e) dlg.Activate()
                 AddHandler dlg.KeyDown, Sub(s, e)
                                             If e.KeyCode = Keys.Escape Then dlg.Close()
                                         End Sub
