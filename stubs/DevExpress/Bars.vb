@@ -843,6 +843,7 @@ Namespace DevExpress.XtraBars
         Friend Function BuildStrip() As ToolStrip
             DisposeStrip()
             Dim ts As New ToolStrip()
+            ts.Renderer = New BarRenderer()
             ts.GripStyle = ToolStripGripStyle.Hidden
             ts.Stretch = True
             ts.CanOverflow = True
@@ -954,6 +955,32 @@ Namespace DevExpress.XtraBars
             If item Is Nothing OrElse Contains(item) Then Return
             MyBase.InsertItem(index, item)
             If item.Manager IsNot _manager Then item.Manager = _manager
+        End Sub
+    End Class
+
+    ''' <summary>Draws a bar's background in the bar's own BackColor (so bars follow a dark palette).</summary>
+    Friend Class BarRenderer
+        Inherits ToolStripSystemRenderer
+
+        Protected Overrides Sub OnRenderToolStripBackground(e As ToolStripRenderEventArgs)
+            If TypeOf e.ToolStrip Is ToolStripDropDown Then
+                MyBase.OnRenderToolStripBackground(e)
+                Return
+            End If
+            Using b As New SolidBrush(e.ToolStrip.BackColor)
+                e.Graphics.FillRectangle(b, e.AffectedBounds)
+            End Using
+        End Sub
+
+        Protected Overrides Sub OnRenderToolStripBorder(e As ToolStripRenderEventArgs)
+            If TypeOf e.ToolStrip Is ToolStripDropDown Then
+                MyBase.OnRenderToolStripBorder(e)
+                Return
+            End If
+            Dim r = e.ToolStrip.ClientRectangle
+            Using p As New Pen(Color.FromArgb(60, e.ToolStrip.ForeColor))
+                e.Graphics.DrawLine(p, r.Left, r.Bottom - 1, r.Right, r.Bottom - 1)
+            End Using
         End Sub
     End Class
 
@@ -1183,6 +1210,7 @@ Namespace DevExpress.XtraBars
 
         Friend Sub AddBar(b As Bar, ts As ToolStrip)
             _bars.Add(b)
+            ApplyColors(ts)
             Controls.Add(ts)
             ts.SendToBack()
             AddHandler ts.SizeChanged, Sub(s, e) FitToBars()
@@ -1204,6 +1232,27 @@ Namespace DevExpress.XtraBars
         Protected Overrides Sub OnHandleCreated(e As EventArgs)
             MyBase.OnHandleCreated(e)
             If _manager IsNot Nothing Then _manager.EnsureBuilt()
+        End Sub
+
+        ''' <summary>Bars follow the colours of the form (a light or dark palette).</summary>
+        Private Sub ApplyColors(ts As ToolStrip)
+            If ts Is Nothing OrElse ts.IsDisposed Then Return
+            ts.BackColor = BackColor
+            ts.ForeColor = ForeColor
+        End Sub
+
+        Protected Overrides Sub OnBackColorChanged(e As EventArgs)
+            MyBase.OnBackColorChanged(e)
+            For Each b In _bars
+                ApplyColors(b.ToolStrip)
+            Next
+        End Sub
+
+        Protected Overrides Sub OnForeColorChanged(e As EventArgs)
+            MyBase.OnForeColorChanged(e)
+            For Each b In _bars
+                ApplyColors(b.ToolStrip)
+            Next
         End Sub
     End Class
 

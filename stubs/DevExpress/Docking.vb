@@ -446,6 +446,74 @@ Namespace DevExpress.XtraBars.Docking2010.Customization
 
     ''' <summary>Shows a control in a modal borderless window centred on the owner; returns when it closes.
     ''' The control goes back to its former parent afterwards.</summary>
+    ''' <summary>Under Mono on X11 with no window manager nothing marks a window active, so Form.ActiveForm is
+    ''' Nothing (it falls back to the X input focus). Giving the dialog the X input focus makes it the active form,
+    ''' as callers that close Form.ActiveForm expect. Does nothing elsewhere.</summary>
+    Friend NotInheritable Class MonoX11Focus
+        Private Sub New()
+        End Sub
+
+        <System.Runtime.InteropServices.DllImport("libX11")>
+        Private Shared Function XSetInputFocus(display As IntPtr, window As IntPtr, revertTo As Integer, time As IntPtr) As Integer
+        End Function
+
+        <System.Runtime.InteropServices.DllImport("libX11")>
+        Private Shared Function XGetInputFocus(display As IntPtr, ByRef window As IntPtr, ByRef revertTo As Integer) As Integer
+        End Function
+
+        <System.Runtime.InteropServices.DllImport("libX11")>
+        Private Shared Function XFlush(display As IntPtr) As Integer
+        End Function
+
+        Private Shared _changed As Boolean
+        Private Shared _savedWindow As IntPtr
+        Private Shared _savedRevert As Integer
+
+        Private Shared Function Display() As IntPtr
+            Dim x11 = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11")
+            If x11 Is Nothing Then Return IntPtr.Zero
+            Dim fld = x11.GetField("DisplayHandle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+            Return If(fld Is Nothing, IntPtr.Zero, CType(fld.GetValue(Nothing), IntPtr))
+        End Function
+
+        ''' <summary>Gives the keyboard back to the window under the pointer (the X default without a window manager).</summary>
+        Friend Shared Sub Restore()
+            If Not _changed Then Return
+            _changed = False
+            Try
+                Dim d = Display()
+                If d = IntPtr.Zero Then Return
+                XSetInputFocus(d, _savedWindow, _savedRevert, IntPtr.Zero)
+                XFlush(d)
+            Catch
+            End Try
+        End Sub
+
+        Friend Shared Sub Focus(f As Form)
+            Try
+                If Form.ActiveForm Is f Then Return
+                Dim asm = GetType(Form).Assembly
+                Dim x11 = asm.GetType("System.Windows.Forms.XplatUIX11")
+                Dim hwndType = asm.GetType("System.Windows.Forms.Hwnd")
+                If x11 Is Nothing OrElse hwndType Is Nothing Then Return
+                Dim sf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static
+                Dim dispField = x11.GetField("DisplayHandle", sf)
+                Dim fromHandle = hwndType.GetMethod("ObjectFromHandle", sf)
+                If dispField Is Nothing OrElse fromHandle Is Nothing Then Return
+                Dim display = CType(dispField.GetValue(Nothing), IntPtr)
+                Dim hwnd = fromHandle.Invoke(Nothing, New Object() {f.Handle})
+                If display = IntPtr.Zero OrElse hwnd Is Nothing Then Return
+                Dim whole = CType(hwndType.GetProperty("WholeWindow").GetValue(hwnd, Nothing), IntPtr)
+                If whole = IntPtr.Zero Then Return
+                XGetInputFocus(display, _savedWindow, _savedRevert)
+                XSetInputFocus(display, whole, 1, IntPtr.Zero)
+                XFlush(display)
+                _changed = True
+            Catch
+            End Try
+        End Sub
+    End Class
+
     Public NotInheritable Class FlyoutDialog
         Private Sub New()
         End Sub
@@ -493,7 +561,10 @@ Namespace DevExpress.XtraBars.Docking2010.Customization
                 Else
                     dlg.StartPosition = FormStartPosition.CenterScreen
                 End If
-                AddHandler dlg.Shown, Sub(s, e) dlg.Activate()
+                AddHandler dlg.Shown, Sub(s, e)
+                                          dlg.Activate()
+                                          MonoX11Focus.Focus(dlg)
+                                      End Sub
                 AddHandler dlg.KeyDown, Sub(s, e)
                                             If e.KeyCode = Keys.Escape Then dlg.Close()
                                         End Sub
@@ -505,6 +576,7 @@ Namespace DevExpress.XtraBars.Docking2010.Customization
                 Try
                     result = If(ownerForm IsNot Nothing AndAlso ownerForm.Visible, dlg.ShowDialog(ownerForm), dlg.ShowDialog())
                 Finally
+                    MonoX11Focus.Restore()
                     inner.Controls.Remove(content)
                     content.Dock = oldDock
                     If oldParent IsNot Nothing AndAlso Not oldParent.IsDisposed Then
@@ -513,6 +585,18 @@ Namespace DevExpress.XtraBars.Docking2010.Customization
                         If oldDock = DockStyle.None Then content.Bounds = oldBounds
                     End If
                     content.Visible = oldVisible
+                    ' Give the keyboard back to the owner (Mono without a window manager leaves it nowhere).
+                    If ownerForm IsNot Nothing AndAlso Not ownerForm.IsDisposed Then
+                        Try
+                            ownerForm.Activate()
+                            If ownerForm.ActiveControl IsNot Nothing AndAlso ownerForm.ActiveControl.CanFocus Then
+                                ownerForm.ActiveControl.Focus()
+                            Else
+                                ownerForm.Focus()
+                            End If
+                        Catch
+                        End Try
+                    End If
                 End Try
                 Return result
             End Using

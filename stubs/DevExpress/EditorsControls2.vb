@@ -274,6 +274,20 @@ Namespace DevExpress.XtraEditors
             End If
         End Sub
 
+        ''' <summary>A button with neither text nor a picture (its SVG art is missing) draws a small placeholder
+        ''' square so it can still be seen and clicked.</summary>
+        Protected Overrides Sub OnPaint(pevent As PaintEventArgs)
+            MyBase.OnPaint(pevent)
+            If String.IsNullOrEmpty(Text) AndAlso Image Is Nothing Then
+                Dim n = Math.Max(4, Math.Min(14, Math.Min(Width, Height) - 6))
+                Dim r As New Rectangle((Width - n) \ 2, (Height - n) \ 2, n - 1, n - 1)
+                Using pen As New Pen(If(Enabled, ForeColor, SystemColors.GrayText))
+                    pevent.Graphics.DrawRectangle(pen, r)
+                    If n >= 8 Then pevent.Graphics.DrawRectangle(pen, Rectangle.Inflate(r, -3, -3))
+                End Using
+            End If
+        End Sub
+
         Protected Overrides Sub OnMouseEnter(e As EventArgs)
             MyBase.OnMouseEnter(e)
             If Not AppearanceHovered.ForeColor.IsEmpty AndAlso Not _hover Then

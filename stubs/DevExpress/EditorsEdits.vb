@@ -497,11 +497,63 @@ Namespace DevExpress.XtraEditors
         End Sub
     End Class
 
+    ''' <summary>A borderless window under an editor holding its drop-down content; a mouse press outside it, Escape
+    ''' or Close() closes it. (A plain Form: under Mono it sizes and draws hosted controls such as MonthCalendar best.)</summary>
+    Friend Class PopupWindow
+        Inherits Form
+        Implements IMessageFilter
+
+        Public Sub New(content As Control)
+            FormBorderStyle = FormBorderStyle.None
+            ShowInTaskbar = False
+            StartPosition = FormStartPosition.Manual
+            KeyPreview = True
+            Padding = New Padding(1)
+            BackColor = SystemColors.ControlDark
+            Dim sz = content.Size
+            content.Dock = DockStyle.Fill
+            ClientSize = New Size(sz.Width + 2, sz.Height + 2)
+            Controls.Add(content)
+        End Sub
+
+        Public Sub ShowUnder(owner As Control)
+            Dim p = owner.PointToScreen(New Point(0, owner.Height))
+            Dim wa = Screen.FromPoint(p).WorkingArea
+            If p.Y + Height > wa.Bottom Then p.Y = owner.PointToScreen(Point.Empty).Y - Height
+            p.X = Math.Max(wa.Left, Math.Min(p.X, wa.Right - Width))
+            Location = p
+            Application.AddMessageFilter(Me)
+            Dim f = owner.FindForm()
+            If f IsNot Nothing Then Show(f) Else Show()
+            Location = p
+        End Sub
+
+        Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+            MyBase.OnKeyDown(e)
+            If e.KeyCode = Keys.Escape Then Close()
+        End Sub
+
+        Protected Overrides Sub OnFormClosed(e As FormClosedEventArgs)
+            Application.RemoveMessageFilter(Me)
+            MyBase.OnFormClosed(e)
+        End Sub
+
+        Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            Select Case m.Msg
+                Case &H201, &H204, &H207, &HA1, &HA4, &HA7
+                    Dim c = Control.FromChildHandle(m.HWnd)
+                    Dim inside = c IsNot Nothing AndAlso (c Is Me OrElse c.FindForm() Is Me)
+                    If Not inside AndAlso Not IsDisposed Then BeginInvoke(New MethodInvoker(AddressOf Close))
+            End Select
+            Return False
+        End Function
+    End Class
+
     ''' <summary>Base of editors with a drop-down popup (combo, date).</summary>
     Public Class PopupBaseEdit
         Inherits ButtonEdit
 
-        Private _popup As ToolStripDropDown
+        Private _popup As PopupWindow
 
         Public Event Popup As EventHandler
         Public Event Closed As EventHandler
@@ -523,24 +575,27 @@ Namespace DevExpress.XtraEditors
         End Function
 
         Public Sub ShowPopup()
-            If Properties.ReadOnly Then Return
+            If Properties.ReadOnly OrElse Not IsHandleCreated Then Return
             ClosePopup()
             Dim content = CreatePopupContent()
             If content Is Nothing Then Return
-            _popup = New ToolStripDropDown With {.AutoClose = True, .Padding = Padding.Empty}
-            Dim host As New ToolStripControlHost(content) With {.Margin = Padding.Empty, .Padding = Padding.Empty, .AutoSize = False, .Size = content.Size}
-            _popup.Items.Add(host)
-            AddHandler _popup.Closed, Sub(s, e) RaiseEvent Closed(Me, EventArgs.Empty)
+            Dim w As New PopupWindow(content)
+            _popup = w
+            AddHandler w.FormClosed, Sub(s, e)
+                                         If _popup Is w Then _popup = Nothing
+                                         RaiseEvent Closed(Me, EventArgs.Empty)
+                                     End Sub
             RaiseEvent Popup(Me, EventArgs.Empty)
-            _popup.Show(Me, New Point(0, Height))
+            w.ShowUnder(Me)
             content.Focus()
         End Sub
 
         Public Sub ClosePopup()
-            If _popup IsNot Nothing Then
-                _popup.Close()
-                _popup.Dispose()
-                _popup = Nothing
+            Dim w = _popup
+            _popup = Nothing
+            If w IsNot Nothing AndAlso Not w.IsDisposed Then
+                w.Close()
+                w.Dispose()
             End If
         End Sub
 
@@ -634,7 +689,7 @@ Namespace DevExpress.XtraEditors
             AddHandler cal.DateSelected, Sub(s, e)
                                              Dim old = Me.DateTime
                                              Me.DateTime = e.Start.Date + If(old = DateTime.MinValue, TimeSpan.Zero, old.TimeOfDay)
-                                             ClosePopup()
+                                             BeginInvoke(New MethodInvoker(AddressOf ClosePopup))
                                          End Sub
             Return cal
         End Function
@@ -738,12 +793,12 @@ Namespace DevExpress.XtraEditors
             lb.SelectedIndex = SelectedIndex
             Dim commit = Sub()
                              If lb.SelectedIndex >= 0 Then SelectedIndex = lb.SelectedIndex
-                             ClosePopup()
+                             BeginInvoke(New MethodInvoker(AddressOf ClosePopup))
                          End Sub
             AddHandler lb.MouseClick, Sub(s, e) commit()
             AddHandler lb.KeyDown, Sub(s, e)
                                        If e.KeyCode = Keys.Enter Then commit()
-                                       If e.KeyCode = Keys.Escape Then ClosePopup()
+                                       If e.KeyCode = Keys.Escape Then BeginInvoke(New MethodInvoker(AddressOf ClosePopup))
                                    End Sub
             Return lb
         End Function

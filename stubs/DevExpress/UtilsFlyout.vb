@@ -94,6 +94,30 @@ Namespace DevExpress.Utils
         Private _homeBounds As Rectangle
         Private _homeDock As DockStyle
         Private _parentForm As Form
+        Private _ambientBack As Boolean
+        Private _filter As OuterClickFilter
+
+        ''' <summary>Closes the popup when a mouse button goes down on a window outside it.</summary>
+        Private Class OuterClickFilter
+            Implements IMessageFilter
+            Private ReadOnly _owner As FlyoutPanel
+            Private ReadOnly _popup As Form
+            Public Sub New(owner As FlyoutPanel, popup As Form)
+                _owner = owner
+                _popup = popup
+            End Sub
+            Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+                Select Case m.Msg
+                    Case &H201, &H204, &H207, &HA1, &HA4, &HA7
+                        Dim c = Control.FromChildHandle(m.HWnd)
+                        Dim inside = c IsNot Nothing AndAlso (c Is _popup OrElse c.FindForm() Is _popup)
+                        If Not inside AndAlso Not _popup.IsDisposed Then
+                            _popup.BeginInvoke(New MethodInvoker(Sub() If _owner._popup Is _popup Then _owner.HidePopup()))
+                        End If
+                End Select
+                Return False
+            End Function
+        End Class
 
         Public Event Shown As EventHandler
         Public Event Hidden As EventHandler
@@ -213,21 +237,31 @@ Namespace DevExpress.Utils
             _homeParent = Parent
             _homeBounds = Bounds
             _homeDock = Dock
+            Dim back = If(OptionsBeakPanel.BackColor.IsEmpty, BackColor, OptionsBeakPanel.BackColor)
+            _ambientBack = _homeParent IsNot Nothing AndAlso BackColor = _homeParent.BackColor
+            ' A borderless window with a thin grey frame (its padding) around the panel.
             Dim f As New Form With {
                 .FormBorderStyle = FormBorderStyle.None,
                 .ShowInTaskbar = False,
                 .StartPosition = FormStartPosition.Manual,
-                .ClientSize = Size,
+                .ClientSize = New Size(Width + 2, Height + 2),
+                .Padding = New Padding(1),
+                .BackColor = SystemColors.ControlDark,
                 .Location = screenLocation,
                 .KeyPreview = True}
-            If Not OptionsBeakPanel.BackColor.IsEmpty Then f.BackColor = OptionsBeakPanel.BackColor
             _popup = f
             Parent = f
+            BackColor = back
             Dock = DockStyle.Fill
             MyBase.Visible = True
             AddHandler f.Deactivate, Sub(s, e)
                                          If Options.CloseOnOuterClick AndAlso OptionsBeakPanel.CloseOnOuterClick Then HidePopup()
                                      End Sub
+            ' Without a window manager (Xvfb) Deactivate may never come: a mouse press outside the popup closes it too.
+            If Options.CloseOnOuterClick AndAlso OptionsBeakPanel.CloseOnOuterClick Then
+                _filter = New OuterClickFilter(Me, f)
+                Application.AddMessageFilter(_filter)
+            End If
             AddHandler f.KeyDown, Sub(s, e)
                                       If e.KeyCode = Keys.Escape Then HidePopup()
                                   End Sub
@@ -241,11 +275,16 @@ Namespace DevExpress.Utils
         Public Sub HidePopup()
             If _popup Is Nothing Then Return
             RaiseEvent Hiding(Me, EventArgs.Empty)
+            If _filter IsNot Nothing Then
+                Application.RemoveMessageFilter(_filter)
+                _filter = Nothing
+            End If
             Dim f = _popup
             _popup = Nothing
             MyBase.Visible = False
             Dock = _homeDock
             Parent = _homeParent
+            If _ambientBack Then ResetBackColor()
             Bounds = _homeBounds
             Try
                 f.Close()
