@@ -74,7 +74,8 @@ Friend Module TestApp
             If _form Is Nothing Then
                 OnUi(Sub()
                          Dim uApp As New AppData.AppDataBase(True, True)
-                         AutoWOGeneration.UI.M_Main.SetupLogging(uApp)
+                         ' As M_Main.SetupLogging, with the program's assembly (the test host is the entry assembly).
+                         Logging.M_LoggingHelper.SetupLog(Logging.objLog, "AutoWOGenerationUI.Tests", True, 3, primaryAssembly:=GetType(Form1).Assembly, appData:=uApp)
                          GssLibrary.ProjectTools.M_Main.Initialize(Logging.objLog, uApp, , , TriState.UseDefault)
                          Logging.M_LoggingHelper.isRaiseExceptionSync = False
                          GssLibrary.Translation.GssTranslationProvider.Initialize(CInt(uApp.MenuIPM), CInt(uApp.Terminal), CInt(uApp.LC1), CInt(uApp.LC2))
