@@ -1,5 +1,5 @@
 ' Stand-in for DevExpress.Data and DevExpress.Data.Filtering: selection-change event data, unbound column
-' types, sort order and a minimal criteria operator.
+' types, and a minimal criteria operator.
 Imports System.ComponentModel
 
 Namespace DevExpress.Data
@@ -12,22 +12,6 @@ Namespace DevExpress.Data
         [String] = 4
         [Boolean] = 5
         [Object] = 6
-    End Enum
-
-    Public Enum ColumnSortOrder
-        None = 0
-        Ascending = 1
-        Descending = 2
-    End Enum
-
-    Public Enum SummaryItemType
-        Sum = 0
-        Min = 1
-        Max = 2
-        Count = 3
-        Average = 4
-        Custom = 5
-        None = 6
     End Enum
 
     ''' <summary>Selection change of a grid: Action (Add, Remove, Refresh) and the row (controller row handle).</summary>
@@ -43,8 +27,6 @@ Namespace DevExpress.Data
         Public ReadOnly Property Action As CollectionChangeAction
         Public ReadOnly Property ControllerRow As Integer
     End Class
-
-    Public Delegate Sub SelectionChangedEventHandler(sender As Object, e As SelectionChangedEventArgs)
 
 End Namespace
 

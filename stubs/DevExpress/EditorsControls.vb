@@ -284,25 +284,6 @@ Namespace DevExpress.XtraEditors.Controls
         End Sub
     End Class
 
-    Public Class ComboBoxItem
-        Public Sub New(value As Object)
-            Me.Value = value
-        End Sub
-        Public Property Value As Object
-        Public Overrides Function ToString() As String
-            Return If(Value Is Nothing, "", Value.ToString())
-        End Function
-    End Class
-
-    Public Class ConvertEditValueEventArgs
-        Inherits EventArgs
-        Public Sub New(value As Object)
-            Me.Value = value
-        End Sub
-        Public Property Value As Object
-        Public Property Handled As Boolean
-    End Class
-
 End Namespace
 
 Namespace DevExpress.XtraEditors.Mask

@@ -1,5 +1,5 @@
 ' Stand-in for DevExpress.XtraEditors forms and simple controls: XtraForm, XtraUserControl, PanelControl,
-' GroupControl, LabelControl, SimpleButton, StyleController, XtraMessageBox, WindowsFormsSettings, enums and
+' LabelControl, SimpleButton, StyleController, XtraMessageBox, WindowsFormsSettings, enums and
 ' format-condition rules. Each derives from the nearest Windows Forms control.
 Imports System.ComponentModel
 Imports DevExpress.Utils
@@ -42,13 +42,6 @@ Namespace DevExpress.XtraEditors
         Vertical = 3
     End Enum
 
-    Public Enum ScrollUIMode
-        [Default] = 0
-        Desktop = 1
-        Touch = 2
-        Fluent = 3
-    End Enum
-
     ''' <summary>Application-wide editor settings; accepted and kept.</summary>
     Public NotInheritable Class WindowsFormsSettings
         Private Sub New()
@@ -60,7 +53,6 @@ Namespace DevExpress.XtraEditors
         Public Shared Property PopupAnimation As PopupAnimation = PopupAnimation.Default
         Public Shared Property DefaultFont As Font
         Public Shared Property DefaultMenuFont As Font
-        Public Shared Property ScrollUIMode As ScrollUIMode
         Public Shared Property ForceDirectXPaint As Boolean
         Public Shared Property UseDXDialogs As DefaultBoolean
         Public Shared Property AllowFormSkins As Boolean = True
@@ -84,7 +76,6 @@ Namespace DevExpress.XtraEditors
 
         Public ReadOnly Property LookAndFeel As DevExpress.LookAndFeel.UserLookAndFeel = New DevExpress.LookAndFeel.UserLookAndFeel(Me)
         Public ReadOnly Property Appearance As New AppearanceObject()
-        Public ReadOnly Property IconOptions As New FormIconOptions()
         Public Property FormBorderEffect As Object
         Public Property AllowFormSkin As Boolean = True
         Public Property ShowMdiChildCaptionInParentTitle As Boolean
@@ -94,13 +85,6 @@ Namespace DevExpress.XtraEditors
             Appearance.ApplyTo(Me)
             MyBase.OnLoad(e)
         End Sub
-    End Class
-
-    Public Class FormIconOptions
-        Public Property Image As Image
-        Public Property SvgImage As DevExpress.Utils.Svg.SvgImage
-        Public Property Icon As Icon
-        Public Property ShowIcon As Boolean = True
     End Class
 
     ''' <summary>A user control (Windows Forms UserControl).</summary>
@@ -152,25 +136,6 @@ Namespace DevExpress.XtraEditors
         End Sub
     End Class
 
-    ''' <summary>A panel with a caption (Windows Forms GroupBox).</summary>
-    Public Class GroupControl
-        Inherits GroupBox
-        Implements ISupportInitialize
-
-        Public ReadOnly Property Appearance As New AppearanceObject()
-        Public ReadOnly Property AppearanceCaption As New AppearanceObject()
-        Public Property BorderStyle As BorderStyles
-        Public Property ShowCaption As Boolean = True
-        Public Property GroupStyle As GroupStyle
-        Public ReadOnly Property CustomHeaderButtons As New List(Of DevExpress.XtraEditors.ButtonPanel.IBaseButton)
-
-        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
-        End Sub
-
-        Public Sub EndInit() Implements ISupportInitialize.EndInit
-        End Sub
-    End Class
-
     ''' <summary>A label (Windows Forms Label); Appearance font deltas and colours apply.</summary>
     Public Class LabelControl
         Inherits Label
@@ -192,7 +157,6 @@ Namespace DevExpress.XtraEditors
         Public Property ShowLineShadow As Boolean
         Public Property SuperTip As SuperToolTip
         Public Property ImageOptions As New ImageOptions()
-        Public Property ImageAlignToText As ImageAlignToText
         Public Property LineOrientation As Object
         Public Property LineLocation As Object
 
@@ -304,16 +268,6 @@ Namespace DevExpress.XtraEditors
                 ForeColor = _normalFore
             End If
         End Sub
-    End Class
-
-    ''' <summary>A check button (Windows Forms CheckBox with button appearance).</summary>
-    Public Class CheckButton
-        Inherits CheckBox
-        Public Sub New()
-            Appearance = System.Windows.Forms.Appearance.Button
-        End Sub
-        Public ReadOnly Property ImageOptions As New SimpleButtonImageOptions()
-        Public Property GroupIndex As Integer = -1
     End Class
 
     ''' <summary>Shared look for editors; kept.</summary>
@@ -444,11 +398,6 @@ Namespace DevExpress.XtraEditors
             If TypeOf a Is DateTime AndAlso TypeOf b Is DateTime Then Return CDate(a).CompareTo(CDate(b))
             Return String.Compare(a.ToString(), b.ToString(), StringComparison.CurrentCulture)
         End Function
-    End Class
-
-    Public Class FormatConditionRuleExpression
-        Inherits FormatConditionRuleAppearanceBase
-        Public Property Expression As String = ""
     End Class
 
 End Namespace

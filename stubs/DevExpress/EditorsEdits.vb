@@ -583,6 +583,15 @@ Namespace DevExpress.XtraEditors
             _popup = w
             AddHandler w.FormClosed, Sub(s, e)
                                          If _popup Is w Then _popup = Nothing
+                                         ' Keyboard back to the editor (Mono without a window manager leaves it nowhere).
+                                         Dim f = FindForm()
+                                         If f IsNot Nothing AndAlso Not f.IsDisposed Then
+                                             Try
+                                                 f.Activate()
+                                                 Focus()
+                                             Catch
+                                             End Try
+                                         End If
                                          RaiseEvent Closed(Me, EventArgs.Empty)
                                      End Sub
             RaiseEvent Popup(Me, EventArgs.Empty)
@@ -684,7 +693,8 @@ Namespace DevExpress.XtraEditors
         End Sub
 
         Protected Overrides Function CreatePopupContent() As Control
-            Dim cal As New MonthCalendar With {.MaxSelectionCount = 1}
+            ' Mono's MonthCalendar draws no day numbers with fractional font sizes (8.25): use a whole size.
+            Dim cal As New MonthCalendar With {.MaxSelectionCount = 1, .Font = New Font(Font.FontFamily, 8.0F)}
             If TypeOf EditValue Is DateTime Then cal.SetDate(CDate(EditValue))
             AddHandler cal.DateSelected, Sub(s, e)
                                              Dim old = Me.DateTime
@@ -784,7 +794,8 @@ Namespace DevExpress.XtraEditors
 
         Protected Overrides Function CreatePopupContent() As Control
             If Properties.Items.Count = 0 Then Return Nothing
-            Dim lb As New ListBox With {.IntegralHeight = False, .BorderStyle = System.Windows.Forms.BorderStyle.None}
+            Dim lb As New ListBox With {.IntegralHeight = False, .BorderStyle = System.Windows.Forms.BorderStyle.None,
+                                        .BackColor = DevExpress.LookAndFeel.PaletteColors.WindowColor, .ForeColor = DevExpress.LookAndFeel.PaletteColors.ForeColor}
             For Each it In Properties.Items
                 lb.Items.Add(it)
             Next

@@ -524,9 +524,4 @@ Namespace DevExpress.XtraEditors.Repository
         End Property
     End Class
 
-    Public Class PersistentRepository
-        Inherits Component
-        Public ReadOnly Property Items As New RepositoryItemCollection()
-    End Class
-
 End Namespace

@@ -92,15 +92,6 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
         End Function
     End Class
 
-    Public Class ConditionValidationRule
-        Inherits ValidationRule
-        Public Sub New()
-        End Sub
-        Public Sub New(name As String, conditionOperator As ConditionOperator)
-            Me.ConditionOperator = conditionOperator
-        End Sub
-    End Class
-
     Public Class ValidationFailedEventArgs
         Inherits EventArgs
         Public Sub New(control As Control, rule As ValidationRuleBase)

@@ -118,12 +118,23 @@ Namespace DevExpress.LookAndFeel
             End Get
         End Property
 
+        ''' <summary>Raised after a palette was chosen (other stand-ins recolour what they draw themselves).</summary>
+        Public Shared Event PaletteChanged As EventHandler
+
         Public Shared Sub SetPalette(dark As Boolean, accent As Color)
             IsDark = dark
             If Not accent.IsEmpty Then AccentColor = accent
             _isSet = True
             ApplyToOpenForms()
+            RaiseEvent PaletteChanged(Nothing, EventArgs.Empty)
         End Sub
+
+        ''' <summary>True once a palette was chosen (before that, controls keep their own colours).</summary>
+        Public Shared ReadOnly Property IsSet As Boolean
+            Get
+                Return _isSet
+            End Get
+        End Property
 
         ''' <summary>A new form takes the palette colours once one was chosen.</summary>
         Public Shared Sub Register(f As Form)

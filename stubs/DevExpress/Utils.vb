@@ -114,14 +114,6 @@ Namespace DevExpress.Utils
         OppositeCenter = 5
     End Enum
 
-    Public Enum ImageAlignToText
-        None = 0
-        LeftCenter = 1
-        TopCenter = 2
-        RightCenter = 3
-        BottomCenter = 4
-    End Enum
-
     ''' <summary>Keyboard shortcut of an editor button; kept only.</summary>
     Public Class KeyShortcut
         Public Sub New()
@@ -293,7 +285,6 @@ Namespace DevExpress.Utils
         Public Property ImageUri As Object
         Public Property LargeImage As Image
         Public Property AllowGlyphSkinning As DefaultBoolean = DefaultBoolean.Default
-        Public Property ImageToTextAlignment As ImageAlignToText
 
         ''' <summary>The picture to draw: Image, else the SVG image rendered at SvgImageSize (16x16 if unset).</summary>
         Public Function GetImage() As Image
@@ -324,14 +315,6 @@ Namespace DevExpress.Utils
         Inherits BaseToolTipItem
     End Class
 
-    Public Class ToolTipTitleItem
-        Inherits BaseToolTipItem
-    End Class
-
-    Public Class ToolTipSeparatorItem
-        Inherits BaseToolTipItem
-    End Class
-
     Public Class ToolTipItemCollection
         Inherits System.Collections.ObjectModel.Collection(Of BaseToolTipItem)
 
@@ -340,16 +323,6 @@ Namespace DevExpress.Utils
             MyBase.Add(it)
             Return it
         End Function
-
-        Public Function AddTitle(text As String) As ToolTipTitleItem
-            Dim it As New ToolTipTitleItem With {.Text = text}
-            MyBase.Add(it)
-            Return it
-        End Function
-
-        Public Sub AddSeparator()
-            MyBase.Add(New ToolTipSeparatorItem())
-        End Sub
     End Class
 
     ''' <summary>A rich tool tip: a list of items; shown as plain tool-tip text (items joined by new lines).</summary>
@@ -360,41 +333,10 @@ Namespace DevExpress.Utils
         Public Property AllowHtmlText As DefaultBoolean
 
         Public Function ToText() As String
-            Return String.Join(vbCrLf, Items.Where(Function(i) Not TypeOf i Is ToolTipSeparatorItem AndAlso Not String.IsNullOrEmpty(i.Text)).Select(Function(i) i.Text))
+            Return String.Join(vbCrLf, Items.Where(Function(i) Not String.IsNullOrEmpty(i.Text)).Select(Function(i) i.Text))
         End Function
 
         Public Sub Setup(args As Object)
-        End Sub
-    End Class
-
-    Public Enum ToolTipType
-        [Default] = 0
-        Standard = 1
-        SuperTip = 2
-        Flyout = 3
-    End Enum
-
-    ''' <summary>Tool tip controller; keeps values, shows a Windows Forms tool tip on request.</summary>
-    Public Class ToolTipController
-        Inherits Component
-        Private ReadOnly _tip As New System.Windows.Forms.ToolTip()
-        Public Shared ReadOnly Property DefaultController As New ToolTipController()
-        Public Property ToolTipType As ToolTipType
-        Public Property AllowHtmlText As Boolean
-        Public Property AutoPopDelay As Integer = 5000
-        Public Property InitialDelay As Integer = 500
-        Public Property KeepWhileHovered As Boolean
-        Public Property Rounded As Boolean
-        Public Property ShowBeak As Boolean
-        Public ReadOnly Property Appearance As New AppearanceObject()
-        Public Sub SetToolTip(c As Control, text As String)
-            _tip.SetToolTip(c, text)
-        End Sub
-        Public Sub SetSuperTip(c As Control, tip As SuperToolTip)
-            _tip.SetToolTip(c, If(tip Is Nothing, Nothing, tip.ToText()))
-        End Sub
-        Public Sub HideHint()
-            _tip.Hide(Form.ActiveForm)
         End Sub
     End Class
 

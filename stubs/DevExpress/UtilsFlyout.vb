@@ -291,6 +291,15 @@ Namespace DevExpress.Utils
                 f.Dispose()
             Catch
             End Try
+            ' Give the keyboard back to the owner form (Mono without a window manager leaves it nowhere).
+            Dim owner = ParentForm
+            If owner IsNot Nothing AndAlso Not owner.IsDisposed AndAlso owner.Visible Then
+                Try
+                    owner.Activate()
+                    If owner.ActiveControl IsNot Nothing AndAlso owner.ActiveControl.CanFocus Then owner.ActiveControl.Focus() Else owner.Focus()
+                Catch
+                End Try
+            End If
             RaiseEvent Hidden(Me, EventArgs.Empty)
         End Sub
 

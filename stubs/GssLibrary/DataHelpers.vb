@@ -1,6 +1,6 @@
 ' Stand-in for GssLibrary.ProjectTools.GssDataHelpers.PartsHelper (the maker's part/revision text helper).
 ' Part numbers hold up to 30 characters, revisions 6 and locations 3 (stubs/GSSEO/schema.sql). In long-part mode
-' (env GSLONGPART=1) a displayed part longer than 15 characters is stored as 15 in the part and the rest in the rev.
+' (UseLongPart, off unless a caller sets it) a displayed part longer than 15 characters is stored as 15 in the part and the rest in the rev.
 Namespace GssLibrary.ProjectTools.GssDataHelpers
 
     Public Class PartsHelper
@@ -26,7 +26,7 @@ Namespace GssLibrary.ProjectTools.GssDataHelpers
 
         Public Shared Property UseLongPart As Boolean
             Get
-                If _useLongPart Is Nothing Then _useLongPart = (Environment.GetEnvironmentVariable("GSLONGPART") = "1")
+                If _useLongPart Is Nothing Then _useLongPart = False
                 Return _useLongPart.Value
             End Get
             Set(value As Boolean)

@@ -96,14 +96,13 @@ Namespace GssLibrary.ProjectTools.AppData
             GSSSELID = Env("GSSSELID", "")
             IPMNotify = Env("IPMNOTIFY", "")
             InitialPath = Env("INITIALPATH", "")
-            MenuIPM = Env("MENUIPM", "0")
-            Dim dark = Env("GSTHEMEDARK", "0")
-            ThemeIsDarkOrig = (dark = "1" OrElse dark.ToUpperInvariant = "TRUE")
+            ' No menu program runs here: plain defaults.
+            MenuIPM = "0"
+            ThemeIsDarkOrig = False
             ThemeIsDark = ThemeIsDarkOrig
             AccentColor = AccentColors.Blue
-            IsRemote = (Env("GSREMOTE", "0") = "1")
-            Dim internalEnv = Env("GSINTERNAL", "")
-            _isInternal = If(internalEnv = "", CType(Nothing, Boolean?), internalEnv = "1")
+            IsRemote = False
+            _isInternal = Nothing
             PID = Process.GetCurrentProcess.Id
             IsLoaded = True
             RaiseEvent ApplicationDataLoaded(Me, EventArgs.Empty)

@@ -4,11 +4,9 @@ Namespace GssLibrary.ProjectTools
 
     Friend Module M_GssDb
 
-        ''' <summary>Program name used as key in the common tables (entry assembly name).</summary>
+        ''' <summary>Program name used as key in the common tables (M_Main.ProgramName).</summary>
         Friend Function ProgramKey() As String
-            Dim a = Reflection.Assembly.GetEntryAssembly
-            If a Is Nothing Then Return "GssLibrary"
-            Return a.GetName.Name
+            Return M_Main.ProgramName
         End Function
 
         Friend Function NewDb() As GSSEO.DataAccess.DB

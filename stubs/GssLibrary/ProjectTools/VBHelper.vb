@@ -27,9 +27,9 @@ Namespace GssLibrary.ProjectTools.VBHelper
             Return info
         End Function
 
-        ''' <summary>True only when running under a debugger and GSINIDE=1 is set (never in normal runs).</summary>
+        ''' <summary>Never True here: the program is not run from the IDE.</summary>
         Public Function InIDE() As Boolean
-            Return Environment.GetEnvironmentVariable("GSINIDE") = "1"
+            Return False
         End Function
 
         ''' <summary>Like Microsoft.VisualBasic.Split; Nothing counts as "".</summary>
