@@ -124,7 +124,7 @@ Namespace GssLibrary.Controls.GAB
         ''' <summary>The program name the hook rows are stored under (the entry assembly's name when not set).</summary>
         Public Property ProgramName As String
 
-        ''' <summary>The runner to use (found next to the program, in GLOBALDIR\GAB or BIN when not set; GAB_RUNNER overrides).</summary>
+        ''' <summary>The runner to use (GLOBALDIR\GAB when not set).</summary>
         Public Property RunnerPath As String
 
         Private Function GetProgramName() As String
@@ -278,20 +278,11 @@ Namespace GssLibrary.Controls.GAB
             Return name.All(Function(c) Char.IsLetterOrDigit(c) OrElse c = "_"c)
         End Function
 
-        ''' <summary>GabRunner.exe: RunnerPath, GAB_RUNNER, GLOBALDIR\GAB, the program's folder, GssLibrary's folder, GLOBALDIR\BIN.</summary>
+        ''' <summary>GabRunner.exe: RunnerPath when set, else GLOBALDIR\GAB (run.sh puts it there).</summary>
         Public Function FindRunner() As String
             Dim candidates As New List(Of String)
             If Not String.IsNullOrEmpty(RunnerPath) Then candidates.Add(RunnerPath)
-            Dim env = Environment.GetEnvironmentVariable("GAB_RUNNER")
-            If Not String.IsNullOrEmpty(env) Then candidates.Add(env)
             candidates.Add(IO.Path.Combine(GetGabFolder(), "GabRunner.exe"))
-            Try
-                candidates.Add(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "GabRunner.exe"))
-                candidates.Add(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Hook).Assembly.Location), "GabRunner.exe"))
-            Catch
-            End Try
-            Dim root = GssLibrary.ProjectTools.AppData.M_AppData.uApp.GlobalDir
-            If Not String.IsNullOrEmpty(root) Then candidates.Add(NativePath(root & "\BIN\GabRunner.exe"))
             For Each c In candidates
                 Dim p = NativePath(c)
                 If IO.File.Exists(p) Then Return p
