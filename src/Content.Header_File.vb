@@ -125,7 +125,7 @@ Partial Friend Class U_Header
             Return False
         ElseIf lSerializableCollection.Count = 0 Then
             Return False
-        ElseIf lSerializableCollection(lSerializableCollection.Count - 1).SearchModeName.Trim.ToUpper = sModeName.Trim.ToUpper Then
+        ElseIf lSerializableCollection.Any(Function(c) c.SearchModeName.Trim.ToUpper = sModeName.Trim.ToUpper) Then
             Return True
         Else
             Return False

@@ -261,7 +261,7 @@ Partial Public Class Form1
     Private Sub PropertyChangedHandler(sender As Object, e As PropertyChangedEventArgs)
         Select Case e.PropertyName
             Case U_Settings.SettingNames.DockCollapsed
-                If My.Settings.DockCollapsed Then
+                If Not My.Settings.DockCollapsed Then
                     U_RightDock1.OptionsMinimizing.State = AccordionControlState.Normal
                 Else
                     U_RightDock1.OptionsMinimizing.State = AccordionControlState.Minimized

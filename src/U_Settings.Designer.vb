@@ -173,8 +173,8 @@ Partial Class U_Settings
         '
         'tglWindowed
         '
-        Me.tglWindowed.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", My.Settings, "KeepOpenWindowDock", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.tglWindowed.EditValue = My.Settings.KeepOpenWindowDock
+        Me.tglWindowed.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", My.DbSettings, "KeepOpenWindowDock", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.tglWindowed.EditValue = My.DbSettings.KeepOpenWindowDock
         Me.tglWindowed.Location = New System.Drawing.Point(127, 87)
         Me.tglWindowed.Name = "tglWindowed"
         Me.tglWindowed.Properties.OffText = "Off"
@@ -198,8 +198,8 @@ Partial Class U_Settings
         '
         'tglAttached
         '
-        Me.tglAttached.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", My.Settings, "KeepOpenAttached", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.tglAttached.EditValue = My.Settings.KeepOpenAttached
+        Me.tglAttached.DataBindings.Add(New System.Windows.Forms.Binding("EditValue", My.DbSettings, "KeepOpenAttached", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.tglAttached.EditValue = My.DbSettings.KeepOpenAttached
         Me.tglAttached.Location = New System.Drawing.Point(127, 59)
         Me.tglAttached.Name = "tglAttached"
         Me.tglAttached.Properties.OffText = "Off"
@@ -210,8 +210,8 @@ Partial Class U_Settings
         '
         'cboLookupDisplayMode
         '
-        Me.cboLookupDisplayMode.DataBindings.Add(New System.Windows.Forms.Binding("SelectedIndex", My.Settings, "PreferredLookupMode", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
-        Me.cboLookupDisplayMode.EditValue = My.Settings.PreferredLookupMode
+        Me.cboLookupDisplayMode.DataBindings.Add(New System.Windows.Forms.Binding("SelectedIndex", My.DbSettings, "PreferredLookupMode", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.cboLookupDisplayMode.EditValue = My.DbSettings.PreferredLookupMode
         Me.cboLookupDisplayMode.Location = New System.Drawing.Point(127, 12)
         Me.cboLookupDisplayMode.Name = "cboLookupDisplayMode"
         Me.cboLookupDisplayMode.Properties.Buttons.AddRange(New DevExpress.XtraEditors.Controls.EditorButton() {New DevExpress.XtraEditors.Controls.EditorButton(DevExpress.XtraEditors.Controls.ButtonPredefines.Combo)})

@@ -144,6 +144,7 @@ Public Class U_Settings
         ' after the user is done. Saving before the queue is drained means handlers read values
         ' that are already persisted.
         My.Settings.Save()
+        My.DbSettings.SaveChanges(New GssLibrary.ProjectTools.ApplicationSettings.SaveSettingArgs With {.UserID = GssLibrary.ProjectTools.AppData.M_AppData.uApp.UserID})
 
         ' Fire callbacks after dialog has disappeared
         Do Until Me._qPropertyChanged.Count <= 0

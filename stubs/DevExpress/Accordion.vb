@@ -1009,6 +1009,14 @@ Namespace DevExpress.XtraBars.Navigation
             _scroll.Value = Math.Max(0, Math.Min(v, Math.Max(0, _scroll.Maximum - _scroll.LargeChange + 1)))
         End Sub
 
+        ''' <summary>As a left click on a context button of the element's row: raises ContextButtonClick.</summary>
+        Public Sub PerformContextButtonClick(el As AccordionControlElement, button As ContextItem)
+            If button Is Nothing OrElse Not button.Enabled Then Return
+            Dim r = _rows.FirstOrDefault(Function(x) x.Element Is el)
+            Dim br = If(r Is Nothing, Nothing, ButtonRects(r).FirstOrDefault(Function(kv) kv.Key Is button).Value)
+            RaiseEvent ContextButtonClick(Me, New ContextItemClickEventArgs(button, el, RectangleToScreen(br)))
+        End Sub
+
         ''' <summary>Raises ElementClick; unless handled, a left click expands/collapses a group or selects an
         ''' item, and raises the element's Click.</summary>
         Public Sub PerformElementClick(el As AccordionControlElement, Optional button As MouseButtons = MouseButtons.Left)

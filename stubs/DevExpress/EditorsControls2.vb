@@ -85,6 +85,12 @@ Namespace DevExpress.XtraEditors
             Appearance.ApplyTo(Me)
             MyBase.OnLoad(e)
         End Sub
+
+        ' A palette chosen while the form was being built (before it was open) reaches it when shown.
+        Protected Overrides Sub OnShown(e As EventArgs)
+            DevExpress.LookAndFeel.PaletteColors.Register(Me)
+            MyBase.OnShown(e)
+        End Sub
     End Class
 
     ''' <summary>A user control (Windows Forms UserControl).</summary>

@@ -1320,6 +1320,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If _editTextBox.Text = _editInitialText Then Return
             Dim v As Object = Nothing
             If Not TryParseEditText(_editColumn, _editTextBox.Text, v) Then Return
+            ' A masked text editor's value while typing is its text (the handlers compare it with "").
+            If IsNumericMask(_editColumn) Then v = _editTextBox.Text.Trim()
             RaiseEvent CellValueChanging(Me, New DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs(_editRowHandle, _editColumn, v))
         End Sub
 

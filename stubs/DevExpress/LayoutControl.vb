@@ -563,7 +563,7 @@ Namespace DevExpress.XtraLayout
                 End If
                 Dim hr = fr.Item3
                 If hr.IsEmpty Then Continue For
-                Using bg As New SolidBrush(Color.FromArgb(235, 238, 243))
+                Using bg As New SolidBrush(If(DevExpress.LookAndFeel.PaletteColors.IsDark, Color.FromArgb(62, 62, 66), Color.FromArgb(235, 238, 243)))
                     gfx.FillRectangle(bg, hr.X + 1, hr.Y + 1, hr.Width - 2, hr.Height - 2)
                 End Using
                 If g.ExpandButtonVisible Then
