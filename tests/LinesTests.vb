@@ -78,6 +78,10 @@ Public Class LinesTests
                  lines.U_LookupProjectNumber.MakeSelection(1)
                  ClickCell(view, 0, "ProjectPhase.ProjectPhaseCode", -4)
                  lines.U_LookupProjectPhase.MakeSelection(0)
+                 lines.U_LookupProjectNumber.HideLookup()
+                 lines.U_LookupProjectPhase.HideLookup()
+                 view.Columns("Project.ProjectNumber").Visible = False
+                 view.Columns("ProjectPhase.ProjectPhaseCode").Visible = False
              End Sub)
         Dim a1000 = Saved("AND sequence_number = 1").Rows(0)
         Assert.Equal("P2000", CStr(a1000("project_number")))

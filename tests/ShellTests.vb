@@ -251,7 +251,7 @@ Public Class ShellTests
             Dim text = File.ReadAllText(log.CurrentFilePath)
             Assert.Contains("Start GS User", text)
             Assert.Contains("kept at 100", text)
-            Assert.DoesNotContain(vbLf & "line at 300", text.Replace("\\\", vbLf))
+            Assert.DoesNotContain("dropped at 300", text)
             Assert.Contains("kept at 300", text)
             Assert.Contains("InvalidOperationException: outer", text)
             Assert.Contains("IOException: inner", text)
