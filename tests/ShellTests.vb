@@ -13,11 +13,11 @@ Public Class ShellTests
         OnUi(Sub() GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, New Object() {New KeyEventArgs(key)}))
     End Sub
 
-    ''' <summary>Closes the next window that opens (not an alert); the function then tells its type name and whether it was modal.</summary>
+    ''' <summary>Closes the next window that shows (not an alert); the function then tells its type name and whether it was modal.</summary>
     Private Shared Function CloseNextWindow() As Func(Of String)
         Dim seen As String = Nothing
         OnUi(Sub()
-                 Dim known = Application.OpenForms.Cast(Of Form)().ToList()
+                 Dim known = Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToList()
                  Dim timer As New System.Windows.Forms.Timer With {.Interval = 100}
                  AddHandler timer.Tick, Sub()
                                             Dim f = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) Not known.Contains(x) AndAlso x.Visible AndAlso Not TypeOf x Is DevExpress.XtraBars.Alerter.AlertForm)

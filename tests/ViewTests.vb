@@ -48,6 +48,17 @@ Public Class ViewTests
     Private Shared Function Bold(el As AccordionControlElement) As Boolean
         Return el.Appearance.Normal.FontStyleDelta = Drawing.FontStyle.Bold
     End Function
+    ''' <summary>Saves the grid layout under the name, as the user does in the flyout of the custom views group.</summary>
+    Private Shared Sub SaveView(dock As U_LeftDock, name As String)
+        OnUi(Sub() dock.PerformContextButtonClick(dock.accGrpCustomViews, dock.accGrpCustomViews.ContextButtons.First()))
+        Pump()
+        OnUi(Sub()
+                 Dim save = Application.OpenForms.Cast(Of Form)().SelectMany(Function(f) AllControls(f)).OfType(Of U_SaveViewMode)().Single(Function(c) c.Visible)
+                 save.txtViewName.Text = name
+                 save.cmdSaveView.PerformClick()
+                 DirectCast(save.Parent, DevExpress.Utils.FlyoutPanel).HidePopup()
+             End Sub)
+    End Sub
 #End Region
 
     ''' <summary>J11: Export asks for the file, writes the visible columns but not Select, and its alert opens the file.</summary>
@@ -101,17 +112,8 @@ Public Class ViewTests
         Dim dock = form.U_LeftDock1, lines = form.CurrentContent.Lines, col = lines.ProductLine
         Dim name = "Saved " & Guid.NewGuid().ToString("N").Substring(0, 6)
         ' Save with the Product Line column hidden, through the flyout of the custom views group.
-        OnUi(Sub()
-                 col.Visible = False
-                 dock.PerformContextButtonClick(dock.accGrpCustomViews, dock.accGrpCustomViews.ContextButtons.First())
-             End Sub)
-        Pump()
-        OnUi(Sub()
-                 Dim save = Application.OpenForms.Cast(Of Form)().SelectMany(Function(f) AllControls(f)).OfType(Of U_SaveViewMode)().Single(Function(c) c.Visible)
-                 save.txtViewName.Text = name
-                 save.cmdSaveView.PerformClick()
-                 save.FindForm().Close()
-             End Sub)
+        OnUi(Sub() col.Visible = False)
+        SaveView(dock, name)
         Dim view = OnUi(Function() dock.ViewManager.CustomViews.Single(Function(v) v.Caption = name))
         Dim nothingView = OnUi(Function() dock.ViewManager.StandardViews.Single(Function(v) v.Caption = "Nothing"))
         Assert.True(OnUi(Function() Bold(view.Element) AndAlso view.Element.OwnerElement Is dock.accGrpCustomViews))
@@ -150,20 +152,10 @@ Public Class ViewTests
         Dim form = MainForm
         Dim dock = form.U_LeftDock1, views = dock.ViewManager.CustomViews
         Dim name = "Dup " & Guid.NewGuid().ToString("N").Substring(0, 6)
-        Dim save As Action(Of String) = Sub(n)
-                                            OnUi(Sub() dock.PerformContextButtonClick(dock.accGrpCustomViews, dock.accGrpCustomViews.ContextButtons.First()))
-                                            Pump()
-                                            OnUi(Sub()
-                                                     Dim c = Application.OpenForms.Cast(Of Form)().SelectMany(Function(f) AllControls(f)).OfType(Of U_SaveViewMode)().Single(Function(x) x.Visible)
-                                                     c.txtViewName.Text = n
-                                                     c.cmdSaveView.PerformClick()
-                                                     c.FindForm().Close()
-                                                 End Sub)
-                                        End Sub
-        save(name)
+        SaveView(dock, name)
         Dim count = OnUi(Function() views.Count)
         Dim before = Alerts.Count
-        save("  " & name.ToUpper() & " ")
+        SaveView(dock, "  " & name.ToUpper() & " ")
         Assert.Equal(count, OnUi(Function() views.Count))
         Assert.Equal("View Already Exists", Alerts.Skip(before).Single().Text)
 
@@ -213,7 +205,9 @@ Public Class ViewTests
             InSettings(form, Sub(s)
                                  hotkeys = s.pnlHotKeys.Items.Cast(Of DevExpress.XtraBars.Ribbon.RecentItemBase)().Select(Function(i) i.Caption).ToList()
                                  hooks = s.pnlDeveloper.Items.Cast(Of DevExpress.XtraBars.Ribbon.RecentItemBase)().Count(Function(i) i.Name.StartsWith("itemDevHook"))
+                                 s.RecentItemControl1.SelectedTab = s.tabAppearance
                                  s.tglAppearanceCollapseDock.IsOn = Not collapsed
+                                 s.RecentItemControl1.SelectedTab = s.tabLookupSettings
                                  s.cboLookupDisplayMode.SelectedIndex = 2
                              End Sub)
             Assert.Contains("F5 - Refresh", hotkeys)
@@ -225,7 +219,9 @@ Public Class ViewTests
             Assert.Equal(Not collapsed, New Settings().DockCollapsed)
         Finally
             InSettings(form, Sub(s)
+                                 s.RecentItemControl1.SelectedTab = s.tabAppearance
                                  s.tglAppearanceCollapseDock.IsOn = collapsed
+                                 s.RecentItemControl1.SelectedTab = s.tabLookupSettings
                                  s.cboLookupDisplayMode.SelectedIndex = 0
                              End Sub)
         End Try
@@ -237,12 +233,18 @@ Public Class ViewTests
     Public Sub Theme_DarkFromSettings_ThenMenuTheme()
         Dim form = MainForm
         Try
-            InSettings(form, Sub(s) s.cboAppearanceTheme.SelectedIndex = 2)
+            InSettings(form, Sub(s)
+                                 s.RecentItemControl1.SelectedTab = s.tabAppearance
+                                 s.cboAppearanceTheme.SelectedIndex = 2
+                             End Sub)
             Assert.True(uApp.ThemeIsDark)
             Assert.True(OnUi(Function() form.BackColor.GetBrightness() < 0.3), "the window is not dark")
             Assert.Equal(2, New Settings().ThemeMode)
         Finally
-            InSettings(form, Sub(s) s.cboAppearanceTheme.SelectedIndex = 0)
+            InSettings(form, Sub(s)
+                                 s.RecentItemControl1.SelectedTab = s.tabAppearance
+                                 s.cboAppearanceTheme.SelectedIndex = 0
+                             End Sub)
         End Try
         Assert.Equal(uApp.ThemeIsDarkOrig, uApp.ThemeIsDark)
         Assert.Equal(Not uApp.ThemeIsDarkOrig, OnUi(Function() form.BackColor.GetBrightness() > 0.5))
