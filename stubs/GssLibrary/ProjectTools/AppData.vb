@@ -151,7 +151,7 @@ Namespace GssLibrary.ProjectTools.AppData
         Public Property AccentColor As AccentColors
         Public Property IsRemote As Boolean
         Private _isInternal As Boolean?
-        ''' <summary>Internal (maker's) user: env GSINTERNAL=1/0, else users.is_internal of UserID in the database (read once).</summary>
+        ''' <summary>Internal (maker's) user: users.is_internal of UserID in the database (read once).</summary>
         Public Property IsInternal As Boolean
             Get
                 If _isInternal Is Nothing Then
