@@ -36,17 +36,6 @@ Namespace DevExpress.XtraBars.Navigation
         Minimized = 1
     End Enum
 
-    Public Enum ExpandElementMode
-        [Default] = 0
-        [Single] = 1
-        Multiple = 2
-    End Enum
-
-    Public Enum AccordionControlRootDisplayMode
-        [Default] = 0
-        Footer = 1
-    End Enum
-
     ' ---------------- Event arguments ----------------
 
     Public Class AccordionControlElementEventArgs
@@ -103,10 +92,6 @@ Namespace DevExpress.XtraBars.Navigation
         Friend Sub New(owner As AccordionControl)
             _owner = owner
         End Sub
-        Public Property AllowMinimizeMode As DefaultBoolean
-        Public Property AllowFooterResizing As DefaultBoolean
-        Public Property FooterHeight As Integer
-        Public Property NormalWidth As Integer
         Public Property State As AccordionControlState
             Get
                 Return _owner.MinimizeState
@@ -115,13 +100,6 @@ Namespace DevExpress.XtraBars.Navigation
                 _owner.MinimizeState = value
             End Set
         End Property
-    End Class
-
-    Public Class AccordionContextButtonOptions
-        Public Property AllowGlyphSkinning As Boolean
-        Public Property AnimationType As Object
-        Public Property Indent As Integer
-        Public Property GroupDisplayMode As Object
     End Class
 
     ' ---------------- Elements ----------------
@@ -225,18 +203,13 @@ Namespace DevExpress.XtraBars.Navigation
         Public ReadOnly Property Appearance As New AccordionControlElementAppearances()
         Public ReadOnly Property ImageOptions As New AccordionElementImageOptions()
         Public ReadOnly Property ContextButtons As New ContextItemCollection()
-        Public ReadOnly Property ContextButtonOptions As New AccordionContextButtonOptions()
         Public Property Name As String = ""
         Public Property Tag As Object
         Public Property HeaderVisible As Boolean = True
         Public Property Height As Integer
-        Public Property TextToImageDistance As Integer
         Public Property ImageIndex As Integer = -1
-        Public Property ContentContainer As Control
-        Public Property ControlFooter As Control
         Public Property SuperTip As SuperToolTip
         Public Property AllowGlyphSkinning As DefaultBoolean
-        Public Property HeaderTemplate As Object
 
         Friend Property OwnerCollection As AccordionControlElementCollection
 
@@ -481,22 +454,13 @@ Namespace DevExpress.XtraBars.Navigation
         Public Property ScaleImages As DefaultBoolean
         Public Property UseDirectXPaint As DefaultBoolean
         Public Property AllowItemSelection As Boolean
-        Public Property AllowHtmlText As Boolean
-        Public Property ShowFilterControl As Object
-        Public Property ExpandElementMode As ExpandElementMode
         Public Property ExpandGroupOnHeaderClick As Boolean = True
         Public Property ShowGroupExpandButtons As Boolean = True
-        Public Property ShowItemExpandButtons As Boolean = True
-        Public Property RootDisplayMode As AccordionControlRootDisplayMode
         Public Property AnimationType As Object
-        Public Property DistanceBetweenRootGroups As Integer
-        Public Property ElementPositionOnExpanding As Object
         Public Property LookAndFeel As Object
         Public Property MenuManager As Object
         Public Property Images As Object
         Public Property ShowToolTips As Boolean = True
-        Public Property HamburgerMenuStyle As Object
-        Public Property AllowElementDragging As Boolean
 
         Public Property ViewType As AccordionControlViewType
             Get
@@ -573,30 +537,6 @@ Namespace DevExpress.XtraBars.Navigation
                 result.Add(e)
                 Collect(e.Elements, result, onlyVisible)
             Next
-        End Sub
-
-        Public Sub ExpandAll()
-            BeginUpdate()
-            For Each e In GetElements()
-                If e.Style = ElementStyle.Group Then e.Expanded = True
-            Next
-            EndUpdate()
-        End Sub
-
-        Public Sub CollapseAll()
-            BeginUpdate()
-            For Each e In GetElements()
-                If e.Style = ElementStyle.Group Then e.Expanded = False
-            Next
-            EndUpdate()
-        End Sub
-
-        Public Sub ExpandElement(e As AccordionControlElement)
-            If e IsNot Nothing Then e.Expanded = True
-        End Sub
-
-        Public Sub CollapseElement(e As AccordionControlElement)
-            If e IsNot Nothing Then e.Expanded = False
         End Sub
 
         Public Sub BeginUpdate()

@@ -12,21 +12,6 @@ Namespace DevExpress.XtraBars.Alerter
         BottomRight = 3
     End Enum
 
-    Public Enum AlertFormLoadEffect
-        [Default] = 0
-        FadeIn = 1
-        SlideHorizontal = 2
-        SlideVertical = 3
-        MoveHorizontal = 4
-        MoveVertical = 5
-    End Enum
-
-    Public Enum AlertFormDisplaySpeed
-        Slow = 0
-        Moderate = 1
-        Fast = 2
-    End Enum
-
     Public Class AlertInfo
         Public Sub New()
         End Sub
@@ -153,29 +138,14 @@ Namespace DevExpress.XtraBars.Alerter
 
         Public Property AutoFormDelay As Integer = 7000
         Public Property AutoHeight As Boolean
-        Public Property AllowHtmlText As Boolean
         Public Property AllowHotTrack As Boolean = True
-        Public Property ShowPinButton As Boolean = True
         Public Property ShowCloseButton As Boolean = True
         Public Property ShowToolTips As Boolean = True
         Public Property FormLocation As AlertFormLocation = AlertFormLocation.BottomRight
-        Public Property FormShowingEffect As AlertFormLoadEffect
-        Public Property FormDisplaySpeed As AlertFormDisplaySpeed
         Public Property FormMaxCount As Integer
         Public Property Tag As Object
         Public Property LookAndFeel As Object
-        Public Property HtmlImages As Object
-        Public Property ControlBoxPosition As Object
-        Public ReadOnly Property AppearanceCaption As New AppearanceObject()
-        Public ReadOnly Property AppearanceText As New AppearanceObject()
-        Public ReadOnly Property AppearanceHotTrackedText As New AppearanceObject()
         Public ReadOnly Property Buttons As New List(Of Object)
-
-        Public ReadOnly Property AlertFormList As IList(Of AlertForm)
-            Get
-                Return _forms
-            End Get
-        End Property
 
         Public Sub Show(owner As Form, caption As String, text As String)
             Show(owner, New AlertInfo(caption, text))

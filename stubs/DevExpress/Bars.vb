@@ -180,12 +180,6 @@ Namespace DevExpress.XtraBars
         Public Property DisableClose As Boolean
         Public Property DisableCustomization As Boolean
         Public Property MultiLine As Boolean
-        Public Property DrawBorder As Boolean = True
-        Public Property AllowRename As Boolean
-        Public Property AllowCollapse As Boolean
-        Public Property RotateWhenVertical As Boolean = True
-        Public Property DrawSizeGrip As Boolean
-        Public Property BarState As Object
     End Class
 
     ' ---------------- Items ----------------
@@ -207,7 +201,6 @@ Namespace DevExpress.XtraBars
 
         Public Event ItemClick As ItemClickEventHandler
         Public Event ItemPress As ItemClickEventHandler
-        Public Event ItemDoubleClick As ItemClickEventHandler
 
         Public Sub New()
             AddHandler ImageOptions.Changed, Sub(s, e) UpdateViews()
@@ -219,18 +212,10 @@ Namespace DevExpress.XtraBars
         Public Property Description As String = ""
         Public Property Manager As BarManager
         Public Property PaintStyle As BarItemPaintStyle
-        Public Property ItemShortcut As Object
-        Public Property ShortcutKeyDisplayString As String = ""
-        Public Property CategoryGuid As Guid
-        Public Property AllowHtmlText As DefaultBoolean
-        Public Property ShowItemShortcut As DefaultBoolean
-        Public Property MergeType As Object
-        Public Property MergeOrder As Integer
         Public Property Width As Integer
         Public Property Size As Size
         Public ReadOnly Property ImageOptions As New BarItemImageOptions()
         Public ReadOnly Property ItemAppearance As New BarItemAppearances()
-        Public ReadOnly Property ItemInMenuAppearance As New BarItemAppearances()
         Public ReadOnly Property Appearance As AppearanceObject
             Get
                 Return ItemAppearance.Normal
@@ -473,10 +458,8 @@ Namespace DevExpress.XtraBars
         Public Property ButtonStyle As BarButtonStyle
         Public Property ActAsDropDown As Boolean
         Public Property DropDownControl As Object
-        Public Property DropDownEnabled As Boolean = True
         Public Property AllowAllUp As Boolean
         Public Property GroupIndex As Integer
-        Public Property RememberLastCommand As Boolean
         Public Event DownChanged As ItemClickEventHandler
 
         Public Property Down As Boolean
@@ -524,23 +507,9 @@ Namespace DevExpress.XtraBars
         End Sub
     End Class
 
-    ''' <summary>A caption-only item (a label on the bar).</summary>
-    Public Class BarStaticItem
-        Inherits BarItem
-
-        Public Property AutoSize As Object
-        Public Property TextAlignment As StringAlignment
-
-        Protected Friend Overrides Function CreateBarView(link As BarItemLink) As ToolStripItem
-            Return RegisterView(New ToolStripLabel(), link)
-        End Function
-    End Class
-
     ''' <summary>A header label; drawn in bold.</summary>
     Public Class BarHeaderItem
         Inherits BarItem
-
-        Public Property MultiColumn As DefaultBoolean
 
         Protected Friend Overrides Function CreateBarView(link As BarItemLink) As ToolStripItem
             Dim l As New ToolStripLabel()
@@ -552,28 +521,6 @@ Namespace DevExpress.XtraBars
             Dim l As New ToolStripLabel()
             l.Font = New Font(SystemFonts.MenuFont, FontStyle.Bold)
             Return RegisterView(l, link)
-        End Function
-    End Class
-
-    Public Class BarSubItem
-        Inherits BarItem
-
-        Public ReadOnly Property LinksPersistInfo As New LinksPersistInfoCollection()
-
-        Public Sub AddItem(item As BarItem)
-            LinksPersistInfo.Add(New LinkPersistInfo(item))
-        End Sub
-
-        Protected Friend Overrides Function CreateBarView(link As BarItemLink) As ToolStripItem
-            Dim dd As New ToolStripDropDownButton()
-            AddHandler dd.DropDownOpening, Sub(s, e)
-                                               dd.DropDownItems.Clear()
-                                               For Each lpi In LinksPersistInfo
-                                                   If lpi.Item IsNot Nothing Then dd.DropDownItems.Add(lpi.Item.CreateMenuView(lpi.Item.NewLink(Me, lpi.BeginGroup), Nothing))
-                                               Next
-                                           End Sub
-            dd.DropDownItems.Add(New ToolStripMenuItem(" "))
-            Return RegisterView(dd, link)
         End Function
     End Class
 
@@ -599,9 +546,6 @@ Namespace DevExpress.XtraBars
         End Sub
 
         Public Property AutoFillWidthInMenu As DefaultBoolean
-        Public Property AutoFillWidth As Boolean
-        Public Property CaptionAlignment As HorzAlignment
-        Public Property EditHeight As Integer = -1
 
         Public Property Edit As DevExpress.XtraEditors.Repository.RepositoryItem
             Get
@@ -781,9 +725,6 @@ Namespace DevExpress.XtraBars
         Public Property DockRow As Integer
         Public Property DockStyle As BarDockStyle = BarDockStyle.Top
         Public Property Offset As Integer
-        Public Property FloatLocation As Point
-        Public Property FloatSize As Size
-        Public Property CanDockStyle As Object
         Public Property StandaloneBarDockControl As StandaloneBarDockControl
         Public Property Manager As BarManager
         Public Property Tag As Object
@@ -806,34 +747,12 @@ Namespace DevExpress.XtraBars
             End Set
         End Property
 
-        ''' <summary>The links of the bar, in order.</summary>
-        Public ReadOnly Property ItemLinks As IList(Of BarItemLink)
-            Get
-                Return LinksPersistInfo.Where(Function(l) l.Item IsNot Nothing).Select(Function(l) New BarItemLink(l.Item, l.BeginGroup) With {.LinkedObject = Me}).ToList()
-            End Get
-        End Property
-
         ''' <summary>The ToolStrip showing the bar (Nothing before the manager has built it).</summary>
         Public ReadOnly Property ToolStrip As ToolStrip
             Get
                 Return _strip
             End Get
         End Property
-
-        Public Function AddItem(item As BarItem) As BarItemLink
-            LinksPersistInfo.Add(New LinkPersistInfo(item))
-            Return item.Links.LastOrDefault()
-        End Function
-
-        Public Sub AddItems(items As BarItem())
-            For Each i In items
-                LinksPersistInfo.Add(New LinkPersistInfo(i))
-            Next
-        End Sub
-
-        Public Sub ClearLinks()
-            LinksPersistInfo.Clear()
-        End Sub
 
         Private Sub OnLinksChanged()
             If Manager IsNot Nothing AndAlso _strip IsNot Nothing Then Manager.UpdateLayout()
@@ -999,8 +918,6 @@ Namespace DevExpress.XtraBars
 
         Public Event ItemClick As ItemClickEventHandler
         Public Event ItemPress As ItemClickEventHandler
-        Public Event HighlightedLinkChanged As EventHandler
-        Public Event CloseButtonClick As EventHandler
 
         Public Sub New()
             Bars = New BarCollection(Me)
@@ -1021,23 +938,10 @@ Namespace DevExpress.XtraBars
         Public Property StatusBar As Bar
         Public Property MaxItemId As Integer
         Public Property UseF10KeyForMenu As Boolean = True
-        Public Property UseAltKeyForMenu As Boolean = True
-        Public Property AllowCustomization As Boolean = True
         Public Property AllowQuickCustomization As Boolean = True
-        Public Property AllowShowToolbarsPopup As Boolean = True
-        Public Property AllowMoveBarOnToolbar As Boolean = True
-        Public Property ShowFullMenus As Boolean
-        Public Property ShowScreenTipsInToolbars As Boolean = True
-        Public Property ShowShortcutInScreenTips As Boolean = True
-        Public Property CloseButtonAffectAllTabs As Boolean = True
-        Public Property DockWindowTabFont As Font
         Public Property Images As Object
-        Public Property LargeImages As Object
         Public Property Controller As Object
-        Public Property ToolTipController As Object
         Public Property DockManager As Object
-        Public Property MdiMenuMergeStyle As Object
-        Public Property TransparentEditorsMode As DefaultBoolean
         Public Property Tag As Object
 
         ''' <summary>The form or user control that shows the bars.</summary>
@@ -1109,10 +1013,6 @@ Namespace DevExpress.XtraBars
             If Not _built AndAlso _initCount = 0 Then Build()
         End Sub
 
-        Public Sub ForceInitialize()
-            Build()
-        End Sub
-
         ''' <summary>Puts every visible bar's ToolStrip into the dock control of its side.</summary>
         Public Sub Build()
             _built = True
@@ -1143,10 +1043,6 @@ Namespace DevExpress.XtraBars
                 d.FitToBars()
             Next
         End Sub
-
-        Public Function GetBarByName(name As String) As Bar
-            Return Bars.Item(name)
-        End Function
 
         Protected Overrides Sub Dispose(disposing As Boolean)
             If disposing Then
@@ -1262,7 +1158,6 @@ Namespace DevExpress.XtraBars
         Inherits BarDockControl
 
         Public Property AutoSizeInLayoutControl As Boolean
-        Public Property IsVertical As Boolean
 
         Public Overrides ReadOnly Property DockStyle As BarDockStyle
             Get
@@ -1307,20 +1202,10 @@ Namespace DevExpress.XtraBars
         Public Property Name As String = ""
         Public Property Tag As Object
         Public Property DrawMenuSideStrip As DefaultBoolean
-        Public Property DrawMenuRightIndent As DefaultBoolean
-        Public Property MenuCaption As String = ""
         Public Property ShowCaption As Boolean
         Public Property MinWidth As Integer
-        Public Property MenuDrawMode As Object
         Public Property Ribbon As Object
         Public ReadOnly Property LinksPersistInfo As New LinksPersistInfoCollection()
-        Public ReadOnly Property MenuAppearance As New BarItemAppearances()
-
-        Public ReadOnly Property ItemLinks As IList(Of BarItemLink)
-            Get
-                Return LinksPersistInfo.Where(Function(l) l.Item IsNot Nothing).Select(Function(l) New BarItemLink(l.Item, l.BeginGroup) With {.LinkedObject = Me}).ToList()
-            End Get
-        End Property
 
         Public ReadOnly Property Opened As Boolean
             Get
@@ -1333,22 +1218,6 @@ Namespace DevExpress.XtraBars
                 Return Opened
             End Get
         End Property
-
-        Public Function AddItem(item As BarItem) As BarItemLink
-            LinksPersistInfo.Add(New LinkPersistInfo(item))
-            If Manager IsNot Nothing AndAlso item IsNot Nothing AndAlso item.Manager Is Nothing Then Manager.Items.Add(item)
-            Return New BarItemLink(item) With {.LinkedObject = Me}
-        End Function
-
-        Public Sub AddItems(items As BarItem())
-            For Each i In items
-                AddItem(i)
-            Next
-        End Sub
-
-        Public Sub ClearLinks()
-            LinksPersistInfo.Clear()
-        End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub

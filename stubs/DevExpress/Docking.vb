@@ -28,29 +28,13 @@ Namespace DevExpress.XtraBars.Docking
         Public Property ShowCaptionImage As Boolean
         Public Property ShowMaximizeButton As Boolean = True
         Public Property ShowCloseButton As Boolean = True
-        Public Property ShowAutoHideButton As Boolean = True
-        Public Property ShowMinimizeButton As Boolean
-        Public Property AllowDockToCenter As DefaultBoolean
-        Public Property AllowFloating As Boolean = True
-        Public Property CloseActiveTabOnly As Boolean = True
-        Public Property DockPanelInTabContainerTabRegion As Object
         Public Property SnapMode As Object
-        Public Property TabbedPanelTabStyle As Object
     End Class
 
     Public Class DockPanelOptions
-        Public Property AllowFloating As Boolean = True
-        Public Property AllowDockFill As Boolean = True
-        Public Property AllowDockLeft As Boolean = True
-        Public Property AllowDockRight As Boolean = True
-        Public Property AllowDockTop As Boolean = True
-        Public Property AllowDockBottom As Boolean = True
-        Public Property AllowDockAsTabbedDocument As Boolean = True
         Public Property ShowCloseButton As Boolean = True
-        Public Property ShowAutoHideButton As Boolean = True
         Public Property ShowMaximizeButton As Boolean = True
         Public Property FloatOnDblClick As Boolean = True
-        Public Property ResizeDirection As Object
     End Class
 
     ''' <summary>The client area of a dock panel.</summary>
@@ -89,14 +73,7 @@ Namespace DevExpress.XtraBars.Docking
         Public ReadOnly Property ControlContainer As ControlContainer
         Public ReadOnly Property Options As New DockPanelOptions()
         Public Property ID As Guid = Guid.NewGuid()
-        Public Property OriginalSize As Size
-        Public Property SavedDock As DockingStyle
-        Public Property SavedIndex As Integer
-        Public Property FloatLocation As Point
-        Public Property FloatSize As Size
         Public Property Hint As String = ""
-        Public Property TabText As String = ""
-        Public Property Tabbed As Boolean
         Public Property ImageOptions As New ImageOptions()
         Public ReadOnly Property Appearance As New AppearanceObject()
 
@@ -151,10 +128,6 @@ Namespace DevExpress.XtraBars.Docking
             Visibility = DockVisibility.Visible
         End Sub
 
-        Public Sub HidePanel()
-            Visibility = DockVisibility.Hidden
-        End Sub
-
         Public Sub Close()
             Dim c As New CancelEventArgs()
             RaiseEvent ClosingPanel(Me, c)
@@ -171,7 +144,6 @@ Namespace DevExpress.XtraBars.Docking
 
         Private _form As Control
 
-        Public Event ActivePanelChanged As EventHandler
         Public Event VisibilityChanged As EventHandler
 
         Public Sub New()
@@ -187,8 +159,6 @@ Namespace DevExpress.XtraBars.Docking
         Public Property Style As DevExpress.XtraBars.Docking2010.Views.DockingViewStyle
         Public Property Images As Object
         Public Property Controller As Object
-        Public Property ActivePanel As DockPanel
-        Public Property AutoHideSpeed As Integer = 1
         Public Property Tag As Object
 
         Public Property Form As Control
@@ -198,12 +168,6 @@ Namespace DevExpress.XtraBars.Docking
             Set(value As Control)
                 _form = value
             End Set
-        End Property
-
-        Public ReadOnly Property RootPanels As IList(Of DockPanel)
-            Get
-                Return Panels
-            End Get
         End Property
 
         Public Function AddPanel(dock As DockingStyle) As DockPanel
@@ -217,12 +181,6 @@ Namespace DevExpress.XtraBars.Docking
             Return p
         End Function
 
-        Public Sub RemovePanel(p As DockPanel)
-            If p Is Nothing Then Return
-            Panels.Remove(p)
-            If p.Parent IsNot Nothing Then p.Parent.Controls.Remove(p)
-        End Sub
-
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
         Public Sub EndInit() Implements ISupportInitialize.EndInit
@@ -230,8 +188,6 @@ Namespace DevExpress.XtraBars.Docking
         Public Sub BeginUpdate()
         End Sub
         Public Sub EndUpdate()
-        End Sub
-        Public Sub ForceInitialize()
         End Sub
     End Class
 
@@ -271,10 +227,7 @@ Namespace DevExpress.XtraBars.Docking2010
 
         Public Property ClientControl As Control
         Public Property ContainerControl As Control
-        Public Property MdiParent As Form
         Public Property MenuManager As Object
-        Public Property BarAndDockingController As Object
-        Public Property ShowThumbnailsInTaskBar As DefaultBoolean
         Public Property Tag As Object
         Public ReadOnly Property ViewCollection As New ViewCollection()
 
@@ -343,11 +296,7 @@ Namespace DevExpress.XtraBars.Docking2010.Views
         Public Property Manager As DocumentManager
         Public Property Caption As String = ""
         Public Property Tag As Object
-        Public Property UseLoadingIndicator As DefaultBoolean
-        Public Property UseDocumentSelector As DefaultBoolean
-        Public Property FloatingDocumentContainer As Object
         Public ReadOnly Property Documents As New List(Of Object)
-        Public ReadOnly Property AppearanceCaption As New AppearanceObject()
         Public MustOverride ReadOnly Property Type As ViewType
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -384,34 +333,6 @@ End Namespace
 
 Namespace DevExpress.XtraBars.Docking2010.Views.Widget
 
-    Public Enum LayoutMode
-        StackLayout = 0
-        TableLayout = 1
-        FlowLayout = 2
-        FreeLayout = 3
-    End Enum
-
-    Public Class WidgetView
-        Inherits DevExpress.XtraBars.Docking2010.Views.BaseView
-
-        Public Sub New()
-        End Sub
-        Public Sub New(container As IContainer)
-            MyBase.New(container)
-        End Sub
-
-        Public Property LayoutMode As LayoutMode
-        Public Property AllowDocumentStateChangeAnimation As DefaultBoolean
-        Public Property DocumentSpacing As Integer
-        Public ReadOnly Property StackGroups As New List(Of Object)
-
-        Public Overrides ReadOnly Property Type As DevExpress.XtraBars.Docking2010.Views.ViewType
-            Get
-                Return DevExpress.XtraBars.Docking2010.Views.ViewType.Widget
-            End Get
-        End Property
-    End Class
-
 End Namespace
 
 Namespace DevExpress.XtraBars.Docking2010.Views.WindowsUI
@@ -427,17 +348,13 @@ Namespace DevExpress.XtraBars.Docking2010.Views.WindowsUI
         Public Property Caption As String = ""
         Public Property Description As String = ""
         Public Property ButtonSize As Size
-        Public Property AllowHtmlDraw As DefaultBoolean
         Public ReadOnly Property Appearance As New AppearanceObject()
-        Public ReadOnly Property AppearanceCaption As New AppearanceObject()
-        Public ReadOnly Property AppearanceDescription As New AppearanceObject()
     End Class
 
     Public Class FlyoutAction
         Public Property Caption As String = ""
         Public Property Description As String = ""
         Public Property Image As Image
-        Public ReadOnly Property Commands As New List(Of Object)
     End Class
 
 End Namespace

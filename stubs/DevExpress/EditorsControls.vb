@@ -125,7 +125,6 @@ Namespace DevExpress.XtraEditors.Controls
         Public Property SuperTip As SuperToolTip
         Public Property ToolTipAnchor As ToolTipAnchor
         Public Property Index As Integer
-        Public Property IsDefaultButton As Boolean
 
         Public Property Caption As String
             Get
@@ -300,13 +299,6 @@ Namespace DevExpress.XtraEditors.Mask
         Custom = 8
     End Enum
 
-    Public Enum AutoCompleteType
-        [Default] = 0
-        None = 1
-        Strong = 2
-        Optimistic = 3
-    End Enum
-
     ''' <summary>Input mask of a text editor. A Numeric mask lets only numbers be typed.</summary>
     Public Class MaskProperties
         Public Event Changed As EventHandler
@@ -333,13 +325,7 @@ Namespace DevExpress.XtraEditors.Mask
             End Set
         End Property
 
-        Public Property UseMaskAsDisplayFormat As Boolean
-        Public Property BeepOnError As Boolean
-        Public Property AutoComplete As AutoCompleteType
-        Public Property SaveLiteral As Boolean = True
-        Public Property ShowPlaceHolders As Boolean = True
         Public Property PlaceHolder As Char = "_"c
-        Public Property IgnoreMaskBlank As Boolean = True
 
         ''' <summary>True when the typed character may go in under this mask.</summary>
         Public Function AcceptsChar(c As Char) As Boolean

@@ -52,15 +52,7 @@ Namespace DevExpress.XtraEditors
         Public Shared Property AllowHoverAnimation As DefaultBoolean = DefaultBoolean.Default
         Public Shared Property PopupAnimation As PopupAnimation = PopupAnimation.Default
         Public Shared Property DefaultFont As Font
-        Public Shared Property DefaultMenuFont As Font
-        Public Shared Property ForceDirectXPaint As Boolean
-        Public Shared Property UseDXDialogs As DefaultBoolean
-        Public Shared Property AllowFormSkins As Boolean = True
         Public Shared Sub SetDPIAware()
-        End Sub
-        Public Shared Sub EnableFormSkins()
-        End Sub
-        Public Shared Sub ForceDirectXPaintOn()
         End Sub
     End Class
 
@@ -76,10 +68,6 @@ Namespace DevExpress.XtraEditors
 
         Public ReadOnly Property LookAndFeel As DevExpress.LookAndFeel.UserLookAndFeel = New DevExpress.LookAndFeel.UserLookAndFeel(Me)
         Public ReadOnly Property Appearance As New AppearanceObject()
-        Public Property FormBorderEffect As Object
-        Public Property AllowFormSkin As Boolean = True
-        Public Property ShowMdiChildCaptionInParentTitle As Boolean
-        Public Property HtmlText As String
 
         Protected Overrides Sub OnLoad(e As EventArgs)
             Appearance.ApplyTo(Me)
@@ -104,7 +92,6 @@ Namespace DevExpress.XtraEditors
 
         Public ReadOnly Property LookAndFeel As DevExpress.LookAndFeel.UserLookAndFeel = New DevExpress.LookAndFeel.UserLookAndFeel(Me)
         Public ReadOnly Property Appearance As New AppearanceObject()
-        Public Property HtmlTemplates As Object
     End Class
 
     ''' <summary>A panel (Windows Forms Panel) with a DevExpress border style.</summary>
@@ -131,9 +118,6 @@ Namespace DevExpress.XtraEditors
 
         Public ReadOnly Property Appearance As New AppearanceObject()
         Public ReadOnly Property LookAndFeel As DevExpress.LookAndFeel.UserLookAndFeel = New DevExpress.LookAndFeel.UserLookAndFeel(Me)
-        Public Property ContentImage As Image
-        Public Property ContentImageAlignment As ContentAlignment
-        Public Property AllowTouchScroll As Boolean
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
@@ -158,13 +142,8 @@ Namespace DevExpress.XtraEditors
         Public ReadOnly Property AppearanceHovered As New AppearanceObject()
         Public ReadOnly Property AppearanceDisabled As New AppearanceObject()
         Public Property StyleController As Object
-        Public Property AllowHtmlString As Boolean
-        Public Property LineVisible As Boolean
-        Public Property ShowLineShadow As Boolean
         Public Property SuperTip As SuperToolTip
         Public Property ImageOptions As New ImageOptions()
-        Public Property LineOrientation As Object
-        Public Property LineLocation As Object
 
         Public Shadows Property AutoSizeMode As LabelAutoSizeMode
             Get
@@ -196,7 +175,6 @@ Namespace DevExpress.XtraEditors
     Public Class SimpleButtonImageOptions
         Inherits ImageOptions
         Public Property Location As ImageLocation
-        Public Property ImageToTextIndent As Integer
     End Class
 
     ''' <summary>A push button (Windows Forms Button).</summary>
@@ -225,7 +203,6 @@ Namespace DevExpress.XtraEditors
         Public Property AllowFocus As Boolean = True
         Public Property ShowFocusRectangle As DefaultBoolean = DefaultBoolean.Default
         Public Property AutoWidthInLayoutControl As Boolean
-        Public Property AllowHtmlDraw As DefaultBoolean
         Public Property AllowGlyphSkinning As DefaultBoolean
         Public Property ToolTip As String
 
@@ -288,12 +265,9 @@ Namespace DevExpress.XtraEditors
         End Sub
 
         Public Property BorderStyle As BorderStyles
-        Public Property ButtonsStyle As BorderStyles
         Public ReadOnly Property Appearance As New AppearanceObject()
         Public ReadOnly Property AppearanceFocused As New AppearanceObject()
         Public ReadOnly Property AppearanceDisabled As New AppearanceObject()
-        Public ReadOnly Property AppearanceDropDown As New AppearanceObject()
-        Public ReadOnly Property AppearanceReadOnly As New AppearanceObject()
         Public ReadOnly Property LookAndFeel As New DevExpress.LookAndFeel.UserLookAndFeel(Nothing)
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -307,9 +281,6 @@ Namespace DevExpress.XtraEditors
     Public NotInheritable Class XtraMessageBox
         Private Sub New()
         End Sub
-
-        Public Shared Property AllowHtmlText As Boolean
-        Public Shared Property SmartTextWrap As Boolean
 
         Public Shared Function Show(text As String) As DialogResult
             Return MessageBox.Show(text)
@@ -362,7 +333,6 @@ Namespace DevExpress.XtraEditors
     Public MustInherit Class FormatConditionRuleAppearanceBase
         Inherits FormatConditionRuleBase
         Public ReadOnly Property Appearance As New AppearanceObjectEx()
-        Public Property PredefinedName As String = ""
     End Class
 
     ''' <summary>Rule "value compared with Value1 (and Value2)" or an expression; IsFit tells whether a value fits.</summary>

@@ -69,12 +69,9 @@ Namespace DevExpress.XtraEditors
         Public Property MenuManager As Object
         Public Property ToolTip As String
         Public Property SuperTip As SuperToolTip
-        Public Property ToolTipController As Object
         Public Property AutoSizeInLayoutControl As Boolean
-        Public Property EnterMoveNextControl As Boolean
         Public Property IsModified As Boolean
         Public Property ErrorText As String
-        Public Property ErrorIconAlignment As ErrorIconAlignment
 
         Public Overridable ReadOnly Property EditorTypeName As String
             Get
@@ -165,10 +162,6 @@ Namespace DevExpress.XtraEditors
             MyBase.OnGotFocus(e)
             If InnerControl IsNot Nothing AndAlso Not InnerControl.Focused AndAlso InnerControl.CanFocus Then InnerControl.Focus()
         End Sub
-
-        Public Overridable Function DoValidate() As Boolean
-            Return True
-        End Function
 
         Public Sub Reset()
             EditValue = Nothing
@@ -267,12 +260,6 @@ Namespace DevExpress.XtraEditors
             TextBox.SelectAll()
         End Sub
 
-        Public ReadOnly Property MaskBox As System.Windows.Forms.TextBox
-            Get
-                Return TextBox
-            End Get
-        End Property
-
         ''' <summary>The value for a typed text; False when the text is not (yet) a value (EditValue stays).</summary>
         Protected Overridable Function TryParseText(text As String, ByRef value As Object) As Boolean
             If Properties.Mask.MaskType = DevExpress.XtraEditors.Mask.MaskType.Numeric Then
@@ -334,7 +321,6 @@ Namespace DevExpress.XtraEditors
             End If
             OnTextChanged(EventArgs.Empty)
         End Sub
-
 
         Private Sub InnerKeyPress(sender As Object, e As KeyPressEventArgs)
             If Not Properties.Mask.AcceptsChar(e.KeyChar) Then e.Handled = True
@@ -608,11 +594,6 @@ Namespace DevExpress.XtraEditors
             End If
         End Sub
 
-        Public ReadOnly Property IsPopupOpen As Boolean
-            Get
-                Return _popup IsNot Nothing AndAlso _popup.Visible
-            End Get
-        End Property
     End Class
 
     ''' <summary>A date editor: type a date or pick one from the calendar; blank is allowed (EditValue Nothing).</summary>

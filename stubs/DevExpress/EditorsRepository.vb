@@ -24,13 +24,9 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property AutoHeight As Boolean = True
         Public Property Tag As Object
         Public Property BorderStyle As BorderStyles
-        Public Property AllowFocused As Boolean = True
-        Public Property AllowMouseWheel As Boolean = True
-        Public Property AccessibleName As String
         Public ReadOnly Property Appearance As New AppearanceObject()
         Public ReadOnly Property AppearanceFocused As New AppearanceObject()
         Public ReadOnly Property AppearanceDisabled As New AppearanceObject()
-        Public ReadOnly Property AppearanceReadOnly As New AppearanceObject()
         Public ReadOnly Property DisplayFormat As New FormatInfo()
         Public ReadOnly Property EditFormat As New FormatInfo()
         Public Property ExportMode As Object
@@ -162,9 +158,7 @@ Namespace DevExpress.XtraEditors.Repository
 
         Public ReadOnly Property Mask As New DevExpress.XtraEditors.Mask.MaskProperties()
         Public Property AllowNullInput As DefaultBoolean = DefaultBoolean.Default
-        Public Property ValidateOnEnterKey As Boolean
         Public Property UseSystemPasswordChar As Boolean
-        Public Property AutoSelectAllOnFocus As Boolean
 
         Public Property MaxLength As Integer
             Get
@@ -256,7 +250,6 @@ Namespace DevExpress.XtraEditors.Repository
         End Sub
 
         Public ReadOnly Property Buttons As New EditorButtonCollection()
-        Public Property ButtonsStyle As BorderStyles
 
         Public Overrides ReadOnly Property EditorTypeName As String
             Get
@@ -291,9 +284,6 @@ Namespace DevExpress.XtraEditors.Repository
     Public Class RepositoryItemPopupBase
         Inherits RepositoryItemButtonEdit
         Public Property AllowDropDownWhenReadOnly As DefaultBoolean = DefaultBoolean.Default
-        Public Property ShowDropDown As Object
-        Public Property PopupSizeable As Boolean
-        Public Property CloseUpKey As KeyShortcut
     End Class
 
     ''' <summary>Settings of the time part of a date editor's calendar.</summary>
@@ -305,14 +295,8 @@ Namespace DevExpress.XtraEditors.Repository
         Inherits RepositoryItemPopupBase
 
         Public ReadOnly Property CalendarTimeProperties As New RepositoryItemTimeEdit()
-        Public Property NullDate As Object
         Public Property MinValue As DateTime = DateTime.MinValue
         Public Property MaxValue As DateTime = DateTime.MinValue
-        Public Property ShowClear As Boolean = True
-        Public Property ShowToday As Boolean = True
-        Public Property CalendarView As Object
-        Public Property VistaDisplayMode As DefaultBoolean
-        Public Property VistaEditTime As DefaultBoolean
 
         Public Sub New()
             AllowNullInput = DefaultBoolean.True
@@ -348,7 +332,6 @@ Namespace DevExpress.XtraEditors.Repository
         Public ReadOnly Property Items As New ComboBoxItemCollection()
         Public Property DropDownRows As Integer = 7
         Public Property Sorted As Boolean
-        Public Property CycleOnDblClick As Boolean = True
 
         Public Overrides ReadOnly Property EditorTypeName As String
             Get
@@ -380,7 +363,6 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property WordWrap As Boolean = True
         Public Property AcceptsReturn As Boolean = True
         Public Property AcceptsTab As Boolean
-        Public Property LinesCount As Integer
 
         Public Overrides ReadOnly Property EditorTypeName As String
             Get
@@ -403,10 +385,6 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property AllowGrayed As Boolean
         Public Property GlyphAlignment As HorzAlignment
         Public Property ValueChecked As Object = True
-        Public Property ValueUnchecked As Object = False
-        Public Property ValueGrayed As Object
-        Public Property CheckBoxOptions As Object
-        Public Property CheckStyle As Object
 
         Public Property Caption As String
             Get
@@ -448,7 +426,6 @@ Namespace DevExpress.XtraEditors.Repository
 
         Public Property GlyphAlignment As HorzAlignment
         Public Property ValueOn As Object = True
-        Public Property ValueOff As Object = False
 
         Public Property OnText As String
             Get

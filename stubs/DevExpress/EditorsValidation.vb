@@ -56,7 +56,6 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
             Me.ErrorType = errorType
         End Sub
         Public ReadOnly Property ErrorType As ErrorType
-        Public Property ErrorIcon As Image
         Public Property ErrorSvgIcon As DevExpress.Utils.Svg.SvgImage
     End Class
 
@@ -66,7 +65,6 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
     Public MustInherit Class ValidationRuleBase
         Public Property ErrorText As String = ""
         Public Property ErrorType As ErrorType = ErrorType.Default
-        Public Property CaseSensitive As Boolean
         Public MustOverride Function Validate(control As Control, value As Object) As Boolean
     End Class
 
@@ -136,7 +134,6 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
 
         Public Property ContainerControl As ContainerControl
         Public Property DataSource As Object
-        Public Property DataMember As String
 
         Friend Shared Function RequestIcon(t As ErrorType) As GetErrorIconEventArgs
             Dim e As New GetErrorIconEventArgs(t)
@@ -159,33 +156,6 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
             RequestIcon(errorType)
             _provider.SetError(control, errorText)
         End Sub
-
-        Public Function GetError(control As Control) As String
-            Dim kv As KeyValuePair(Of String, ErrorType)
-            Return If(_errors.TryGetValue(control, kv), kv.Key, "")
-        End Function
-
-        Public Function GetErrorType(control As Control) As ErrorType
-            Dim kv As KeyValuePair(Of String, ErrorType)
-            Return If(_errors.TryGetValue(control, kv), kv.Value, ErrorType.None)
-        End Function
-
-        Public ReadOnly Property HasErrors As Boolean
-            Get
-                Return _errors.Count > 0
-            End Get
-        End Property
-
-        Public Sub ClearErrors()
-            For Each c In _errors.Keys.ToList()
-                _provider.SetError(c, "")
-            Next
-            _errors.Clear()
-        End Sub
-
-        Public Function GetControlsWithError() As IList(Of Control)
-            Return _errors.Keys.ToList()
-        End Function
 
         Protected Overrides Sub Dispose(disposing As Boolean)
             If disposing Then _provider.Dispose()
@@ -236,10 +206,6 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
             Return If(_rules.TryGetValue(control, r), r, Nothing)
         End Function
 
-        Public Sub RemoveValidationRule(control As Control)
-            SetValidationRule(control, Nothing)
-        End Sub
-
         ''' <summary>Validates every control with a rule; True when all pass.</summary>
         Public Function Validate() As Boolean
             Dim ok = True
@@ -280,9 +246,6 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
         Public Sub RemoveControlError(control As Control)
             _invalid.Remove(control)
             _marks.SetError(control, "", ErrorType.None)
-        End Sub
-
-        Public Sub SetIconAlignment(control As Control, alignment As ErrorIconAlignment)
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit

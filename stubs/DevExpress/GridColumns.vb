@@ -30,11 +30,7 @@ Namespace DevExpress.XtraGrid.Columns
             End Set
         End Property
         Public Property AllowSort As DefaultBoolean = DefaultBoolean.Default
-        Public Property AllowMove As Boolean = True
-        Public Property AllowSize As Boolean = True
         Public Property AllowFocus As Boolean = True
-        Public Property AllowGroup As DefaultBoolean = DefaultBoolean.Default
-        Public Property AllowShowHide As Boolean = True
         Public Property ShowInCustomizationForm As Boolean = True
         Public Property ShowCaption As Boolean = True
         Public Property FixedWidth As Boolean
@@ -75,16 +71,13 @@ Namespace DevExpress.XtraGrid.Columns
         Public Property Name As String = ""
         Public Property Tag As Object
         Public Property MinWidth As Integer
-        Public Property MaxWidth As Integer
         Public Property ToolTip As String
         Public Property UnboundType As Object
-        Public Property UnboundExpression As String
         Public Property ShowButtonMode As DevExpress.XtraGrid.Views.Base.ShowButtonModeEnum
         Public Property Fixed As Object
         Public Property GroupIndex As Integer = -1
         Public Property ImageOptions As New DevExpress.Utils.ImageOptions()
         Public ReadOnly Property OptionsColumn As New OptionsColumn()
-        Public ReadOnly Property OptionsFilter As New Object()
         Public ReadOnly Property DisplayFormat As New FormatInfo()
         Public ReadOnly Property AppearanceCell As New AppearanceObject()
         Public ReadOnly Property AppearanceHeader As New AppearanceObject()
@@ -204,13 +197,6 @@ Namespace DevExpress.XtraGrid.Columns
             End Get
         End Property
 
-        Public ReadOnly Property AbsoluteIndex As Integer
-            Get
-                If View Is Nothing Then Return -1
-                Return View.Columns.IndexOf(Me)
-            End Get
-        End Property
-
         ''' <summary>True when the user may edit the column's cells.</summary>
         Friend ReadOnly Property IsEditable As Boolean
             Get
@@ -220,9 +206,6 @@ Namespace DevExpress.XtraGrid.Columns
 
         Friend Sub OnChanged(structural As Boolean)
             View?.OnColumnChanged(Me, structural)
-        End Sub
-
-        Public Sub BestFit()
         End Sub
 
         Public Overrides Function ToString() As String

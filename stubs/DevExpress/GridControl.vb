@@ -40,8 +40,6 @@ Namespace DevExpress.XtraGrid
         Implements DevExpress.XtraPrinting.IXlsxExportSource
 
         Public Const InvalidRowHandle As Integer = Integer.MinValue
-        Public Const NewItemRowHandle As Integer = Integer.MinValue + 1
-        Public Const AutoFilterRowHandle As Integer = Integer.MinValue + 2
 
         Friend ReadOnly InnerGrid As GridInnerDataGridView
         Private _mainView As DevExpress.XtraGrid.Views.Base.BaseView
@@ -92,20 +90,9 @@ Namespace DevExpress.XtraGrid
             End Get
         End Property
 
-        Public ReadOnly Property FocusedView As DevExpress.XtraGrid.Views.Base.BaseView
-            Get
-                Return _mainView
-            End Get
-        End Property
-
         Public ReadOnly Property ViewCollection As New ViewRepositoryCollection()
         Public ReadOnly Property RepositoryItems As New DevExpress.XtraEditors.Repository.RepositoryItemCollection()
-        Public ReadOnly Property LevelTree As New Object()
-        Public Property ExternalRepository As Object
         Public Property MenuManager As Object
-        Public Property UseEmbeddedNavigator As Boolean
-        Public Property ShowOnlyPredefinedDetails As Boolean
-        Public Property DataMember As String = ""
 
         ''' <summary>A DataTable (or DataView/DataSet) or a list of objects; the main view shows it at once.</summary>
         <DefaultValue(CType(Nothing, Object))>
@@ -118,13 +105,6 @@ Namespace DevExpress.XtraGrid
                 _mainView?.OnDataSourceChanged()
             End Set
         End Property
-
-        Public Sub RefreshDataSource()
-            _mainView?.OnDataSourceChanged()
-        End Sub
-
-        Public Sub ForceInitialize()
-        End Sub
 
         Public Sub BeginUpdate()
             SuspendLayout()
@@ -154,9 +134,6 @@ Namespace DevExpress.XtraGrid
             If gv Is Nothing Then Return New List(Of Object())
             Return gv.GetExportRows()
         End Function
-
-        Public Sub ShowPrintPreview()
-        End Sub
 
         Public Sub ExportToXlsx(path As String)
             Throw New NotSupportedException("GridControl.ExportToXlsx: use DevExpress.XtraPrinting links.")
@@ -195,10 +172,7 @@ Namespace DevExpress.XtraGrid
     Public Class GridFormatRule
         Public Property Name As String = ""
         Public Property Column As GridColumn
-        Public Property ColumnApplyTo As GridColumn
-        Public Property ApplyToRow As Boolean
         Public Property Enabled As Boolean = True
-        Public Property StopIfTrue As Boolean
         Public Property Rule As Object
         Public Property Tag As Object
     End Class
@@ -327,16 +301,6 @@ Namespace DevExpress.XtraGrid.Views.Grid.ViewInfo
         Public Property InColumnPanel As Boolean
         Public Property InRowCheckSelector As Boolean
         Friend Property DgvColumnIndex As Integer = -1
-        Public ReadOnly Property InDataRow As Boolean
-            Get
-                Return InRow AndAlso RowHandle >= 0
-            End Get
-        End Property
-        Public ReadOnly Property IsValid As Boolean
-            Get
-                Return View IsNot Nothing
-            End Get
-        End Property
     End Class
 
     ''' <summary>Geometry of a grid view; GetGridCellInfo gives a cell's rectangle and its editor layout.</summary>

@@ -47,7 +47,6 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public Property DisplayText As String
         Public ReadOnly Property ListSourceRowIndex As Integer
         Public ReadOnly Property RowHandle As Integer
-        Public ReadOnly Property IsForGroupRow As Boolean
     End Class
 
     Public Delegate Sub CustomColumnDisplayTextEventHandler(sender As Object, e As CustomColumnDisplayTextEventArgs)
@@ -55,17 +54,11 @@ Namespace DevExpress.XtraGrid.Views.Base
     Public Class ColumnViewOptionsLayout
         Public Property StoreAllOptions As Boolean
         Public Property StoreDataSettings As Boolean = True
-        Public Property StoreAppearance As Boolean
-        Public Property StoreVisualOptions As Boolean = True
         Public ReadOnly Property Columns As New ColumnLayoutOptions()
     End Class
 
     Public Class ColumnLayoutOptions
-        Public Property StoreLayout As Boolean = True
-        Public Property AddNewColumns As Boolean = True
-        Public Property RemoveOldColumns As Boolean = True
         Public Property StoreAllOptions As Boolean
-        Public Property StoreAppearance As Boolean
     End Class
 
     ''' <summary>Base of the views a GridControl shows.</summary>
@@ -80,7 +73,6 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public Property Tag As Object
         Public Property ViewCaption As String = ""
         Public Property BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles
-        Public Property DetailHeight As Integer = 350
 
         Public Property GridControl As GridControl
             Get
@@ -139,18 +131,6 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public Overridable Sub RestoreLayoutFromStream(stream As IO.Stream)
         End Sub
 
-        Public Sub SaveLayoutToXml(path As String)
-            Using fs As New IO.FileStream(path, IO.FileMode.Create)
-                SaveLayoutToStream(fs)
-            End Using
-        End Sub
-
-        Public Sub RestoreLayoutFromXml(path As String)
-            If Not IO.File.Exists(path) Then Return
-            Using fs As New IO.FileStream(path, IO.FileMode.Open, IO.FileAccess.Read)
-                RestoreLayoutFromStream(fs)
-            End Using
-        End Sub
     End Class
 
     ''' <summary>A view with columns.</summary>
@@ -164,8 +144,6 @@ Namespace DevExpress.XtraGrid.Views.Base
         Public ReadOnly Property Columns As GridColumnCollection
         Public ReadOnly Property FormatRules As New GridFormatRuleCollection()
         Public ReadOnly Property OptionsLayout As New ColumnViewOptionsLayout()
-        Public Property ActiveFilterString As String = ""
-        Public Property ActiveFilterEnabled As Boolean = True
 
         Friend Overridable Sub OnColumnChanged(col As GridColumn, structural As Boolean)
         End Sub
@@ -181,11 +159,6 @@ Namespace DevExpress.XtraGrid.Views.Base
             OnSortChanged(Nothing)
         End Sub
 
-        Public Sub ClearColumnsFilter()
-        End Sub
-
-        Public Sub PopulateColumns()
-        End Sub
     End Class
 
 End Namespace
@@ -228,21 +201,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             End Set
         End Property
         Public Property EnableAppearanceEvenRow As Boolean
-        Public Property EnableAppearanceOddRow As Boolean
         Public Property ShowButtonMode As DevExpress.XtraGrid.Views.Base.ShowButtonModeEnum
         Public Property ShowGroupPanel As Boolean = True
-        Public Property ShowViewCaption As Boolean
-        Public Property ShowFooter As Boolean
-        Public Property ShowColumnHeaders As Boolean = True
-        Public Property ShowHorizontalLines As DefaultBoolean = DefaultBoolean.Default
-        Public Property ShowVerticalLines As DefaultBoolean = DefaultBoolean.Default
-        Public Property RowAutoHeight As Boolean
-        Public Property ShowAutoFilterRow As Boolean
-        Public Property ShowDetailButtons As Boolean = True
-        Public Property ColumnHeaderAutoHeight As DefaultBoolean = DefaultBoolean.Default
-        Public Property BestFitMaxRowCount As Integer = -1
-        Public Property NewItemRowPosition As Object
-        Public Property ShowErrorPanel As DefaultBoolean = DefaultBoolean.Default
     End Class
 
     Public Class GridOptionsSelection
@@ -250,14 +210,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Private _multiSelect As Boolean
         Private _mode As GridMultiSelectMode
         Public Property EnableAppearanceFocusedCell As Boolean = True
-        Public Property EnableAppearanceFocusedRow As Boolean = True
-        Public Property EnableAppearanceHideSelection As Boolean = True
-        Public Property ShowCheckBoxSelectorInColumnHeader As DefaultBoolean = DefaultBoolean.Default
-        Public Property ShowCheckBoxSelectorInGroupRow As DefaultBoolean = DefaultBoolean.Default
-        Public Property ResetSelectionClickOutsideCheckboxSelector As Boolean
         Public Property CheckBoxSelectorColumnWidth As Integer = 30
-        Public Property UseIndicatorForSelection As Boolean = True
-        Public Property InvertSelection As Boolean
         Public Property MultiSelect As Boolean
             Get
                 Return _multiSelect
@@ -280,67 +233,31 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
     Public Class GridOptionsBehavior
         Public Property AllowDeleteRows As DefaultBoolean = DefaultBoolean.Default
-        Public Property AllowAddRows As DefaultBoolean = DefaultBoolean.Default
         Public Property Editable As Boolean = True
         Public Property [ReadOnly] As Boolean
         Public Property AutoPopulateColumns As Boolean = True
-        Public Property EditorShowMode As Object
-        Public Property AllowIncrementalSearch As Boolean
-        Public Property ImmediateUpdateRowPosition As Boolean = True
     End Class
 
     Public Class GridOptionsCustomization
         Public Property AllowSort As Boolean = True
-        Public Property AllowFilter As Boolean = True
-        Public Property AllowGroup As Boolean = True
         Public Property AllowColumnMoving As Boolean = True
         Public Property AllowColumnResizing As Boolean = True
         Public Property AllowQuickHideColumns As Boolean = True
-        Public Property AllowRowSizing As Boolean
-        Public Property CustomizationFormSearchBoxVisible As Boolean
     End Class
 
     Public Class GridOptionsDetail
         Public Property EnableMasterViewMode As Boolean = True
-        Public Property ShowDetailTabs As Boolean = True
-        Public Property SmartDetailExpand As Boolean = True
     End Class
 
     Public Class GridOptionsMenu
         Public Property EnableColumnMenu As Boolean = True
-        Public Property EnableFooterMenu As Boolean = True
-        Public Property EnableGroupPanelMenu As Boolean = True
-        Public Property ShowAutoFilterRowItem As Boolean = True
-    End Class
-
-    Public Class GridOptionsPrint
-        Public Property PrintHeader As Boolean = True
-        Public Property AutoWidth As Boolean = True
-        Public Property PrintSelectedRowsOnly As Boolean
-        Public Property ExpandAllDetails As Boolean
-    End Class
-
-    Public Class GridOptionsFind
-        Public Property AlwaysVisible As Boolean
-        Public Property AllowFindPanel As Boolean = True
     End Class
 
     Public Class GridViewAppearances
         Public ReadOnly Property ViewCaption As New AppearanceObject()
         Public ReadOnly Property Row As New AppearanceObject()
-        Public ReadOnly Property EvenRow As New AppearanceObject()
-        Public ReadOnly Property OddRow As New AppearanceObject()
-        Public ReadOnly Property HeaderPanel As New AppearanceObject()
         Public ReadOnly Property FocusedRow As New AppearanceObject()
-        Public ReadOnly Property FocusedCell As New AppearanceObject()
-        Public ReadOnly Property SelectedRow As New AppearanceObject()
-        Public ReadOnly Property HideSelectionRow As New AppearanceObject()
         Public ReadOnly Property Empty As New AppearanceObject()
-        Public ReadOnly Property GroupPanel As New AppearanceObject()
-        Public ReadOnly Property GroupRow As New AppearanceObject()
-        Public ReadOnly Property FooterPanel As New AppearanceObject()
-        Public ReadOnly Property HorzLine As New AppearanceObject()
-        Public ReadOnly Property VertLine As New AppearanceObject()
     End Class
 
     ''' <summary>A click on a data cell: the row handle, the column and the point (GridControl coordinates).</summary>
@@ -438,17 +355,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public ReadOnly Property OptionsCustomization As New GridOptionsCustomization()
         Public ReadOnly Property OptionsDetail As New GridOptionsDetail()
         Public ReadOnly Property OptionsMenu As New GridOptionsMenu()
-        Public ReadOnly Property OptionsPrint As New GridOptionsPrint()
-        Public ReadOnly Property OptionsFind As New GridOptionsFind()
         Public ReadOnly Property Appearance As New GridViewAppearances()
-        Public ReadOnly Property AppearancePrint As New GridViewAppearances()
         Public Property FocusRectStyle As DrawFocusRectStyle = DrawFocusRectStyle.CellFocus
-        Public Property RowHeight As Integer = -1
-        Public Property ColumnPanelRowHeight As Integer = -1
-        Public Property IndicatorWidth As Integer = -1
-        Public Property GroupPanelText As String = ""
-        Public Property LevelIndent As Integer = -1
-        Public Property PreviewFieldName As String = ""
 #End Region
 
 #Region "Attach to the GridControl"
@@ -614,12 +522,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             End Get
         End Property
 
-        Public ReadOnly Property DataRowCount As Integer
-            Get
-                Return _order.Count
-            End Get
-        End Property
-
         Public ReadOnly Property RowCount As Integer
             Get
                 Return _order.Count
@@ -630,22 +532,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return rowHandle >= 0 AndAlso rowHandle < _order.Count
         End Function
 
-        Public Function IsDataRow(rowHandle As Integer) As Boolean
-            Return IsValidRowHandle(rowHandle)
-        End Function
-
-        Public Function IsGroupRow(rowHandle As Integer) As Boolean
-            Return False
-        End Function
-
         Public Function GetDataSourceRowIndex(rowHandle As Integer) As Integer
             If Not IsValidRowHandle(rowHandle) Then Return -1
             Return _order(rowHandle)
-        End Function
-
-        Public Function GetRowHandle(dataSourceIndex As Integer) As Integer
-            Dim h = _order.IndexOf(dataSourceIndex)
-            Return If(h < 0, GridControl.InvalidRowHandle, h)
         End Function
 
         Public Function GetRow(rowHandle As Integer) As Object
@@ -656,14 +545,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Function GetDataRow(rowHandle As Integer) As DataRow
             Dim drv = TryCast(GetRow(rowHandle), DataRowView)
             Return drv?.Row
-        End Function
-
-        Public Function GetFocusedRow() As Object
-            Return GetRow(FocusedRowHandle)
-        End Function
-
-        Public Function GetFocusedDataRow() As DataRow
-            Return GetDataRow(FocusedRowHandle)
         End Function
 
         Private Function FindColumn(fieldName As String) As GridColumn
@@ -686,19 +567,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return GridDataAccess.GetFieldValue(GetRow(rowHandle), column.FieldName)
         End Function
 
-        Public Function GetFocusedRowCellValue(fieldName As String) As Object
-            Return GetRowCellValue(FocusedRowHandle, fieldName)
-        End Function
-
-        Public Function GetFocusedRowCellValue(column As GridColumn) As Object
-            Return GetRowCellValue(FocusedRowHandle, column)
-        End Function
-
-        Public Function GetListSourceRowCellValue(listSourceRowIndex As Integer, fieldName As String) As Object
-            If _list Is Nothing OrElse listSourceRowIndex < 0 OrElse listSourceRowIndex >= _list.Count Then Return Nothing
-            Return GridDataAccess.GetFieldValue(_list(listSourceRowIndex), FieldOf(FindColumn(fieldName), fieldName))
-        End Function
-
         ''' <summary>Writes the value into the row's field (converted to the field's type) and raises CellValueChanged.</summary>
         Public Sub SetRowCellValue(rowHandle As Integer, fieldName As String, value As Object)
             Dim col = FindColumn(fieldName)
@@ -710,10 +578,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             SetCellValueInternal(rowHandle, column, column.FieldName, value)
         End Sub
 
-        Public Sub SetFocusedRowCellValue(fieldName As String, value As Object)
-            SetRowCellValue(FocusedRowHandle, fieldName, value)
-        End Sub
-
         Private Sub SetCellValueInternal(rowHandle As Integer, col As GridColumn, field As String, value As Object)
             Dim row = GetRow(rowHandle)
             If row Is Nothing Then Return
@@ -722,43 +586,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If col IsNot Nothing Then RaiseEvent CellValueChanged(Me, New DevExpress.XtraGrid.Views.Base.CellValueChangedEventArgs(rowHandle, col, GridDataAccess.GetFieldValue(row, field)))
         End Sub
 
-        Public Sub DeleteRow(rowHandle As Integer)
-            If Not IsValidRowHandle(rowHandle) Then Return
-            Dim idx = _order(rowHandle)
-            If TypeOf _list Is DataView Then
-                DirectCast(_list, DataView)(idx).Delete()
-            ElseIf Not _list.IsFixedSize AndAlso Not _list.IsReadOnly Then
-                _list.RemoveAt(idx)
-            End If
-            If _bindingList Is Nothing Then RefreshData()
-        End Sub
-
-        Public Sub DeleteSelectedRows()
-            For Each h In GetSelectedRows().OrderByDescending(Function(x) x)
-                DeleteRow(h)
-            Next
-        End Sub
-
-        Public Sub RefreshRow(rowHandle As Integer)
-            If _dgv IsNot Nothing AndAlso rowHandle >= 0 AndAlso rowHandle < _dgv.RowCount Then _dgv.InvalidateRow(rowHandle)
-        End Sub
-
         Public Sub ExpandAllGroups()
         End Sub
 
-        Public Sub CollapseAllGroups()
-        End Sub
-
-        Public Sub BestFitColumns()
-        End Sub
-
-        Public Sub MoveFirst()
-            FocusedRowHandle = 0
-        End Sub
-
-        Public Sub MoveLast()
-            FocusedRowHandle = RowCount - 1
-        End Sub
 #End Region
 
 #Region "Display text"
@@ -1128,12 +958,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             End Set
         End Property
 
-        Public ReadOnly Property IsEditing As Boolean
-            Get
-                Return _dgv IsNot Nothing AndAlso _dgv.IsCurrentCellInEditMode
-            End Get
-        End Property
-
         Public ReadOnly Property ActiveEditor As Control
             Get
                 Return If(_dgv Is Nothing, Nothing, _dgv.EditingControl)
@@ -1158,21 +982,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If _dgv IsNot Nothing AndAlso _dgv.IsCurrentCellInEditMode Then _dgv.EndEdit()
         End Sub
 
-        Public Sub HideEditor()
-            If _dgv IsNot Nothing AndAlso _dgv.IsCurrentCellInEditMode Then
-                _dgv.CancelEdit()
-                _dgv.EndEdit()
-            End If
-        End Sub
-
         Public Sub ShowEditor()
             If _dgv IsNot Nothing AndAlso _dgv.CurrentCell IsNot Nothing Then _dgv.BeginEdit(True)
         End Sub
-
-        Public Function UpdateCurrentRow() As Boolean
-            CloseEditor()
-            Return True
-        End Function
 
         Private Function EditText(col As GridColumn, value As Object) As String
             If value Is Nothing OrElse IsDBNull(value) Then Return ""
@@ -1473,19 +1285,9 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If _dgv IsNot Nothing Then _dgv.Focus() Else MyBase.Focus()
         End Sub
 
-        Public ReadOnly Property IsFocusedView As Boolean
-            Get
-                Return _dgv IsNot Nothing AndAlso _dgv.ContainsFocus
-            End Get
-        End Property
 #End Region
 
 #Region "Selection"
-        Public ReadOnly Property SelectedRowsCount As Integer
-            Get
-                Return _selected.Count
-            End Get
-        End Property
 
         Public Function IsRowSelected(rowHandle As Integer) As Boolean
             If Not IsValidRowHandle(rowHandle) Then Return False
@@ -1523,12 +1325,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If _selected.Count = 0 Then Return
             _selected.Clear()
             OnSelectionChanged(CollectionChangeAction.Refresh, GridControl.InvalidRowHandle)
-        End Sub
-
-        Public Sub SelectRows(startRowHandle As Integer, endRowHandle As Integer)
-            For h = Math.Min(startRowHandle, endRowHandle) To Math.Max(startRowHandle, endRowHandle)
-                SelectRow(h)
-            Next
         End Sub
 
         Private Sub OnSelectionChanged(action As CollectionChangeAction, controllerRow As Integer)
@@ -1740,11 +1536,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
         ''' <summary>Captions of the shown columns in display order (for the xlsx export).</summary>
         Public Function GetExportCaptions() As String()
             Return Columns.GetVisibleOrder().Select(Function(c) c.GetCaption).ToArray()
-        End Function
-
-        ''' <summary>The shown columns in display order.</summary>
-        Public Function GetVisibleColumns() As List(Of GridColumn)
-            Return Columns.GetVisibleOrder()
         End Function
 
         ''' <summary>One array per row (display order) with the shown columns' values: the cell value (DBNull as

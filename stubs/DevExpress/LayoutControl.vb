@@ -17,28 +17,13 @@ Namespace DevExpress.XtraLayout
 
     Public Class OptionsCustomizationForm
         Public Property DesignTimeCustomizationFormPositionAndSize As Rectangle?
-        Public Property ShowLoadButton As Boolean = True
-        Public Property ShowSaveButton As Boolean = True
-        Public Property ShowPropertyGrid As Boolean
-        Public Property EnableUndoManager As Boolean = True
     End Class
 
     Public Class OptionsFocus
         Public Property MoveFocusRightToLeft As Boolean
-        Public Property MoveFocusDirection As Object
-        Public Property EnableAutoTabOrder As Boolean = True
-        Public Property AllowFocusGroups As Boolean = True
-        Public Property AllowFocusControlOnLabelClick As Boolean
     End Class
 
     Public Class OptionsView
-        Public Property UseDefaultDragAndDropRendering As Boolean = True
-        Public Property AlwaysScrollActiveControlIntoView As Boolean = True
-        Public Property ShareLookAndFeelWithChildren As Boolean = True
-        Public Property UseParentAutoScaleFactor As Boolean
-        Public Property DrawItemBorders As Boolean
-        Public Property EnableIndentsInGroupsWithoutBorders As Boolean
-        Public Property AllowItemSkinning As Boolean = True
     End Class
 
     Public Class LayoutControl
@@ -75,8 +60,6 @@ Namespace DevExpress.XtraLayout
         Public ReadOnly Property OptionsView As New OptionsView()
         Public ReadOnly Property OptionsItemText As New OptionsItemText()
         Public ReadOnly Property Appearance As New Object()
-        Public Property AllowCustomization As Boolean = True
-        Public Property HiddenItems As New List(Of BaseLayoutItem)
         Public Property MenuManager As Object
         Public Property LookAndFeel As Object
 
@@ -118,14 +101,6 @@ Namespace DevExpress.XtraLayout
             End Get
         End Property
 
-        Public Function GetItemByControl(control As Control) As LayoutControlItem
-            For Each it In Items
-                Dim lci = TryCast(it, LayoutControlItem)
-                If lci IsNot Nothing AndAlso lci.Control Is control Then Return lci
-            Next
-            Return Nothing
-        End Function
-
 #Region "Init / update"
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
             _initializing += 1
@@ -143,10 +118,6 @@ Namespace DevExpress.XtraLayout
         Public Sub EndUpdate()
             _updating = Math.Max(0, _updating - 1)
             If _updating = 0 Then RequestLayout()
-        End Sub
-
-        Public Sub BestFit()
-            RequestLayout()
         End Sub
 
         Friend Sub OnItemAttached(item As BaseLayoutItem)
@@ -680,24 +651,6 @@ Namespace DevExpress.XtraLayout
             End Try
         End Sub
 
-        Public Sub SaveLayoutToXml(path As String)
-            Using fs As New IO.FileStream(path, IO.FileMode.Create)
-                SaveLayoutToStream(fs)
-            End Using
-        End Sub
-
-        Public Sub RestoreLayoutFromXml(path As String)
-            If Not IO.File.Exists(path) Then Return
-            Using fs As New IO.FileStream(path, IO.FileMode.Open, IO.FileAccess.Read)
-                RestoreLayoutFromStream(fs)
-            End Using
-        End Sub
-
-        Public Sub ShowCustomizationForm()
-        End Sub
-
-        Public Sub HideCustomizationForm()
-        End Sub
 #End Region
 
     End Class

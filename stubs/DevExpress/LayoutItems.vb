@@ -15,11 +15,6 @@ Namespace DevExpress.XtraLayout.Utils
         OnlyInRuntime = 3
     End Enum
 
-    Public Enum LayoutType
-        Horizontal = 0
-        Vertical = 1
-    End Enum
-
     ''' <summary>Inner/outer space of a layout item (left, right, top, bottom as in the designer code).</summary>
     Public Structure Padding
         Public Sub New(all As Integer)
@@ -77,22 +72,9 @@ Namespace DevExpress.XtraLayout
         Custom = 2
     End Enum
 
-    Public Enum LayoutMode
-        Regular = 0
-        Flow = 1
-        Table = 2
-    End Enum
-
     Public Class OptionsItemText
         Public Property TextAlignMode As TextAlignModeGroup = TextAlignModeGroup.UseParentOptions
         Public Property TextToControlDistance As Integer = 5
-        Public Property AlignControlsWithHiddenText As Boolean
-    End Class
-
-    Public Class BaseLayoutItemOptionsToolTip
-        Public Property ToolTip As String = ""
-        Public Property ToolTipTitle As String = ""
-        Public Property IconToolTip As String = ""
     End Class
 
     ''' <summary>Where an item lies after layout (BoundsRelativeToControl: in LayoutControl coordinates).</summary>
@@ -141,7 +123,6 @@ Namespace DevExpress.XtraLayout
         Public Property Tag As Object
         Public Property CustomizationFormText As String = ""
         Public Property AllowHotTrack As Boolean = True
-        Public Property AllowHide As Boolean = True
         Public Property ShowInCustomizationForm As Boolean = True
         Public Property TextAlignMode As TextAlignModeItem = TextAlignModeItem.UseParentOptions
         Public Property TextLocation As DevExpress.Utils.Locations
@@ -152,11 +133,8 @@ Namespace DevExpress.XtraLayout
         Public Property SizeConstraintsType As SizeConstraintsType
         Public Property Padding As New Utils.Padding(2)
         Public Property Spacing As New Utils.Padding(0)
-        Public Property StartNewLine As Boolean
         Public Property ImageOptions As New DevExpress.Utils.ImageOptions()
-        Public ReadOnly Property OptionsToolTip As New BaseLayoutItemOptionsToolTip()
         Public ReadOnly Property AppearanceItemCaption As New DevExpress.Utils.AppearanceObject()
-        Public ReadOnly Property AppearanceItemCaptionDisabled As New DevExpress.Utils.AppearanceObject()
         Public ReadOnly Property ViewInfo As BaseLayoutItemViewInfo
 
         Public Property Text As String
@@ -305,12 +283,6 @@ Namespace DevExpress.XtraLayout
             End Set
         End Property
 
-        Public ReadOnly Property IsGroup As Boolean
-            Get
-                Return TypeOf Me Is LayoutControlGroup
-            End Get
-        End Property
-
         Friend Function DesignLocationInControl() As Point
             Dim p = _location
             Dim g = _parent
@@ -329,14 +301,6 @@ Namespace DevExpress.XtraLayout
         End Sub
 
         Public Sub EndInit() Implements ISupportInitialize.EndInit
-        End Sub
-
-        Public Sub HideToCustomization()
-            Visibility = LayoutVisibility.OnlyInCustomization
-        End Sub
-
-        Public Sub RestoreFromCustomization()
-            Visibility = LayoutVisibility.Always
         End Sub
 
 #Region "IBindableComponent"
@@ -419,9 +383,6 @@ Namespace DevExpress.XtraLayout
             End Set
         End Property
 
-        Public Property ControlMaxSize As Size
-        Public Property ControlMinSize As Size
-        Public Property FillControlToClientArea As Boolean = True
     End Class
 
     ''' <summary>Blank space in a layout.</summary>
@@ -429,26 +390,6 @@ Namespace DevExpress.XtraLayout
         Inherits BaseLayoutItem
         Public Sub New()
             TextVisible = False
-        End Sub
-    End Class
-
-    Public Class SimpleSeparator
-        Inherits BaseLayoutItem
-        Public Sub New()
-            TextVisible = False
-            Size = New Size(100, 2)
-        End Sub
-    End Class
-
-    Public Class SimpleLabelItem
-        Inherits BaseLayoutItem
-    End Class
-
-    Public Class SplitterItem
-        Inherits BaseLayoutItem
-        Public Sub New()
-            TextVisible = False
-            Size = New Size(5, 5)
         End Sub
     End Class
 
@@ -466,10 +407,6 @@ Namespace DevExpress.XtraLayout
                 Add(i)
             Next
         End Sub
-
-        Public Function FindByName(name As String) As BaseLayoutItem
-            Return Me.FirstOrDefault(Function(i) i.Name = name)
-        End Function
 
         Protected Overrides Sub InsertItem(index As Integer, item As BaseLayoutItem)
             If item._parent IsNot Nothing AndAlso item._parent IsNot _group Then item._parent.Items.Remove(item)
@@ -533,17 +470,11 @@ Namespace DevExpress.XtraLayout
         Public ReadOnly Property CustomHeaderButtons As GroupBoxButtonCollection
         Public ReadOnly Property OptionsItemText As New OptionsItemText()
         Public ReadOnly Property AppearanceGroup As New DevExpress.Utils.AppearanceObject()
-        Public ReadOnly Property AppearanceTabPage As New Object()
         Public Property GroupStyle As DevExpress.Utils.GroupStyle
         Public Property HeaderButtonsLocation As DevExpress.Utils.GroupElementLocation
         Public Property EnableIndentsWithoutBorders As DevExpress.Utils.DefaultBoolean = DevExpress.Utils.DefaultBoolean.Default
         Public Property ExpandButtonVisible As Boolean
-        Public Property ExpandButtonLocation As DevExpress.Utils.GroupElementLocation
         Public Property ExpandOnDoubleClick As Boolean
-        Public Property DefaultLayoutType As LayoutType = LayoutType.Vertical
-        Public Property LayoutMode As LayoutMode
-        Public Property AllowDrawBackground As Boolean = True
-        Public Property CaptionImageOptions As New DevExpress.Utils.ImageOptions()
 
         Public Property GroupBordersVisible As Boolean
             Get
@@ -608,19 +539,6 @@ Namespace DevExpress.XtraLayout
             RaiseEvent CustomButtonClick(Me, New DevExpress.XtraBars.Docking2010.BaseButtonEventArgs(b))
         End Sub
 
-        Public Function AddItem() As LayoutControlItem
-            Dim it As New LayoutControlItem()
-            Items.Add(it)
-            Return it
-        End Function
-
-        Public Function AddItem(text As String, control As Control) As LayoutControlItem
-            Dim it As New LayoutControlItem() With {.Text = text}
-            Items.Add(it)
-            it.Control = control
-            Return it
-        End Function
-
         Public Function AddGroup() As LayoutControlGroup
             Dim g As New LayoutControlGroup()
             Items.Add(g)
@@ -645,15 +563,6 @@ Namespace DevExpress.XtraLayout
                 End If
             Next
         End Function
-    End Class
-
-    Public Class TabbedControlGroup
-        Inherits BaseLayoutItem
-        Public Sub New()
-            TabPages = New LayoutGroupItemCollection(New LayoutControlGroup())
-        End Sub
-        Public ReadOnly Property TabPages As LayoutGroupItemCollection
-        Public Property SelectedTabPageIndex As Integer
     End Class
 
 End Namespace

@@ -7,7 +7,6 @@ Namespace DevExpress.XtraBars.Navigation
 
     Public Class TransitionAnimationProperties
         Public Property FrameCount As Integer
-        Public Property FrameInterval As Integer
     End Class
 
     Public Class SelectedPageChangedEventArgs
@@ -36,9 +35,6 @@ Namespace DevExpress.XtraBars.Navigation
         Inherits Panel
 
         Public Property Caption As String = ""
-        Public Property PageText As String = ""
-        Public Property PageVisible As Boolean = True
-        Public Property Tag2 As Object
         Public ReadOnly Property ImageOptions As New ImageOptions()
         Public ReadOnly Property Appearance As New AppearanceObject()
     End Class
@@ -47,7 +43,6 @@ Namespace DevExpress.XtraBars.Navigation
     Public Class NavigationPage
         Inherits NavigationPageBase
 
-        Public Property BackgroundPadding As Padding
         Public Property CustomHeaderButtons As New List(Of Object)
     End Class
 
@@ -95,8 +90,6 @@ Namespace DevExpress.XtraBars.Navigation
         Public ReadOnly Property Pages As NavigationPageCollection
         Public Property AllowTransitionAnimation As DefaultBoolean
         Public ReadOnly Property TransitionAnimationProperties As New TransitionAnimationProperties()
-        Public Property TransitionType As Object
-        Public Property RibbonAndBarsMergeStyle As Object
 
         Public Property SelectedPage As NavigationPageBase
             Get
@@ -115,15 +108,6 @@ Namespace DevExpress.XtraBars.Navigation
                 If value IsNot Nothing AndAlso Not Pages.Contains(value) Then Pages.Add(value)
                 ShowSelected()
                 RaiseEvent SelectedPageChanged(Me, New SelectedPageChangedEventArgs(old, value))
-            End Set
-        End Property
-
-        Public Property SelectedPageIndex As Integer
-            Get
-                Return If(_selected Is Nothing, -1, Pages.IndexOf(_selected))
-            End Get
-            Set(value As Integer)
-                If value >= 0 AndAlso value < Pages.Count Then SelectedPage = Pages(value)
             End Set
         End Property
 

@@ -138,7 +138,6 @@ Namespace DevExpress.XtraPrinting
         End Sub
         Public Property Header As New PageHeaderArea()
         Public Property Footer As New PageFooterArea()
-        Public Property IncreaseMarginsByContent As Boolean
     End Class
 
     ''' <summary>One exported table: header captions, rows and an optional title line.</summary>
@@ -153,9 +152,6 @@ Namespace DevExpress.XtraPrinting
 
         Public Property PrintingSystem As PrintingSystem
         Public Property PageHeaderFooter As Object
-        Public Property Landscape As Boolean
-        Public Property PaperKind As Object
-        Public Property Margins As Object
 
         Public Overridable Sub CreateDocument()
         End Sub

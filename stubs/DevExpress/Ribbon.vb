@@ -24,9 +24,6 @@ Namespace DevExpress.XtraBars.Ribbon
 
     Public Class RecentItemAppearances
         Public ReadOnly Property ItemNormal As New AppearanceObject()
-        Public ReadOnly Property ItemHovered As New AppearanceObject()
-        Public ReadOnly Property ItemPressed As New AppearanceObject()
-        Public ReadOnly Property ItemSelected As New AppearanceObject()
         Public ReadOnly Property DescriptionNormal As New AppearanceObject()
         Public ReadOnly Property DescriptionHovered As New AppearanceObject()
         Public ReadOnly Property DescriptionPressed As New AppearanceObject()
@@ -35,9 +32,6 @@ Namespace DevExpress.XtraBars.Ribbon
 
     Public Class RecentItemImageOptions
         Public ReadOnly Property ItemNormal As New DevExpress.Utils.ImageOptions()
-        Public ReadOnly Property ItemHovered As New DevExpress.Utils.ImageOptions()
-        Public ReadOnly Property ItemPressed As New DevExpress.Utils.ImageOptions()
-        Public ReadOnly Property ItemSelected As New DevExpress.Utils.ImageOptions()
     End Class
 
     Public Class RecentItemEventArgs
@@ -67,7 +61,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Public Property Margin As Padding
         Public Property Padding As Padding
         Public Property SuperTip As SuperToolTip
-        Public Property AllowSelect As DefaultBoolean
         Public ReadOnly Property Appearances As New RecentItemAppearances()
         Public ReadOnly Property ImageOptions As New RecentItemImageOptions()
 
@@ -132,8 +125,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Private _container As RecentControlItemControlContainer
         Private _height As Integer
 
-        Public Property FillSpace As Boolean
-
         Public Property ClientHeight As Integer
             Get
                 Return _height
@@ -183,15 +174,6 @@ Namespace DevExpress.XtraBars.Ribbon
 
     Public Class RecentSeparatorItem
         Inherits RecentItemBase
-    End Class
-
-    Public Class RecentButtonItem
-        Inherits RecentItemBase
-    End Class
-
-    Public Class RecentHyperlinkItem
-        Inherits RecentItemBase
-        Public Property Link As String = ""
     End Class
 
     Public Class RecentItemCollection
@@ -246,7 +228,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Public Property Name As String = ""
         Public Property PanelPadding As Padding
         Public Property ShowCaption As Boolean = True
-        Public Property CaptionToContentIndent As Integer
         Public Property SelectedItem As RecentItemBase
         Public Property Tag As Object
         Public ReadOnly Property Appearances As New RecentItemAppearances()
@@ -323,12 +304,7 @@ Namespace DevExpress.XtraBars.Ribbon
             AddHandler _content.Resize, Sub(s, e) LayoutContent(False)
         End Sub
 
-        Public Property ShowTitle As Boolean = True
-        Public Property ContentPanelMinWidth As Integer
-        Public Property MainPanelMinWidth As Integer
-        Public Property ShowSplitter As Boolean = True
         Public ReadOnly Property Appearances As New RecentItemAppearances()
-        Public ReadOnly Property AppearanceTitle As New AppearanceObject()
 
         Public Shadows Property BorderStyle As DevExpress.XtraEditors.Controls.BorderStyles
 

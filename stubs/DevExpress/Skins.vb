@@ -32,9 +32,6 @@ Namespace DevExpress.LookAndFeel
         Public Property SkinName As String = "Basic"
         Public Property Style As LookAndFeelStyle = LookAndFeelStyle.Skin
         Public Property UseDefaultLookAndFeel As Boolean = True
-        Public Property UseWindowsXPTheme As Boolean
-        Public Property SkinMaskColor As Color
-        Public Property SkinMaskColor2 As Color
         Public Property ActiveSvgPaletteName As String = "DefaultSkinPalette"
 
         Public ReadOnly Property ActiveLookAndFeel As UserLookAndFeel
@@ -62,16 +59,6 @@ Namespace DevExpress.LookAndFeel
 
         Public Sub SetSkinStyle(skin As Object)
             SetSkinStyle(If(skin Is Nothing, "Basic", skin.ToString()))
-        End Sub
-
-        Public Sub SetDefaultStyle()
-            SkinName = "Basic"
-            OnStyleChanged()
-        End Sub
-
-        Public Sub SetFlatStyle()
-            Style = LookAndFeelStyle.Flat
-            OnStyleChanged()
         End Sub
 
         Friend Sub OnStyleChanged()
@@ -128,13 +115,6 @@ Namespace DevExpress.LookAndFeel
             ApplyToOpenForms()
             RaiseEvent PaletteChanged(Nothing, EventArgs.Empty)
         End Sub
-
-        ''' <summary>True once a palette was chosen (before that, controls keep their own colours).</summary>
-        Public Shared ReadOnly Property IsSet As Boolean
-            Get
-                Return _isSet
-            End Get
-        End Property
 
         ''' <summary>A new form takes the palette colours once one was chosen.</summary>
         Public Shared Sub Register(f As Form)
@@ -194,21 +174,10 @@ Namespace DevExpress.Skins
         Public ReadOnly Property Colors As New Dictionary(Of String, Color)
         Private _custom As SvgPalette
 
-        Public ReadOnly Property CustomPalette As SvgPalette
-            Get
-                Return _custom
-            End Get
-        End Property
-
         ''' <summary>Uses the given palette's colours: the open forms are recoloured light or dark.</summary>
         Public Sub SetCustomPalette(palette As SvgPalette)
             _custom = palette
             If palette IsNot Nothing Then DevExpress.LookAndFeel.PaletteColors.SetPalette(palette.IsDark, palette.Accent)
-        End Sub
-
-        Public Sub ResetCustomPalette()
-            _custom = Nothing
-            DevExpress.LookAndFeel.PaletteColors.SetPalette(False, Color.Empty)
         End Sub
 
         Default Public Property Item(colorName As String) As Color
@@ -270,9 +239,6 @@ Namespace DevExpress.Skins
         Public ReadOnly Property Colors As New Dictionary(Of String, Color)
         Public ReadOnly Property Properties As New Dictionary(Of String, Object)
 
-        Public Function GetSystemColor(c As Color) As Color
-            Return c
-        End Function
     End Class
 
     Public NotInheritable Class CommonSkins
@@ -302,12 +268,6 @@ Namespace DevExpress.Skins
 
         Public Sub RegisterAssembly(asm As Assembly)
             If asm IsNot Nothing AndAlso Not _assemblies.Contains(asm) Then _assemblies.Add(asm)
-        End Sub
-
-        Public Shared Sub EnableFormSkins()
-        End Sub
-
-        Public Shared Sub EnableMdiFormSkins()
         End Sub
 
         Public ReadOnly Property Skins As IEnumerable(Of String)

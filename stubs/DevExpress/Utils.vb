@@ -17,13 +17,6 @@ Namespace DevExpress.Utils
         Far = 3
     End Enum
 
-    Public Enum VertAlignment
-        [Default] = 0
-        Top = 1
-        Center = 2
-        Bottom = 3
-    End Enum
-
     Public Enum WordWrap
         [Default] = 0
         Wrap = 1
@@ -140,7 +133,6 @@ Namespace DevExpress.Utils
 
     Public Class TextOptions
         Public Property HAlignment As HorzAlignment
-        Public Property VAlignment As VertAlignment
         Public Property WordWrap As WordWrap
         Public Property Trimming As Trimming
     End Class
@@ -210,7 +202,6 @@ Namespace DevExpress.Utils
             End Set
         End Property
         Public Property Image As Image
-        Public Property GradientMode As Drawing2D.LinearGradientMode
 
         ''' <summary>The font to draw with: Font (or the given base font) with the deltas applied.</summary>
         Public Function GetFont(baseFont As Font) As Font
@@ -280,10 +271,7 @@ Namespace DevExpress.Utils
         Public Property SvgImageSize As Size
         Public Property SvgImageColorizationMode As SvgImageColorizationMode
         Public Property ImageIndex As Integer = -1
-        Public Property ImageList As Object
         Public Property Images As Object
-        Public Property ImageUri As Object
-        Public Property LargeImage As Image
         Public Property AllowGlyphSkinning As DefaultBoolean = DefaultBoolean.Default
 
         ''' <summary>The picture to draw: Image, else the SVG image rendered at SvgImageSize (16x16 if unset).</summary>
@@ -308,7 +296,6 @@ Namespace DevExpress.Utils
         Public Property Appearance As New AppearanceObject()
         Public Property Image As Image
         Public Property ImageOptions As New ImageOptions()
-        Public Property AllowHtmlText As DefaultBoolean
     End Class
 
     Public Class ToolTipItem
@@ -328,9 +315,6 @@ Namespace DevExpress.Utils
     ''' <summary>A rich tool tip: a list of items; shown as plain tool-tip text (items joined by new lines).</summary>
     Public Class SuperToolTip
         Public ReadOnly Property Items As New ToolTipItemCollection()
-        Public Property FixedTooltipWidth As Boolean
-        Public Property MaxWidth As Integer
-        Public Property AllowHtmlText As DefaultBoolean
 
         Public Function ToText() As String
             Return String.Join(vbCrLf, Items.Where(Function(i) Not String.IsNullOrEmpty(i.Text)).Select(Function(i) i.Text))
@@ -353,8 +337,6 @@ Namespace DevExpress.Utils
 
     Public Class ContextItemImageOptionsCollection
         Public ReadOnly Property ItemNormal As New ContextItemImageOptions()
-        Public ReadOnly Property ItemHovered As New ContextItemImageOptions()
-        Public ReadOnly Property ItemPressed As New ContextItemImageOptions()
     End Class
 
     Public MustInherit Class ContextItem
@@ -368,8 +350,6 @@ Namespace DevExpress.Utils
         Public Property AllowGlyphSkinning As DefaultBoolean = DefaultBoolean.Default
         Public ReadOnly Property AlignmentOptions As New ContextItemAlignmentOptions()
         Public ReadOnly Property ImageOptionsCollection As New ContextItemImageOptionsCollection()
-        Public ReadOnly Property AppearanceNormal As New AppearanceObject()
-        Public ReadOnly Property AppearanceHover As New AppearanceObject()
         Public Property Size As Size
         Public Property Visible As Boolean
             Get
@@ -433,17 +413,6 @@ Namespace DevExpress.Utils.Svg
         Public Property Height As Double = 16
         Public Property Tag As Object
 
-        Public Shared Function FromFile(path As String) As SvgImage
-            If Not IO.File.Exists(path) Then Return New SvgImage() With {.Name = IO.Path.GetFileNameWithoutExtension(path)}
-            Using fs = IO.File.OpenRead(path)
-                Return New SvgImage(fs) With {.Name = IO.Path.GetFileNameWithoutExtension(path)}
-            End Using
-        End Function
-
-        Public Shared Function FromStream(stream As IO.Stream) As SvgImage
-            Return New SvgImage(stream)
-        End Function
-
         ''' <summary>A transparent bitmap of the given size (placeholder art).</summary>
         Public Function Render(size As Size) As Image
             Dim w = Math.Max(1, If(size.Width > 0, size.Width, CInt(Width)))
@@ -478,8 +447,6 @@ Namespace DevExpress.Utils
         Public Sub New(container As IContainer)
             If container IsNot Nothing Then container.Add(Me)
         End Sub
-
-        Public Property ImageSize As Size = New Size(16, 16)
 
         Public Sub Add(name As String, image As DevExpress.Utils.Svg.SvgImage)
             Dim i = _names.IndexOf(name)

@@ -48,11 +48,6 @@ Namespace DevExpress.Utils.Taskbar
             If container IsNot Nothing Then container.Add(Me)
         End Sub
         Public Property ParentControl As Control
-        Public Property ProgressMode As Object
-        Public Property ProgressCurrentValue As Integer
-        Public Property ProgressMaximumValue As Integer = 100
-        Public Property OverlayIcon As Image
-        Public Property IconsAssembly As String
     End Class
 
 End Namespace
@@ -63,7 +58,6 @@ Namespace DevExpress.Utils
         Public Property AnchorType As DevExpress.Utils.Win.PopupToolWindowAnchor = DevExpress.Utils.Win.PopupToolWindowAnchor.Top
         Public Property AnimationType As DevExpress.Utils.Win.PopupToolWindowAnimation
         Public Property CloseOnOuterClick As Boolean = True
-        Public Property CloseOnHidingOwner As Boolean = True
         Public Property HorzIndent As Integer
         Public Property VertIndent As Integer
         Public Property Location As Point
@@ -78,8 +72,6 @@ Namespace DevExpress.Utils
 
     Public Class FlyoutPanelButtonOptions
         Public Property ButtonPanelHeight As Integer = 30
-        Public Property ShowButtonPanel As Boolean
-        Public Property ButtonPanelLocation As Object
         Public ReadOnly Property Buttons As New List(Of DevExpress.XtraEditors.ButtonPanel.IBaseButton)
     End Class
 
@@ -133,7 +125,6 @@ Namespace DevExpress.Utils
         Public ReadOnly Property Options As New FlyoutPanelOptions()
         Public ReadOnly Property OptionsBeakPanel As New FlyoutPanelBeakPanelOptions()
         Public ReadOnly Property OptionsButtonPanel As New FlyoutPanelButtonOptions()
-        Public Property AnimationRate As Integer
 
         ''' <summary>The form that owns the popup (defaults to the owner control's form).</summary>
         Public Shadows Property ParentForm As Form
@@ -145,12 +136,6 @@ Namespace DevExpress.Utils
             Set(value As Form)
                 _parentForm = value
             End Set
-        End Property
-
-        Public ReadOnly Property IsPopupOpen As Boolean
-            Get
-                Return _popup IsNot Nothing AndAlso _popup.Visible
-            End Get
         End Property
 
         Public Sub ShowPopup()

@@ -22,16 +22,10 @@ Namespace DevExpress.XtraWaitForm
         End Sub
 
         Public ReadOnly Property Appearance As New AppearanceObject()
-        Public ReadOnly Property AppearanceCaption As New AppearanceObject()
-        Public ReadOnly Property AppearanceDescription As New AppearanceObject()
         Public Property BarAnimationElementThickness As Integer = 2
-        Public Property BarAnimationElementLength As Integer
         Public Property ImageHorzOffset As Integer
         Public Property ShowCaption As Boolean = True
         Public Property ShowDescription As Boolean = True
-        Public Property AnimationToTextDistance As Integer
-        Public Property WaitAnimationType As Object
-        Public Property LineAnimationElementType As Object
         Public Property ContentAlignment As HorzAlignment
         Public Property AutoHeight As Boolean
 

@@ -49,12 +49,6 @@ Namespace GssLibrary.Controls.Forms.SplashAndWait
             End Get
         End Property
 
-        Public ReadOnly Property WaitForm As GssWaitForm
-            Get
-                Return _form
-            End Get
-        End Property
-
         ''' <summary>Opens the window with the status text and caption.</summary>
         Public Sub InvokeWaitDialog(description As String, Optional caption As String = "")
             Try
@@ -70,24 +64,9 @@ Namespace GssLibrary.Controls.Forms.SplashAndWait
             End Try
         End Sub
 
-        Public Sub ShowWaitForm(Optional description As String = "", Optional caption As String = "")
-            InvokeWaitDialog(description, caption)
-        End Sub
-
         ''' <summary>Changes caption and status of the open window (opens it when closed).</summary>
         Public Sub ChangeWaitStatus(caption As String, Optional description As String = Nothing)
-            If Not IsWaitDialogShown Then
-                InvokeWaitDialog(If(description, ""), caption)
-                Exit Sub
-            End If
-            Try
-                _form.Caption = caption
-                _form.Text = caption
-                If description IsNot Nothing Then _form.Description = description
-                _form.Refresh()
-                Application.DoEvents()
-            Catch
-            End Try
+            InvokeWaitDialog(If(description, If(IsWaitDialogShown, _form.Description, "")), caption)
         End Sub
 
         Public Sub CloseWaitDialog()
@@ -99,10 +78,6 @@ Namespace GssLibrary.Controls.Forms.SplashAndWait
             Catch
             End Try
             _form = Nothing
-        End Sub
-
-        Public Sub CloseWaitForm()
-            CloseWaitDialog()
         End Sub
     End Class
 

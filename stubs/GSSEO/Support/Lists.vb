@@ -25,6 +25,14 @@ Namespace GSSEO.Support
             Return dt
         End Function
 
+        ''' <summary>SELECT columns FROM table with code between begin and end code (parameters 0 and 1, text
+        ''' order, inclusive; blank = no bound), ordered by code. @co is the company code.</summary>
+        Protected Function CodeRange(ByVal tableName As String, ByVal columns As String, ByVal table As String, ByVal code As String, ByVal parameters() As Object) As DataTable
+            Return Fill(tableName,
+                "SELECT " & columns & " FROM " & table & " WHERE (@b = '' OR " & code & " COLLATE ""C"" >= @b) AND (@e = '' OR " & code & " COLLATE ""C"" <= @e) ORDER BY " & code,
+                "@co", Db.CompanyCode, "@b", Arg(parameters, 0), "@e", Arg(parameters, 1))
+        End Function
+
     End Class
 
     ''' <summary>The company's product lines.</summary>
@@ -40,10 +48,8 @@ Namespace GSSEO.Support
         ''' parameters: begin code, end code (text order, inclusive; blank = no bound). The mode is accepted (src passes 6).
         ''' </summary>
         Public Function ToDataTable(ByVal tableName As String, ByVal mode As Integer, ByVal ParamArray parameters() As Object) As DataTable
-            Return Fill(tableName,
-                "SELECT CAST(@co AS text) AS ""COMPANYCODE"", product_line_code AS ""PRODUCTLINECODE"", description AS ""INFORMATION-DESCRIPTION"" FROM product_lines " &
-                "WHERE (@b = '' OR product_line_code COLLATE ""C"" >= @b) AND (@e = '' OR product_line_code COLLATE ""C"" <= @e) ORDER BY product_line_code",
-                "@co", Db.CompanyCode, "@b", Arg(parameters, 0), "@e", Arg(parameters, 1))
+            Return CodeRange(tableName, "CAST(@co AS text) AS ""COMPANYCODE"", product_line_code AS ""PRODUCTLINECODE"", description AS ""INFORMATION-DESCRIPTION""",
+                             "product_lines", "product_line_code", parameters)
         End Function
     End Class
 
@@ -60,10 +66,8 @@ Namespace GSSEO.Support
         ''' parameters: begin code, end code (blank/Nothing = no bound). The mode is accepted (src passes 2).
         ''' </summary>
         Public Function ToDataTable(ByVal tableName As String, ByVal mode As Integer, ByVal ParamArray parameters() As Object) As DataTable
-            Return Fill(tableName,
-                "SELECT location_code AS ""LOCATIONCODE"", shipping_address_name AS ""SHIPPING-ADDRESS-NAME"", is_default AS ""INFORMATION-ISDEFAULTLOCATION"" FROM locations " &
-                "WHERE (@b = '' OR location_code COLLATE ""C"" >= @b) AND (@e = '' OR location_code COLLATE ""C"" <= @e) ORDER BY location_code",
-                "@b", Arg(parameters, 0), "@e", Arg(parameters, 1))
+            Return CodeRange(tableName, "location_code AS ""LOCATIONCODE"", shipping_address_name AS ""SHIPPING-ADDRESS-NAME"", is_default AS ""INFORMATION-ISDEFAULTLOCATION""",
+                             "locations", "location_code", parameters)
         End Function
     End Class
 
@@ -84,10 +88,8 @@ Namespace GSSEO.Inventory
         ''' parameters: begin code, end code (blank = no bound). The mode is accepted (src passes 2).
         ''' </summary>
         Public Function ToDataTable(ByVal tableName As String, ByVal mode As Integer, ByVal ParamArray parameters() As Object) As DataTable
-            Return Fill(tableName,
-                "SELECT CAST(@co AS text) AS ""COMPANYCODE"", sort_code AS ""PARTSORTCODE"", description AS ""INFORMATION-DESCRIPTION"" FROM part_sorts " &
-                "WHERE (@b = '' OR sort_code COLLATE ""C"" >= @b) AND (@e = '' OR sort_code COLLATE ""C"" <= @e) ORDER BY sort_code",
-                "@co", Db.CompanyCode, "@b", Arg(parameters, 0), "@e", Arg(parameters, 1))
+            Return CodeRange(tableName, "CAST(@co AS text) AS ""COMPANYCODE"", sort_code AS ""PARTSORTCODE"", description AS ""INFORMATION-DESCRIPTION""",
+                             "part_sorts", "sort_code", parameters)
         End Function
     End Class
 

@@ -40,11 +40,6 @@ Namespace GssLibrary.ProjectTools
                     "@u", userId, "@p", ProgramKey(), "@c", category, "@k", key, "@v", If(value, ""))
         End Sub
 
-        Friend Sub DeleteUserSetting(userId As Integer, category As String, key As String)
-            Execute("DELETE FROM public.user_settings WHERE user_id = @u AND program = @p AND category = @c AND setting_key = @k",
-                    "@u", userId, "@p", ProgramKey(), "@c", category, "@k", key)
-        End Sub
-
     End Module
 
 End Namespace

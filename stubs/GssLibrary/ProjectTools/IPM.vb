@@ -160,28 +160,7 @@ Namespace GssLibrary.ProjectTools.IPM
                                           Logging.M_GssLog.LibDL("IPM handler failed", Logging.DebugLevelType.Exception, ex)
                                       End Try
                                   End Sub
-            If _context IsNot Nothing Then
-                _context.Post(Sub(s) raise(), Nothing)
-                Exit Sub
-            End If
-            Dim target As Form = Nothing
-            Try
-                For Each f As Form In Application.OpenForms
-                    If f IsNot Nothing AndAlso f.IsHandleCreated AndAlso Not f.IsDisposed Then
-                        target = f
-                        Exit For
-                    End If
-                Next
-            Catch
-            End Try
-            If target IsNot Nothing Then
-                Try
-                    target.BeginInvoke(raise)
-                    Exit Sub
-                Catch
-                End Try
-            End If
-            raise()
+            [Shared].Utils.M_Tools.RunOnUi(raise, _context)
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose

@@ -10,6 +10,29 @@ Namespace GssLibrary.Shared.Utils
             Dim c = TryCast(control, Component)
             Return c IsNot Nothing AndAlso c.Site IsNot Nothing AndAlso c.Site.DesignMode
         End Function
+
+        ''' <summary>Runs the action on the UI thread: through the captured context, else on an open form (when
+        ''' waitSeconds > 0: a visible one, waited for up to waitSeconds), else here.</summary>
+        Friend Sub RunOnUi(action As Action, context As System.Threading.SynchronizationContext, Optional waitSeconds As Integer = 0)
+            If context IsNot Nothing Then
+                context.Post(Sub(s) action(), Nothing)
+                Exit Sub
+            End If
+            Dim deadline = Now.AddSeconds(waitSeconds)
+            Do
+                Try
+                    Dim target = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f IsNot Nothing AndAlso f.IsHandleCreated AndAlso Not f.IsDisposed AndAlso (waitSeconds = 0 OrElse f.Visible))
+                    If target IsNot Nothing Then
+                        target.BeginInvoke(action)
+                        Exit Sub
+                    End If
+                Catch
+                End Try
+                If Now >= deadline Then Exit Do
+                System.Threading.Thread.Sleep(50)
+            Loop
+            action()
+        End Sub
     End Module
 
 End Namespace

@@ -107,33 +107,8 @@ Namespace GssLibrary.Translation
                                           ProjectTools.Logging.M_GssLog.LibDL("Translation handlers failed", ProjectTools.Logging.DebugLevelType.Exception, ex)
                                       End Try
                                   End Sub
-            If context IsNot Nothing Then
-                context.Post(Sub(s) raise(), Nothing)
-                Exit Sub
-            End If
             ' No UI context at the call: wait (up to a minute) for a shown form and raise on its thread.
-            Dim deadline = Now.AddSeconds(60)
-            While Now < deadline
-                Dim target As Form = Nothing
-                Try
-                    For Each f As Form In Application.OpenForms
-                        If f IsNot Nothing AndAlso f.IsHandleCreated AndAlso Not f.IsDisposed AndAlso f.Visible Then
-                            target = f
-                            Exit For
-                        End If
-                    Next
-                Catch
-                End Try
-                If target IsNot Nothing Then
-                    Try
-                        target.BeginInvoke(raise)
-                        Exit Sub
-                    Catch
-                    End Try
-                End If
-                Thread.Sleep(50)
-            End While
-            raise()
+            [Shared].Utils.M_Tools.RunOnUi(raise, context, 60)
         End Sub
 
         ''' <summary>The translated text of the id, else the default text.</summary>

@@ -129,7 +129,6 @@ Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.DbSettings
             For Each c In _collections
                 Load(c, userId)
             Next
-            OnSettingsLoaded()
         End Sub
 
         ''' <summary>Saves every registered object for args.UserID.</summary>
@@ -140,7 +139,6 @@ Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.DbSettings
                 Dim key = c.SettingsName & "|" & c.MachineName
                 If WriteValue(uid, Category, key, c.CurrentSetting.GetXml) Then c.CurrentSetting.IsDirty = False
             Next
-            OnSettingsSaved()
         End Sub
     End Class
 

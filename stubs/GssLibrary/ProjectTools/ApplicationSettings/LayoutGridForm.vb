@@ -1,5 +1,5 @@
-' Stand-in for GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers Layout, Grid, Form and BarSettings
-' (the maker's layout managers): each managed object's layout (SaveLayoutToStream text, or form bounds) is saved
+' Stand-in for GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers Layout, Grid and Form
+' (the maker's layout managers): each managed object's layout (SaveLayoutToStream text) is saved
 ' per user in public.user_settings and restored when the object is registered or management resumes.
 Imports System.IO
 Imports System.Text
@@ -170,7 +170,6 @@ Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Layout
                 Dim text = SaveLayoutText(item.Control)
                 If text IsNot Nothing AndAlso WriteValue(uid, Category, item.Args.LayoutID, text) Then item.SavedLayout = text
             Next
-            OnSettingsSaved()
         End Sub
 
         Public Overrides Sub LoadSettings(userId As Integer)
@@ -179,16 +178,8 @@ Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Layout
                 item.SavedLayout = ReadValue(userId, Category, item.Args.LayoutID)
                 If Not item.Stopped Then Apply(item)
             Next
-            OnSettingsLoaded()
         End Sub
 
-        ''' <summary>Forgets the user's saved layouts.</summary>
-        Public Sub DeleteSavedLayouts(Optional userId As Integer? = Nothing)
-            For Each item In _items
-                DeleteValue(If(userId, Me.UserID), Category, item.Args.LayoutID)
-                item.SavedLayout = Nothing
-            Next
-        End Sub
     End Class
 
 End Namespace
@@ -211,15 +202,7 @@ Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Grid
             Public Property DefaultLayout As String
         End Class
 
-        Public Event GridLayoutRestored(sender As Object, e As EventArgs)
-
         Private ReadOnly _items As New List(Of ManagedGrid)
-
-        Public ReadOnly Property ManagedGrids As List(Of ManagedGrid)
-            Get
-                Return _items
-            End Get
-        End Property
 
         ''' <summary>Registers the grid view (or grid control, whose MainView is used) and applies the user's saved layout.</summary>
         Public Sub AddManagedObject(grid As Object, args As GridSettingsArgs)
@@ -245,15 +228,13 @@ Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Grid
                 Dim text = SaveLayoutText(item.View)
                 If text IsNot Nothing Then WriteValue(uid, Category, item.Args.GridID, text)
             Next
-            OnSettingsSaved()
         End Sub
 
         Public Overrides Sub LoadSettings(userId As Integer)
             Me.UserID = userId
             For Each item In _items
-                If RestoreLayoutText(item.View, ReadValue(userId, Category, item.Args.GridID)) Then RaiseEvent GridLayoutRestored(item.View, EventArgs.Empty)
+                RestoreLayoutText(item.View, ReadValue(userId, Category, item.Args.GridID))
             Next
-            OnSettingsLoaded()
         End Sub
 
         Public Overrides Sub RestoreDefaults()
@@ -267,86 +248,14 @@ End Namespace
 
 Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.Form
 
-    Public Class FormSettingsArgs
-        Public Property FormID As String
-    End Class
-
-    ''' <summary>Saves and restores window state and bounds of the managed forms.</summary>
+    ''' <summary>Window bounds manager: src creates and registers it but gives it no form to manage.</summary>
     Public Class FormSettingsManager
         Inherits SettingsManagerBase
 
-        Public Const Category As String = "Form"
-        Private ReadOnly _forms As New List(Of KeyValuePair(Of System.Windows.Forms.Form, String))
-
-        Public Sub AddManagedObject(form As System.Windows.Forms.Form, Optional args As FormSettingsArgs = Nothing)
-            If form Is Nothing Then Exit Sub
-            Dim id = If(args?.FormID, form.Name)
-            _forms.Add(New KeyValuePair(Of System.Windows.Forms.Form, String)(form, id))
-            Apply(form, ReadValue(UserID, Category, id))
-        End Sub
-
-        Private Shared Sub Apply(form As System.Windows.Forms.Form, text As String)
-            If String.IsNullOrWhiteSpace(text) Then Exit Sub
-            Try
-                Dim p = text.Split(","c)
-                form.StartPosition = FormStartPosition.Manual
-                form.Bounds = New Rectangle(CInt(p(0)), CInt(p(1)), CInt(p(2)), CInt(p(3)))
-                If p.Length > 4 AndAlso p(4) = "Maximized" Then form.WindowState = FormWindowState.Maximized
-            Catch
-            End Try
-        End Sub
-
         Public Overrides Sub SaveChanges(args As SaveSettingArgs)
-            Dim uid = If(args Is Nothing, UserID, args.UserID)
-            For Each kv In _forms
-                Dim f = kv.Key
-                If f.IsDisposed Then Continue For
-                Dim b = If(f.WindowState = FormWindowState.Normal, f.Bounds, f.RestoreBounds)
-                WriteValue(uid, Category, kv.Value, $"{b.X},{b.Y},{b.Width},{b.Height},{f.WindowState}")
-            Next
-            OnSettingsSaved()
         End Sub
 
         Public Overrides Sub LoadSettings(userId As Integer)
-            Me.UserID = userId
-            For Each kv In _forms
-                Apply(kv.Key, ReadValue(userId, Category, kv.Value))
-            Next
-            OnSettingsLoaded()
-        End Sub
-    End Class
-
-End Namespace
-
-Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.BarSettings
-
-    ''' <summary>Keeps bar layouts (late-bound SaveLayoutToStream) per user, like the grid manager.</summary>
-    Public Class BarSettingsManager
-        Inherits SettingsManagerBase
-
-        Public Const Category As String = "Bar"
-        Private ReadOnly _items As New Dictionary(Of String, Object)
-
-        Public Sub AddManagedObject(barManager As Object, barID As String)
-            _items(barID) = barManager
-            RestoreLayoutText(barManager, ReadValue(UserID, Category, barID))
-        End Sub
-
-        Public Overrides Sub SaveChanges(args As SaveSettingArgs)
-            Dim uid = If(args Is Nothing, UserID, args.UserID)
-            For Each kv In _items
-                Dim t = SaveLayoutText(kv.Value)
-                If t IsNot Nothing Then WriteValue(uid, Category, kv.Key, t)
-            Next
-            OnSettingsSaved()
-        End Sub
-
-        Public Overrides Sub LoadSettings(userId As Integer)
-            Me.UserID = userId
-            For Each kv In _items
-                RestoreLayoutText(kv.Value, ReadValue(userId, Category, kv.Key))
-            Next
-            OnSettingsLoaded()
         End Sub
     End Class
 
