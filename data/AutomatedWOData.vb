@@ -114,13 +114,24 @@ Namespace AutoWOGeneration.DataModel
             Return CreateWorkOrders(coCode, program, user, True)
         End Function
 
-        Private Function CreateWorkOrders(coCode As String, program As String, user As String, multiPart As Boolean) As Integer
+        ''' <summary>Checks the arguments, loads the user's lines and runs work on them; a failure gives Failed(name).</summary>
+        Private Function WithLines(coCode As String, program As String, user As String, name As String,
+                                   work As Func(Of GSSEO.DataAccess.DB, AutoWORepo, Integer)) As Integer
             LastError = Nothing
             If IsBlank(coCode) OrElse IsBlank(program) OrElse IsBlank(user) Then Return WOResultCode.InvalidParameters
             Try
                 Dim db As New GSSEO.DataAccess.DB(coCode.Trim())
                 Dim repo As New AutoWORepo(user, db)
                 If repo.AutoWOObject.Count = 0 Then Return WOResultCode.NoLines
+                Return work(db, repo)
+            Catch ex As Exception
+                Return Failed(name, ex)
+            End Try
+        End Function
+
+        Private Function CreateWorkOrders(coCode As String, program As String, user As String, multiPart As Boolean) As Integer
+            Return WithLines(coCode, program, user, If(multiPart, "MultiPartsWorkOrders", "ScheduleSelectedWO"),
+              Function(db, repo)
                 Dim selected = repo.AutoWOObject.Where(Function(x) x.Information.IsSelected).ToList()
                 If selected.Count = 0 Then Return WOResultCode.NothingSelected
                 ' A line can become a work order when none was created for it yet and it has a run quantity and a due date.
@@ -158,9 +169,7 @@ Namespace AutoWOGeneration.DataModel
                         Next
                     End Sub)
                 Return WOResultCode.Done
-            Catch ex As Exception
-                Return Failed(If(multiPart, "MultiPartsWorkOrders", "ScheduleSelectedWO"), ex)
-            End Try
+              End Function)
         End Function
 
         ''' <summary>
@@ -168,12 +177,8 @@ Namespace AutoWOGeneration.DataModel
         ''' to a text file in the user's temp folder and marks those lines printed.
         ''' </summary>
         Public Function PrintWorkOrders(coCode As String, program As String, user As String) As Integer
-            LastError = Nothing
-            If IsBlank(coCode) OrElse IsBlank(program) OrElse IsBlank(user) Then Return WOResultCode.InvalidParameters
-            Try
-                Dim db As New GSSEO.DataAccess.DB(coCode.Trim())
-                Dim repo As New AutoWORepo(user, db)
-                If repo.AutoWOObject.Count = 0 Then Return WOResultCode.NoLines
+            Return WithLines(coCode, program, user, "PrintWorkOrders",
+              Function(db, repo)
                 Dim created = repo.AutoWOObject.Where(Function(x) x.Information.CreatedWorkOrder AndAlso Not IsBlank(x.WorkOrder.WorkOrderNumber)).ToList()
                 If created.Count = 0 Then Return WOResultCode.NothingSelected
 
@@ -205,9 +210,7 @@ Namespace AutoWOGeneration.DataModel
                     line.Update()
                 Next
                 Return WOResultCode.Done
-            Catch ex As Exception
-                Return Failed("PrintWorkOrders", ex)
-            End Try
+              End Function)
         End Function
 
         Private Shared Function NextWorkOrderNumber(tx As GSSEO.DataAccess.DB) As String

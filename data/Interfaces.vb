@@ -31,19 +31,6 @@ Namespace AutoWOGeneration.Interfaces.DataModel.Shared
 
 End Namespace
 
-Namespace AutoWOGeneration.Interfaces.SQLProcParams
-
-    ''' <summary>
-    ''' Positions of the leading arguments every call list starts with.
-    ''' </summary>
-    Public Enum CommonArgs As Integer
-        CoCode = 0
-        Program = 1
-        User = 2
-    End Enum
-
-End Namespace
-
 Namespace AutoWOGeneration.Interfaces.SQLProcParamsWOGen
 
     ''' <summary>

@@ -235,7 +235,7 @@ Namespace AutoWOGeneration.DataModel.Helpers
         End Function
 
         ''' <summary>Splits each quantity into pieces of at most size (the last piece holds the rest).</summary>
-        Public Shared Function SplitQty(quantities As List(Of Decimal), size As Decimal) As List(Of Decimal)
+        Private Shared Function SplitQty(quantities As List(Of Decimal), size As Decimal) As List(Of Decimal)
             Dim r As New List(Of Decimal)
             For Each q In quantities
                 Dim rest As Decimal = q

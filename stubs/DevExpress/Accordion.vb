@@ -28,7 +28,6 @@ Namespace DevExpress.XtraBars.Navigation
         Auto = 1
         Hidden = 2
         Touch = 3
-        Fluent = 4
     End Enum
 
     Public Enum AccordionControlState
@@ -47,8 +46,6 @@ Namespace DevExpress.XtraBars.Navigation
         Public Property Handled As Boolean
     End Class
 
-    Public Delegate Sub AccordionControlElementEventHandler(sender As Object, e As AccordionControlElementEventArgs)
-
     ''' <summary>A click on an element (keyboard and code clicks carry mouse arguments at the row's centre).</summary>
     Public Class ElementClickEventArgs
         Inherits AccordionControlElementEventArgs
@@ -61,13 +58,10 @@ Namespace DevExpress.XtraBars.Navigation
         Public ReadOnly Property MouseArgs As MouseEventArgs
     End Class
 
-    Public Delegate Sub ElementClickEventHandler(sender As Object, e As ElementClickEventArgs)
-
     ' ---------------- Options ----------------
 
     Public Class AccordionControlElementAppearances
         Public ReadOnly Property Normal As New AppearanceObject()
-        Public ReadOnly Property Hovered As New AppearanceObject()
         Public ReadOnly Property Pressed As New AppearanceObject()
         Public ReadOnly Property Disabled As New AppearanceObject()
     End Class
@@ -76,7 +70,6 @@ Namespace DevExpress.XtraBars.Navigation
         Public ReadOnly Property AccordionControl As New AppearanceObject()
         Public ReadOnly Property Group As New AccordionControlElementAppearances()
         Public ReadOnly Property Item As New AccordionControlElementAppearances()
-        Public ReadOnly Property Hint As New AppearanceObject()
     End Class
 
     Public Class AccordionElementImageOptions
@@ -105,7 +98,7 @@ Namespace DevExpress.XtraBars.Navigation
     ' ---------------- Elements ----------------
 
     Public Class AccordionControlElementCollection
-        Inherits System.Collections.ObjectModel.Collection(Of AccordionControlElement)
+        Inherits DevExpress.Utils.ItemList(Of AccordionControlElement)
 
         Private ReadOnly _ownerElement As AccordionControlElement
         Private ReadOnly _ownerControl As AccordionControl
@@ -113,13 +106,6 @@ Namespace DevExpress.XtraBars.Navigation
         Friend Sub New(ownerElement As AccordionControlElement, ownerControl As AccordionControl)
             _ownerElement = ownerElement
             _ownerControl = ownerControl
-        End Sub
-
-        Public Sub AddRange(elements As IEnumerable(Of AccordionControlElement))
-            If elements Is Nothing Then Return
-            For Each e In elements
-                If e IsNot Nothing Then Add(e)
-            Next
         End Sub
 
         Public Overloads ReadOnly Property Item(name As String) As AccordionControlElement
@@ -181,12 +167,10 @@ Namespace DevExpress.XtraBars.Navigation
         Private _visible As Boolean = True
         Private _enabled As Boolean = True
         Private _expanded As Boolean
-        Private _hint As String = ""
         Private _ownerElement As AccordionControlElement
         Private _control As AccordionControl
 
         Public Event Click As EventHandler
-        Public Event ExpandStateChanged As EventHandler
 
         Public Sub New()
             Elements = New AccordionControlElementCollection(Me, Nothing)
@@ -205,7 +189,6 @@ Namespace DevExpress.XtraBars.Navigation
         Public ReadOnly Property ContextButtons As New ContextItemCollection()
         Public Property Name As String = ""
         Public Property Tag As Object
-        Public Property HeaderVisible As Boolean = True
         Public Property Height As Integer
         Public Property ImageIndex As Integer = -1
         Public Property SuperTip As SuperToolTip
@@ -220,15 +203,6 @@ Namespace DevExpress.XtraBars.Navigation
             Set(value As String)
                 _text = If(value, "")
                 Changed()
-            End Set
-        End Property
-
-        Public Property Hint As String
-            Get
-                Return _hint
-            End Get
-            Set(value As String)
-                _hint = If(value, "")
             End Set
         End Property
 
@@ -272,7 +246,6 @@ Namespace DevExpress.XtraBars.Navigation
                 If _expanded = value Then Return
                 _expanded = value
                 Changed()
-                RaiseEvent ExpandStateChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
@@ -425,12 +398,7 @@ Namespace DevExpress.XtraBars.Navigation
         Private _viewType As AccordionControlViewType = AccordionControlViewType.Standard
         Private _tipText As String = ""
 
-        Public Event ElementClick As ElementClickEventHandler
         Public Event ContextButtonClick As ContextItemClickEventHandler
-        Public Event SelectedElementChanged As EventHandler
-        Public Event StateChanged As EventHandler
-        Public Event ExpandStateChanged As EventHandler
-        Public Event ElementsChanged As EventHandler
 
         Public Sub New()
             Elements = New AccordionControlElementCollection(Nothing, Me)
@@ -453,14 +421,10 @@ Namespace DevExpress.XtraBars.Navigation
         Public Property AllowGlyphSkinning As DefaultBoolean
         Public Property ScaleImages As DefaultBoolean
         Public Property UseDirectXPaint As DefaultBoolean
-        Public Property AllowItemSelection As Boolean
-        Public Property ExpandGroupOnHeaderClick As Boolean = True
-        Public Property ShowGroupExpandButtons As Boolean = True
         Public Property AnimationType As Object
         Public Property LookAndFeel As Object
         Public Property MenuManager As Object
         Public Property Images As Object
-        Public Property ShowToolTips As Boolean = True
 
         Public Property ViewType As AccordionControlViewType
             Get
@@ -481,7 +445,6 @@ Namespace DevExpress.XtraBars.Navigation
                 _selected = value
                 EnsureVisible(value)
                 Invalidate()
-                RaiseEvent SelectedElementChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
@@ -505,7 +468,6 @@ Namespace DevExpress.XtraBars.Navigation
                     Width = Math.Max(If(_normalWidth > MinimizedWidth, _normalWidth, 250), _normalMinSize.Width)
                 End If
                 OnStructureChanged()
-                RaiseEvent StateChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
@@ -565,7 +527,6 @@ Namespace DevExpress.XtraBars.Navigation
             If _updateCount > 0 Then Return
             Relayout()
             Invalidate()
-            RaiseEvent ElementsChanged(Me, EventArgs.Empty)
         End Sub
 
         Friend Sub OnElementRemoved(e As AccordionControlElement)
@@ -630,7 +591,6 @@ Namespace DevExpress.XtraBars.Navigation
                     r.Kind = RowKind.Item
                     r.Height = If(e.Height > 0, e.Height, ItemHeight)
                 End If
-                If Not e.HeaderVisible AndAlso r.Kind = RowKind.Group Then r.Height = 0
                 If r.Height > 0 Then _rows.Add(r)
                 y += r.Height
                 If r.Kind = RowKind.Group AndAlso e.Expanded Then AddRows(e.Elements, level + 1, y)
@@ -750,7 +710,7 @@ Namespace DevExpress.XtraBars.Navigation
 
         Private Sub DrawElementRow(g As Graphics, r As Row, rr As Rectangle, fore As Color)
             Dim el = r.Element
-            If el Is _selected AndAlso (AllowItemSelection OrElse Focused) Then
+            If el Is _selected AndAlso Focused Then
                 Using sb As New SolidBrush(Color.FromArgb(70, SystemColors.Highlight))
                     g.FillRectangle(sb, rr)
                 End Using
@@ -793,7 +753,7 @@ Namespace DevExpress.XtraBars.Navigation
             If ownFont IsNot Nothing Then ownFont.Dispose()
 
             ' Expand arrow of groups.
-            If r.Kind = RowKind.Group AndAlso ShowGroupExpandButtons Then
+            If r.Kind = RowKind.Group Then
                 Dim cx = rr.Right - 14
                 Dim cy = rr.Top + rr.Height \ 2
                 Dim pts As Point()
@@ -868,15 +828,14 @@ Namespace DevExpress.XtraBars.Navigation
                 If b.SuperTip IsNot Nothing Then text = b.SuperTip.ToText()
                 If String.IsNullOrEmpty(text) Then text = b.ToolTip
             ElseIf r IsNot Nothing AndAlso r.Element IsNot Nothing Then
-                text = r.Element.Hint
-                If String.IsNullOrEmpty(text) AndAlso r.Element.SuperTip IsNot Nothing Then text = r.Element.SuperTip.ToText()
+                If r.Element.SuperTip IsNot Nothing Then text = r.Element.SuperTip.ToText()
                 If String.IsNullOrEmpty(text) AndAlso _state = AccordionControlState.Minimized Then text = r.Element.Text
             ElseIf r IsNot Nothing AndAlso r.Kind = RowKind.Hamburger Then
                 text = If(_state = AccordionControlState.Minimized, "Expand", "Collapse")
             End If
             If text <> _tipText Then
                 _tipText = If(text, "")
-                If ShowToolTips Then _tip.SetToolTip(Me, _tipText)
+                _tip.SetToolTip(Me, _tipText)
             End If
         End Sub
 
@@ -976,10 +935,7 @@ Namespace DevExpress.XtraBars.Navigation
             If args.Handled Then Return
             If button <> MouseButtons.Left Then Return
             If el.Style = ElementStyle.Group Then
-                If ExpandGroupOnHeaderClick Then
-                    el.Expanded = Not el.Expanded
-                    RaiseEvent ExpandStateChanged(Me, EventArgs.Empty)
-                End If
+                el.Expanded = Not el.Expanded
             Else
                 SelectedElement = el
             End If
@@ -987,7 +943,6 @@ Namespace DevExpress.XtraBars.Navigation
         End Sub
 
         Protected Overridable Sub OnElementClick(e As ElementClickEventArgs)
-            RaiseEvent ElementClick(Me, e)
         End Sub
 
         ' ---- keyboard ----

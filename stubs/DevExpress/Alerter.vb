@@ -1,5 +1,5 @@
 ' Stand-in for DevExpress XtraBars.Alerter (AlertControl, AlertInfo): Show opens a small non-modal toast window at the
-' bottom right of the owner form (or the screen) for AutoFormDelay milliseconds; clicking it raises AlertClick.
+' bottom right of the owner form (or the screen) for 7 seconds; clicking it raises AlertClick.
 Imports System.ComponentModel
 Imports DevExpress.Utils
 
@@ -59,7 +59,7 @@ Namespace DevExpress.XtraBars.Alerter
             AddHandler btnClose.Click, Sub(s, e) Me.Close()
             inner.Controls.Add(text)
             inner.Controls.Add(cap)
-            If control Is Nothing OrElse control.ShowCloseButton Then inner.Controls.Add(btnClose)
+            inner.Controls.Add(btnClose)
             Controls.Add(inner)
             For Each c As Control In New Control() {inner, text, cap}
                 AddHandler c.Click, Sub(s, e)
@@ -67,7 +67,7 @@ Namespace DevExpress.XtraBars.Alerter
                                     End Sub
                 c.Cursor = Cursors.Hand
             Next
-            _timer.Interval = Math.Max(500, If(control Is Nothing, 7000, control.AutoFormDelay))
+            _timer.Interval = 7000
             AddHandler _timer.Tick, Sub(s, e)
                                         If Pinned OrElse Bounds.Contains(Cursor.Position) Then Return
                                         _timer.Stop()
@@ -126,8 +126,6 @@ Namespace DevExpress.XtraBars.Alerter
         Private ReadOnly _forms As New List(Of AlertForm)
 
         Public Event AlertClick As AlertClickEventHandler
-        Public Event BeforeFormShow As AlertFormEventHandler
-        Public Event FormLoad As AlertFormEventHandler
         Public Event FormClosing As AlertFormEventHandler
 
         Public Sub New()
@@ -136,32 +134,12 @@ Namespace DevExpress.XtraBars.Alerter
             If container IsNot Nothing Then container.Add(Me)
         End Sub
 
-        Public Property AutoFormDelay As Integer = 7000
         Public Property AutoHeight As Boolean
         Public Property AllowHotTrack As Boolean = True
-        Public Property ShowCloseButton As Boolean = True
-        Public Property ShowToolTips As Boolean = True
         Public Property FormLocation As AlertFormLocation = AlertFormLocation.BottomRight
-        Public Property FormMaxCount As Integer
         Public Property Tag As Object
         Public Property LookAndFeel As Object
         Public ReadOnly Property Buttons As New List(Of Object)
-
-        Public Sub Show(owner As Form, caption As String, text As String)
-            Show(owner, New AlertInfo(caption, text))
-        End Sub
-
-        Public Sub Show(owner As Form, caption As String, text As String, image As Image)
-            Show(owner, New AlertInfo(caption, text, image))
-        End Sub
-
-        Public Sub Show(owner As Form, caption As String, text As String, hotTrackedText As String)
-            Show(owner, New AlertInfo(caption, text, hotTrackedText))
-        End Sub
-
-        Public Sub Show(owner As Form, caption As String, text As String, hotTrackedText As String, image As Image, tag As Object)
-            Show(owner, New AlertInfo(caption, text, hotTrackedText) With {.Image = image, .Tag = tag})
-        End Sub
 
         Public Sub Show(owner As Form, info As AlertInfo)
             If info Is Nothing Then Return
@@ -169,9 +147,7 @@ Namespace DevExpress.XtraBars.Alerter
                 owner.BeginInvoke(New Action(Sub() Show(owner, info)))
                 Return
             End If
-            If FormMaxCount > 0 AndAlso _forms.Count >= FormMaxCount Then _forms(0).Close()
             Dim f As New AlertForm(info, Me)
-            RaiseEvent BeforeFormShow(Me, New AlertFormEventArgs(f))
             Dim area = If(owner IsNot Nothing AndAlso owner.Visible AndAlso owner.WindowState <> FormWindowState.Minimized,
                           owner.RectangleToScreen(owner.ClientRectangle), Screen.PrimaryScreen.WorkingArea)
             Dim stack = _forms.Sum(Function(x) x.Height + 6)
@@ -179,7 +155,6 @@ Namespace DevExpress.XtraBars.Alerter
             Dim y0 = If(FormLocation = AlertFormLocation.TopLeft OrElse FormLocation = AlertFormLocation.TopRight, area.Top + 10 + stack, area.Bottom - f.Height - 10 - stack)
             f.Location = New Point(x0, y0)
             _forms.Add(f)
-            RaiseEvent FormLoad(Me, New AlertFormEventArgs(f))
             If owner IsNot Nothing AndAlso owner.Visible Then
                 f.Show(owner)
             Else

@@ -9,7 +9,6 @@ Namespace DevExpress.XtraBars
     Public Enum BarItemVisibility
         Always = 0
         Never = 1
-        OnlyInCustomizing = 2
         OnlyInRuntime = 3
     End Enum
 
@@ -40,8 +39,6 @@ Namespace DevExpress.XtraBars
     Public Enum BarItemPaintStyle
         Standard = 0
         Caption = 1
-        CaptionInMenu = 2
-        CaptionGlyph = 3
     End Enum
 
     ' ---------------- Click arguments ----------------
@@ -110,15 +107,8 @@ Namespace DevExpress.XtraBars
     End Class
 
     Public Class LinksPersistInfoCollection
-        Inherits System.Collections.ObjectModel.Collection(Of LinkPersistInfo)
+        Inherits DevExpress.Utils.ItemList(Of LinkPersistInfo)
         Friend Event Changed As EventHandler
-
-        Public Sub AddRange(items As IEnumerable(Of LinkPersistInfo))
-            If items Is Nothing Then Return
-            For Each i In items
-                MyBase.Add(i)
-            Next
-        End Sub
 
         Protected Overrides Sub InsertItem(index As Integer, item As LinkPersistInfo)
             MyBase.InsertItem(index, item)
@@ -142,7 +132,6 @@ Namespace DevExpress.XtraBars
 
     Public Class BarItemAppearances
         Public ReadOnly Property Normal As New AppearanceObject()
-        Public ReadOnly Property Hovered As New AppearanceObject()
         Public ReadOnly Property Pressed As New AppearanceObject()
         Public ReadOnly Property Disabled As New AppearanceObject()
     End Class
@@ -194,13 +183,11 @@ Namespace DevExpress.XtraBars
         Private _enabled As Boolean = True
         Private _visibility As BarItemVisibility = BarItemVisibility.Always
         Private _alignment As BarItemLinkAlignment = BarItemLinkAlignment.Default
-        Private _hint As String = ""
         Private _superTip As SuperToolTip
         Private ReadOnly _views As New List(Of ToolStripItem)
         Private ReadOnly _links As New List(Of BarItemLink)
 
         Public Event ItemClick As ItemClickEventHandler
-        Public Event ItemPress As ItemClickEventHandler
 
         Public Sub New()
             AddHandler ImageOptions.Changed, Sub(s, e) UpdateViews()
@@ -262,16 +249,6 @@ Namespace DevExpress.XtraBars
             End Set
         End Property
 
-        Public Property Hint As String
-            Get
-                Return _hint
-            End Get
-            Set(value As String)
-                _hint = If(value, "")
-                UpdateViews()
-            End Set
-        End Property
-
         Public Property SuperTip As SuperToolTip
             Get
                 Return _superTip
@@ -325,7 +302,6 @@ Namespace DevExpress.XtraBars
             If link Is Nothing Then link = New BarItemLink(Me)
             Dim args As New ItemClickEventArgs(Me, link)
             If Manager IsNot Nothing Then Manager.SetPressedLink(link)
-            RaiseEvent ItemPress(If(CObj(Manager), Me), args)
             RaiseEvent ItemClick(If(CObj(Manager), Me), args)
             If Manager IsNot Nothing Then Manager.RaiseItemClick(args)
         End Sub
@@ -395,7 +371,7 @@ Namespace DevExpress.XtraBars
                 v.Alignment = If(_alignment = BarItemLinkAlignment.Far OrElse _alignment = BarItemLinkAlignment.Right, ToolStripItemAlignment.Right, ToolStripItemAlignment.Left)
             End If
             v.AutoToolTip = False
-            Dim tip = _hint
+            Dim tip = ""
             If _superTip IsNot Nothing Then
                 Try
                     tip = _superTip.ToText()
@@ -458,9 +434,7 @@ Namespace DevExpress.XtraBars
         Public Property ButtonStyle As BarButtonStyle
         Public Property ActAsDropDown As Boolean
         Public Property DropDownControl As Object
-        Public Property AllowAllUp As Boolean
         Public Property GroupIndex As Integer
-        Public Event DownChanged As ItemClickEventHandler
 
         Public Property Down As Boolean
             Get
@@ -470,13 +444,12 @@ Namespace DevExpress.XtraBars
                 If _down = value Then Return
                 _down = value
                 UpdateViews()
-                RaiseEvent DownChanged(If(CObj(Manager), Me), New ItemClickEventArgs(Me, Nothing))
             End Set
         End Property
 
         Protected Friend Overrides Sub OnClick(link As BarItemLink)
             If Enabled AndAlso (ButtonStyle = BarButtonStyle.Check OrElse ButtonStyle = BarButtonStyle.CheckDropDown) Then
-                Down = If(AllowAllUp OrElse GroupIndex = 0, Not Down, True)
+                Down = If(GroupIndex = 0, Not Down, True)
             End If
             MyBase.OnClick(link)
         End Sub
@@ -535,8 +508,6 @@ Namespace DevExpress.XtraBars
         Private _syncing As Boolean
 
         Public Event EditValueChanged As EventHandler
-        Public Event ShownEditor As ItemClickEventHandler
-        Public Event HiddenEditor As ItemClickEventHandler
 
         Public Sub New()
         End Sub
@@ -664,24 +635,17 @@ Namespace DevExpress.XtraBars
             If Not TypeOf v.Owner Is ToolStripDropDown Then
                 v.Alignment = If(Alignment = BarItemLinkAlignment.Far OrElse Alignment = BarItemLinkAlignment.Right, ToolStripItemAlignment.Right, ToolStripItemAlignment.Left)
             End If
-            v.ToolTipText = If(String.IsNullOrEmpty(Hint), Caption, Hint)
+            v.ToolTipText = Caption
             v.AutoToolTip = False
         End Sub
     End Class
 
     Public Class BarItemCollection
-        Inherits System.Collections.ObjectModel.Collection(Of BarItem)
+        Inherits DevExpress.Utils.ItemList(Of BarItem)
         Private ReadOnly _manager As BarManager
 
         Public Sub New(manager As BarManager)
             _manager = manager
-        End Sub
-
-        Public Sub AddRange(items As IEnumerable(Of BarItem))
-            If items Is Nothing Then Return
-            For Each i In items
-                If i IsNot Nothing AndAlso Not Contains(i) Then Add(i)
-            Next
         End Sub
 
         Public Overloads ReadOnly Property Item(name As String) As BarItem
@@ -822,18 +786,11 @@ Namespace DevExpress.XtraBars
     End Class
 
     Public Class BarCollection
-        Inherits System.Collections.ObjectModel.Collection(Of Bar)
+        Inherits DevExpress.Utils.ItemList(Of Bar)
         Private ReadOnly _manager As BarManager
 
         Public Sub New(manager As BarManager)
             _manager = manager
-        End Sub
-
-        Public Sub AddRange(bars As IEnumerable(Of Bar))
-            If bars Is Nothing Then Return
-            For Each b In bars
-                If b IsNot Nothing AndAlso Not Contains(b) Then Add(b)
-            Next
         End Sub
 
         Public Overloads ReadOnly Property Item(name As String) As Bar
@@ -857,17 +814,11 @@ Namespace DevExpress.XtraBars
     End Class
 
     Public Class BarDockControlCollection
-        Inherits System.Collections.ObjectModel.Collection(Of BarDockControl)
+        Inherits DevExpress.Utils.ItemList(Of BarDockControl)
         Private ReadOnly _manager As BarManager
 
         Public Sub New(manager As BarManager)
             _manager = manager
-        End Sub
-
-        Public Sub AddRange(items As IEnumerable(Of BarDockControl))
-            For Each i In items
-                Add(i)
-            Next
         End Sub
 
         Protected Overrides Sub InsertItem(index As Integer, item As BarDockControl)
@@ -917,7 +868,6 @@ Namespace DevExpress.XtraBars
         Private _pressedLink As BarItemLink
 
         Public Event ItemClick As ItemClickEventHandler
-        Public Event ItemPress As ItemClickEventHandler
 
         Public Sub New()
             Bars = New BarCollection(Me)
@@ -940,7 +890,6 @@ Namespace DevExpress.XtraBars
         Public Property UseF10KeyForMenu As Boolean = True
         Public Property AllowQuickCustomization As Boolean = True
         Public Property Images As Object
-        Public Property Controller As Object
         Public Property DockManager As Object
         Public Property Tag As Object
 
@@ -1187,7 +1136,6 @@ Namespace DevExpress.XtraBars
 
         Public Event CloseUp As EventHandler
         Public Event Popup As EventHandler
-        Public Event BeforePopup As CancelEventHandler
 
         Public Sub New()
         End Sub
@@ -1202,7 +1150,6 @@ Namespace DevExpress.XtraBars
         Public Property Name As String = ""
         Public Property Tag As Object
         Public Property DrawMenuSideStrip As DefaultBoolean
-        Public Property ShowCaption As Boolean
         Public Property MinWidth As Integer
         Public Property Ribbon As Object
         Public ReadOnly Property LinksPersistInfo As New LinksPersistInfoCollection()
@@ -1276,9 +1223,6 @@ Namespace DevExpress.XtraBars
 
         ''' <summary>Shows the menu at a screen point.</summary>
         Public Sub ShowPopup(screenPoint As Point)
-            Dim c As New CancelEventArgs()
-            RaiseEvent BeforePopup(Me, c)
-            If c.Cancel Then Return
             If _menu Is Nothing Then
                 _menu = New ContextMenuStrip()
                 _menu.ShowImageMargin = DrawMenuSideStrip <> DefaultBoolean.False
@@ -1288,11 +1232,6 @@ Namespace DevExpress.XtraBars
             _closePending = False
             _clickDone = False
             _menu.Show(screenPoint)
-        End Sub
-
-        Public Sub ShowPopup(manager As BarManager, screenPoint As Point)
-            If manager IsNot Nothing Then Me.Manager = manager
-            ShowPopup(screenPoint)
         End Sub
 
         Public Sub HidePopup()

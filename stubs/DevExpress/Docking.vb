@@ -6,19 +6,9 @@ Imports DevExpress.Utils
 
 Namespace DevExpress.XtraBars.Docking
 
-    Public Enum DockingStyle
-        Float = 0
-        Top = 1
-        Bottom = 2
-        Left = 3
-        Right = 4
-        Fill = 5
-    End Enum
-
     Public Enum DockVisibility
         Visible = 0
         Hidden = 1
-        AutoHide = 2
     End Enum
 
     Public Class DockingOptions
@@ -27,12 +17,10 @@ Namespace DevExpress.XtraBars.Docking
         Public Property HideImmediatelyOnAutoHide As Boolean
         Public Property ShowCaptionImage As Boolean
         Public Property ShowMaximizeButton As Boolean = True
-        Public Property ShowCloseButton As Boolean = True
         Public Property SnapMode As Object
     End Class
 
     Public Class DockPanelOptions
-        Public Property ShowCloseButton As Boolean = True
         Public Property ShowMaximizeButton As Boolean = True
         Public Property FloatOnDblClick As Boolean = True
     End Class
@@ -48,13 +36,9 @@ Namespace DevExpress.XtraBars.Docking
     Public Class DockPanel
         Inherits Panel
 
-        Private _dock As DockingStyle = DockingStyle.Left
         Private _visibility As DockVisibility = DockVisibility.Visible
         Private ReadOnly _caption As New Label()
 
-        Public Event VisibilityChanged As EventHandler
-        Public Event ClosingPanel As CancelEventHandler
-        Public Event ClosedPanel As EventHandler
 
         Public Sub New()
             _caption.Dock = DockStyle.Top
@@ -73,18 +57,8 @@ Namespace DevExpress.XtraBars.Docking
         Public ReadOnly Property ControlContainer As ControlContainer
         Public ReadOnly Property Options As New DockPanelOptions()
         Public Property ID As Guid = Guid.NewGuid()
-        Public Property Hint As String = ""
         Public Property ImageOptions As New ImageOptions()
         Public ReadOnly Property Appearance As New AppearanceObject()
-
-        Public Property ShowCaption As Boolean
-            Get
-                Return _caption.Visible
-            End Get
-            Set(value As Boolean)
-                _caption.Visible = value
-            End Set
-        End Property
 
         Public Overrides Property Text As String
             Get
@@ -96,23 +70,6 @@ Namespace DevExpress.XtraBars.Docking
             End Set
         End Property
 
-        Public Property DockedAs As DockingStyle
-            Get
-                Return _dock
-            End Get
-            Set(value As DockingStyle)
-                _dock = value
-                Select Case value
-                    Case DockingStyle.Top : Dock = DockStyle.Top
-                    Case DockingStyle.Bottom : Dock = DockStyle.Bottom
-                    Case DockingStyle.Left : Dock = DockStyle.Left
-                    Case DockingStyle.Right : Dock = DockStyle.Right
-                    Case DockingStyle.Fill : Dock = DockStyle.Fill
-                    Case Else : Dock = DockStyle.None
-                End Select
-            End Set
-        End Property
-
         Public Property Visibility As DockVisibility
             Get
                 Return _visibility
@@ -120,7 +77,6 @@ Namespace DevExpress.XtraBars.Docking
             Set(value As DockVisibility)
                 _visibility = value
                 Visible = value <> DockVisibility.Hidden
-                RaiseEvent VisibilityChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
@@ -129,22 +85,17 @@ Namespace DevExpress.XtraBars.Docking
         End Sub
 
         Public Sub Close()
-            Dim c As New CancelEventArgs()
-            RaiseEvent ClosingPanel(Me, c)
-            If c.Cancel Then Return
             Visibility = DockVisibility.Hidden
-            RaiseEvent ClosedPanel(Me, EventArgs.Empty)
         End Sub
     End Class
 
-    ''' <summary>Keeps the dock panels of a form; AddPanel docks a new panel on the form's edge.</summary>
+    ''' <summary>Keeps the dock panels of a form.</summary>
     Public Class DockManager
         Inherits Component
         Implements ISupportInitialize
 
         Private _form As Control
 
-        Public Event VisibilityChanged As EventHandler
 
         Public Sub New()
         End Sub
@@ -158,7 +109,6 @@ Namespace DevExpress.XtraBars.Docking
         Public Property MenuManager As Object
         Public Property Style As DevExpress.XtraBars.Docking2010.Views.DockingViewStyle
         Public Property Images As Object
-        Public Property Controller As Object
         Public Property Tag As Object
 
         Public Property Form As Control
@@ -169,17 +119,6 @@ Namespace DevExpress.XtraBars.Docking
                 _form = value
             End Set
         End Property
-
-        Public Function AddPanel(dock As DockingStyle) As DockPanel
-            Dim p As New DockPanel() With {.DockManager = Me}
-            p.DockedAs = dock
-            Panels.Add(p)
-            If _form IsNot Nothing Then
-                _form.Controls.Add(p)
-                p.BringToFront()
-            End If
-            Return p
-        End Function
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
@@ -208,16 +147,12 @@ Namespace DevExpress.XtraBars.Docking2010
         End Sub
     End Class
 
-    Public Delegate Sub BaseButtonEventHandler(sender As Object, e As BaseButtonEventArgs)
-
     ''' <summary>Shows documents in the client control; here a plain holder of the client control and views.</summary>
     Public Class DocumentManager
         Inherits Component
         Implements ISupportInitialize
 
         Private _view As DevExpress.XtraBars.Docking2010.Views.BaseView
-
-        Public Event ViewChanged As EventHandler
 
         Public Sub New()
         End Sub
@@ -241,7 +176,6 @@ Namespace DevExpress.XtraBars.Docking2010
                     value.Manager = Me
                     If Not ViewCollection.Contains(value) Then ViewCollection.Add(value)
                 End If
-                RaiseEvent ViewChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
@@ -256,12 +190,7 @@ Namespace DevExpress.XtraBars.Docking2010
     End Class
 
     Public Class ViewCollection
-        Inherits System.Collections.ObjectModel.Collection(Of DevExpress.XtraBars.Docking2010.Views.BaseView)
-        Public Sub AddRange(views As IEnumerable(Of DevExpress.XtraBars.Docking2010.Views.BaseView))
-            For Each v In views
-                If v IsNot Nothing AndAlso Not Contains(v) Then Add(v)
-            Next
-        End Sub
+        Inherits DevExpress.Utils.ItemList(Of DevExpress.XtraBars.Docking2010.Views.BaseView)
     End Class
 
 End Namespace
@@ -270,13 +199,11 @@ Namespace DevExpress.XtraBars.Docking2010.Views
 
     Public Enum DockingViewStyle
         [Default] = 0
-        Classic = 1
         Light = 2
     End Enum
 
     Public Enum ViewType
         Tabbed = 0
-        NativeMdi = 1
         WindowsUI = 2
         Widget = 3
         NoDocuments = 4
@@ -296,7 +223,6 @@ Namespace DevExpress.XtraBars.Docking2010.Views
         Public Property Manager As DocumentManager
         Public Property Caption As String = ""
         Public Property Tag As Object
-        Public ReadOnly Property Documents As New List(Of Object)
         Public MustOverride ReadOnly Property Type As ViewType
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit

@@ -36,10 +36,6 @@ Namespace DevExpress.XtraEditors.Controls
         NoBorder = 1
         Simple = 2
         Flat = 3
-        HotFlat = 4
-        UltraFlat = 5
-        Style3D = 6
-        Office2003 = 7
     End Enum
 
     Public Enum TextEditStyles
@@ -178,15 +174,9 @@ Namespace DevExpress.XtraEditors.Controls
     End Class
 
     Public Class EditorButtonCollection
-        Inherits System.Collections.ObjectModel.Collection(Of EditorButton)
+        Inherits DevExpress.Utils.ItemList(Of EditorButton)
 
         Public Event CollectionChanged As EventHandler
-
-        Public Sub AddRange(buttons As EditorButton())
-            For Each b In buttons
-                Add(b)
-            Next
-        End Sub
 
         Public Function VisibleCount() As Integer
             Return Me.Where(Function(b) b.Visible).Count()
@@ -290,7 +280,6 @@ Namespace DevExpress.XtraEditors.Mask
     Public Enum MaskType
         None = 0
         DateTime = 1
-        DateTimeAdvancingCaret = 2
         Numeric = 3
         RegEx = 4
         Regular = 5
@@ -483,9 +472,6 @@ Namespace DevExpress.XtraEditors.ButtonPanel
     Public Class BaseButton
         Implements IBaseButton
 
-        Public Sub New()
-        End Sub
-
         Public ReadOnly Property Properties As BaseButtonProperties = New BaseButtonProperties() Implements IBaseButton.Properties
 
         Public Property Caption As String
@@ -538,8 +524,6 @@ Namespace DevExpress.XtraEditors.ButtonPanel
         End Sub
         Public ReadOnly Property Button As IBaseButton
     End Class
-
-    Public Delegate Sub BaseButtonEventHandler(sender As Object, e As BaseButtonEventArgs)
 
 End Namespace
 

@@ -24,15 +24,12 @@ Namespace DevExpress.XtraEditors
         [Default] = 0
         System = 1
         None = 2
-        Slide = 3
-        Fade = 4
     End Enum
 
     Public Enum AnimationMode
         [Default] = 0
         Auto = 1
         Disabled = 2
-        EnableAll = 3
     End Enum
 
     Public Enum LabelAutoSizeMode
@@ -282,32 +279,8 @@ Namespace DevExpress.XtraEditors
         Private Sub New()
         End Sub
 
-        Public Shared Function Show(text As String) As DialogResult
-            Return MessageBox.Show(text)
-        End Function
-        Public Shared Function Show(text As String, caption As String) As DialogResult
-            Return MessageBox.Show(text, caption)
-        End Function
         Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons) As DialogResult
             Return MessageBox.Show(text, caption, buttons)
-        End Function
-        Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
-            Return MessageBox.Show(text, caption, buttons, icon)
-        End Function
-        Public Shared Function Show(text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon, defaultButton As MessageBoxDefaultButton) As DialogResult
-            Return MessageBox.Show(text, caption, buttons, icon, defaultButton)
-        End Function
-        Public Shared Function Show(owner As IWin32Window, text As String) As DialogResult
-            Return MessageBox.Show(owner, text)
-        End Function
-        Public Shared Function Show(owner As IWin32Window, text As String, caption As String) As DialogResult
-            Return MessageBox.Show(owner, text, caption)
-        End Function
-        Public Shared Function Show(owner As IWin32Window, text As String, caption As String, buttons As MessageBoxButtons) As DialogResult
-            Return MessageBox.Show(owner, text, caption, buttons)
-        End Function
-        Public Shared Function Show(owner As IWin32Window, text As String, caption As String, buttons As MessageBoxButtons, icon As MessageBoxIcon) As DialogResult
-            Return MessageBox.Show(owner, text, caption, buttons, icon)
         End Function
     End Class
 
@@ -318,12 +291,8 @@ Namespace DevExpress.XtraEditors
         Equal = 1
         NotEqual = 2
         Between = 3
-        NotBetween = 4
         Less = 5
         Greater = 6
-        GreaterOrEqual = 7
-        LessOrEqual = 8
-        Expression = 9
     End Enum
 
     Public MustInherit Class FormatConditionRuleBase
@@ -335,45 +304,14 @@ Namespace DevExpress.XtraEditors
         Public ReadOnly Property Appearance As New AppearanceObjectEx()
     End Class
 
-    ''' <summary>Rule "value compared with Value1 (and Value2)" or an expression; IsFit tells whether a value fits.</summary>
+    ''' <summary>Rule "value compared with Value1 (and Value2)".</summary>
     Public Class FormatConditionRuleValue
         Inherits FormatConditionRuleAppearanceBase
 
         Public Property Condition As FormatCondition
         Public Property Value1 As Object
         Public Property Value2 As Object
-        Public Property Expression As String = ""
 
-        Public Function IsFit(value As Object) As Boolean
-            Try
-                Select Case Condition
-                    Case FormatCondition.Equal : Return Object.Equals(Convert(value), Convert(Value1)) OrElse Compare(value, Value1) = 0
-                    Case FormatCondition.NotEqual : Return Compare(value, Value1) <> 0
-                    Case FormatCondition.Less : Return Compare(value, Value1) < 0
-                    Case FormatCondition.LessOrEqual : Return Compare(value, Value1) <= 0
-                    Case FormatCondition.Greater : Return Compare(value, Value1) > 0
-                    Case FormatCondition.GreaterOrEqual : Return Compare(value, Value1) >= 0
-                    Case FormatCondition.Between : Return Compare(value, Value1) >= 0 AndAlso Compare(value, Value2) <= 0
-                    Case FormatCondition.NotBetween : Return Compare(value, Value1) < 0 OrElse Compare(value, Value2) > 0
-                    Case Else : Return False
-                End Select
-            Catch
-                Return False
-            End Try
-        End Function
-
-        Private Shared Function Convert(v As Object) As Object
-            If v Is Nothing OrElse IsDBNull(v) Then Return Nothing
-            Return v
-        End Function
-
-        Private Shared Function Compare(a As Object, b As Object) As Integer
-            If a Is Nothing OrElse IsDBNull(a) Then Return If(b Is Nothing OrElse IsDBNull(b), 0, -1)
-            If b Is Nothing OrElse IsDBNull(b) Then Return 1
-            If IsNumeric(a) AndAlso IsNumeric(b) Then Return CDec(a).CompareTo(CDec(b))
-            If TypeOf a Is DateTime AndAlso TypeOf b Is DateTime Then Return CDate(a).CompareTo(CDate(b))
-            Return String.Compare(a.ToString(), b.ToString(), StringComparison.CurrentCulture)
-        End Function
     End Class
 
 End Namespace

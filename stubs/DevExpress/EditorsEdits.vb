@@ -73,12 +73,6 @@ Namespace DevExpress.XtraEditors
         Public Property IsModified As Boolean
         Public Property ErrorText As String
 
-        Public Overridable ReadOnly Property EditorTypeName As String
-            Get
-                Return _properties.EditorTypeName
-            End Get
-        End Property
-
         Public Property EditValue As Object
             Get
                 Return _editValue
@@ -382,7 +376,6 @@ Namespace DevExpress.XtraEditors
         Private ReadOnly _buttons As New List(Of EditorButtonControl)
 
         Public Event ButtonClick As ButtonPressedEventHandler
-        Public Event ButtonPressed As ButtonPressedEventHandler
 
         Public Sub New()
             MyBase.New()
@@ -434,7 +427,6 @@ Namespace DevExpress.XtraEditors
         ''' <summary>Acts as if the given button was clicked.</summary>
         Public Overridable Sub PerformClick(button As EditorButton)
             Dim args As New ButtonPressedEventArgs(button)
-            RaiseEvent ButtonPressed(Me, args)
             RaiseEvent ButtonClick(Me, args)
             Properties.RaiseButtonClick(Me, button)
             Dim src = TryCast(SourceItem, RepositoryItemButtonEdit)
@@ -622,15 +614,6 @@ Namespace DevExpress.XtraEditors
             End Set
         End Property
 
-        Public Property DateTimeOffset As DateTimeOffset
-            Get
-                Return New DateTimeOffset(DateTime)
-            End Get
-            Set(value As DateTimeOffset)
-                DateTime = value.DateTime
-            End Set
-        End Property
-
         Protected Overrides Function TryParseText(text As String, ByRef value As Object) As Boolean
             If text.Trim() = "" Then
                 value = Nothing
@@ -693,7 +676,6 @@ Namespace DevExpress.XtraEditors
         Private _lastIndex As Integer = -1
 
         Public Event SelectedIndexChanged As EventHandler
-        Public Event SelectedValueChanged As EventHandler
 
         Public Sub New()
             MyBase.New()
@@ -757,7 +739,6 @@ Namespace DevExpress.XtraEditors
             If i <> _lastIndex Then
                 _lastIndex = i
                 RaiseEvent SelectedIndexChanged(Me, EventArgs.Empty)
-                RaiseEvent SelectedValueChanged(Me, EventArgs.Empty)
                 RaisePropertyChanged("SelectedIndex")
             End If
         End Sub
@@ -837,14 +818,47 @@ Namespace DevExpress.XtraEditors
         End Property
     End Class
 
+    ''' <summary>Base of the editors shown as a Windows Forms check box (CheckEdit, ToggleSwitch).</summary>
+    Public MustInherit Class CheckBoxEditBase
+        Inherits BaseEdit
+
+        Protected Overrides Function CreateInnerControl() As Control
+            Return New CheckBox() With {.Dock = DockStyle.Fill, .AutoSize = False}
+        End Function
+
+        <Browsable(False)>
+        Public ReadOnly Property CheckBox As CheckBox
+            Get
+                Return DirectCast(InnerControl, CheckBox)
+            End Get
+        End Property
+
+        Protected Sub SetEditValueSilently(v As Object)
+            Updating = True
+            EditValue = v
+            Updating = False
+        End Sub
+
+        ''' <summary>The box was clicked: a read-only editor shows its value again, else the box's value becomes EditValue.</summary>
+        Protected Sub InnerCheckChanged(sender As Object, e As EventArgs)
+            If Updating Then Return
+            If PropertiesBase.ReadOnly Then
+                UpdateInnerFromValue()
+                Return
+            End If
+            SetEditValue(CheckBoxValue())
+        End Sub
+
+        Protected MustOverride Function CheckBoxValue() As Object
+    End Class
+
     ''' <summary>A check box editor: Checked / CheckState follow EditValue (Boolean).</summary>
     Public Class CheckEdit
-        Inherits BaseEdit
+        Inherits CheckBoxEditBase
 
         Private _lastState As CheckState = CheckState.Unchecked
 
         Public Event CheckedChanged As EventHandler
-        Public Event CheckStateChanged As EventHandler
 
         Public Sub New()
             MyBase.New()
@@ -859,29 +873,12 @@ Namespace DevExpress.XtraEditors
             Return New RepositoryItemCheckEdit()
         End Function
 
-        Protected Overrides Function CreateInnerControl() As Control
-            Return New CheckBox() With {.Dock = DockStyle.Fill, .AutoSize = False}
-        End Function
-
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         Public ReadOnly Property Properties As RepositoryItemCheckEdit
             Get
                 Return DirectCast(PropertiesBase, RepositoryItemCheckEdit)
             End Get
         End Property
-
-        <Browsable(False)>
-        Public ReadOnly Property CheckBox As CheckBox
-            Get
-                Return DirectCast(InnerControl, CheckBox)
-            End Get
-        End Property
-
-        Private Sub SetEditValueSilently(v As Object)
-            Updating = True
-            EditValue = v
-            Updating = False
-        End Sub
 
         Public Property Checked As Boolean
             Get
@@ -939,24 +936,18 @@ Namespace DevExpress.XtraEditors
             If s <> _lastState Then
                 _lastState = s
                 RaiseEvent CheckedChanged(Me, EventArgs.Empty)
-                RaiseEvent CheckStateChanged(Me, EventArgs.Empty)
                 RaisePropertyChanged("Checked")
                 RaisePropertyChanged("CheckState")
             End If
         End Sub
 
-        Private Sub InnerCheckChanged(sender As Object, e As EventArgs)
-            If Updating Then Return
-            If Properties.ReadOnly Then
-                UpdateInnerFromValue()
-                Return
-            End If
+        Protected Overrides Function CheckBoxValue() As Object
             Select Case CheckBox.CheckState
-                Case CheckState.Checked : SetEditValue(True)
-                Case CheckState.Unchecked : SetEditValue(False)
-                Case Else : SetEditValue(Nothing)
+                Case CheckState.Checked : Return True
+                Case CheckState.Unchecked : Return False
+                Case Else : Return Nothing
             End Select
-        End Sub
+        End Function
 
         Public Overrides Sub ApplyProperties()
             MyBase.ApplyProperties()
@@ -972,7 +963,7 @@ Namespace DevExpress.XtraEditors
 
     ''' <summary>An on/off switch: IsOn follows EditValue (Boolean); Toggled is raised when it changes.</summary>
     Public Class ToggleSwitch
-        Inherits BaseEdit
+        Inherits CheckBoxEditBase
 
         Private _lastOn As Boolean
 
@@ -980,9 +971,7 @@ Namespace DevExpress.XtraEditors
 
         Public Sub New()
             MyBase.New()
-            Updating = True
-            EditValue = False
-            Updating = False
+            SetEditValueSilently(False)
             AddHandler CheckBox.CheckedChanged, AddressOf InnerCheckChanged
             ApplyProperties()
         End Sub
@@ -991,21 +980,10 @@ Namespace DevExpress.XtraEditors
             Return New RepositoryItemToggleSwitch()
         End Function
 
-        Protected Overrides Function CreateInnerControl() As Control
-            Return New CheckBox() With {.Dock = DockStyle.Fill, .AutoSize = False}
-        End Function
-
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         Public ReadOnly Property Properties As RepositoryItemToggleSwitch
             Get
                 Return DirectCast(PropertiesBase, RepositoryItemToggleSwitch)
-            End Get
-        End Property
-
-        <Browsable(False)>
-        Public ReadOnly Property CheckBox As CheckBox
-            Get
-                Return DirectCast(InnerControl, CheckBox)
             End Get
         End Property
 
@@ -1051,14 +1029,9 @@ Namespace DevExpress.XtraEditors
             End If
         End Sub
 
-        Private Sub InnerCheckChanged(sender As Object, e As EventArgs)
-            If Updating Then Return
-            If Properties.ReadOnly Then
-                UpdateInnerFromValue()
-                Return
-            End If
-            SetEditValue(CheckBox.Checked)
-        End Sub
+        Protected Overrides Function CheckBoxValue() As Object
+            Return CheckBox.Checked
+        End Function
 
         Public Overrides Sub ApplyProperties()
             MyBase.ApplyProperties()

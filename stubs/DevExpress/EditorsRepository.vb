@@ -64,12 +64,6 @@ Namespace DevExpress.XtraEditors.Repository
             End Set
         End Property
 
-        Public Overridable ReadOnly Property EditorTypeName As String
-            Get
-                Return "BaseEdit"
-            End Get
-        End Property
-
         Protected Sub OnPropertiesChanged()
             RaiseEvent PropertiesChanged(Me, EventArgs.Empty)
         End Sub
@@ -200,12 +194,6 @@ Namespace DevExpress.XtraEditors.Repository
             End Set
         End Property
 
-        Public Overrides ReadOnly Property EditorTypeName As String
-            Get
-                Return "TextEdit"
-            End Get
-        End Property
-
         Public Overrides Sub Assign(item As RepositoryItem)
             MyBase.Assign(item)
             Dim t = TryCast(item, RepositoryItemTextEdit)
@@ -243,7 +231,6 @@ Namespace DevExpress.XtraEditors.Repository
         Inherits RepositoryItemTextEdit
 
         Public Event ButtonClick As ButtonPressedEventHandler
-        Public Event ButtonPressed As ButtonPressedEventHandler
 
         Public Sub New()
             AddHandler Buttons.CollectionChanged, Sub(s, e) OnPropertiesChanged()
@@ -251,16 +238,9 @@ Namespace DevExpress.XtraEditors.Repository
 
         Public ReadOnly Property Buttons As New EditorButtonCollection()
 
-        Public Overrides ReadOnly Property EditorTypeName As String
-            Get
-                Return "ButtonEdit"
-            End Get
-        End Property
-
-        ''' <summary>Raises ButtonClick (and ButtonPressed) for the given button, as a click on it does.</summary>
+        ''' <summary>Raises ButtonClick for the given button, as a click on it does.</summary>
         Public Sub RaiseButtonClick(sender As Object, button As EditorButton)
             Dim e As New ButtonPressedEventArgs(button)
-            RaiseEvent ButtonPressed(sender, e)
             RaiseEvent ButtonClick(sender, e)
         End Sub
 
@@ -302,12 +282,6 @@ Namespace DevExpress.XtraEditors.Repository
             AllowNullInput = DefaultBoolean.True
         End Sub
 
-        Public Overrides ReadOnly Property EditorTypeName As String
-            Get
-                Return "DateEdit"
-            End Get
-        End Property
-
         Public Overrides Function GetDisplayText(value As Object) As String
             If value Is Nothing OrElse IsDBNull(value) Then Return ""
             If TypeOf value Is DateTime Then
@@ -332,12 +306,6 @@ Namespace DevExpress.XtraEditors.Repository
         Public ReadOnly Property Items As New ComboBoxItemCollection()
         Public Property DropDownRows As Integer = 7
         Public Property Sorted As Boolean
-
-        Public Overrides ReadOnly Property EditorTypeName As String
-            Get
-                Return "ComboBoxEdit"
-            End Get
-        End Property
 
         Public Overrides Sub Assign(item As RepositoryItem)
             MyBase.Assign(item)
@@ -364,12 +332,6 @@ Namespace DevExpress.XtraEditors.Repository
         Public Property AcceptsReturn As Boolean = True
         Public Property AcceptsTab As Boolean
 
-        Public Overrides ReadOnly Property EditorTypeName As String
-            Get
-                Return "MemoEdit"
-            End Get
-        End Property
-
         Public Overrides Function CreateEditor() As BaseEdit
             Dim e As New MemoEdit()
             ConnectEditor(e)
@@ -394,12 +356,6 @@ Namespace DevExpress.XtraEditors.Repository
                 _caption = If(value, "")
                 OnPropertiesChanged()
             End Set
-        End Property
-
-        Public Overrides ReadOnly Property EditorTypeName As String
-            Get
-                Return "CheckEdit"
-            End Get
         End Property
 
         Public Overrides Sub Assign(item As RepositoryItem)
@@ -457,12 +413,6 @@ Namespace DevExpress.XtraEditors.Repository
             End Set
         End Property
 
-        Public Overrides ReadOnly Property EditorTypeName As String
-            Get
-                Return "ToggleSwitch"
-            End Get
-        End Property
-
         Public Overrides Sub Assign(item As RepositoryItem)
             MyBase.Assign(item)
             Dim t = TryCast(item, RepositoryItemToggleSwitch)
@@ -486,13 +436,7 @@ Namespace DevExpress.XtraEditors.Repository
 
     ''' <summary>The repository of a grid / bar manager: the items its columns and bar items use.</summary>
     Public Class RepositoryItemCollection
-        Inherits System.Collections.ObjectModel.Collection(Of RepositoryItem)
-
-        Public Sub AddRange(items As RepositoryItem())
-            For Each i In items
-                Add(i)
-            Next
-        End Sub
+        Inherits DevExpress.Utils.ItemList(Of RepositoryItem)
 
         Public Overloads ReadOnly Property Item(name As String) As RepositoryItem
             Get

@@ -33,21 +33,13 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
         Equals = 1
         NotEquals = 2
         Between = 3
-        NotBetween = 4
         Less = 5
         Greater = 6
-        GreaterOrEqual = 7
-        LessOrEqual = 8
-        BeginsWith = 9
         EndsWith = 10
         Contains = 11
-        NotContains = 12
         [Like] = 13
-        NotLike = 14
         IsBlank = 15
         IsNotBlank = 16
-        AnyOf = 17
-        NotAnyOf = 18
     End Enum
 
     Public Class GetErrorIconEventArgs
@@ -140,10 +132,6 @@ Namespace DevExpress.XtraEditors.DXErrorProvider
             RaiseEvent GetErrorIcon(e)
             Return e
         End Function
-
-        Public Sub SetError(control As Control, errorText As String)
-            SetError(control, errorText, ErrorType.Default)
-        End Sub
 
         Public Sub SetError(control As Control, errorText As String, errorType As ErrorType)
             If control Is Nothing Then Return

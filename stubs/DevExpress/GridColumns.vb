@@ -32,8 +32,6 @@ Namespace DevExpress.XtraGrid.Columns
         Public Property AllowSort As DefaultBoolean = DefaultBoolean.Default
         Public Property AllowFocus As Boolean = True
         Public Property ShowInCustomizationForm As Boolean = True
-        Public Property ShowCaption As Boolean = True
-        Public Property FixedWidth As Boolean
         Public Property TabStop As Boolean = True
     End Class
 
@@ -214,18 +212,12 @@ Namespace DevExpress.XtraGrid.Columns
     End Class
 
     Public Class GridColumnCollection
-        Inherits System.Collections.ObjectModel.Collection(Of GridColumn)
+        Inherits DevExpress.Utils.ItemList(Of GridColumn)
 
         Private ReadOnly _view As DevExpress.XtraGrid.Views.Base.ColumnView
 
         Friend Sub New(view As DevExpress.XtraGrid.Views.Base.ColumnView)
             _view = view
-        End Sub
-
-        Public Sub AddRange(columns As GridColumn())
-            For Each c In columns
-                Add(c)
-            Next
         End Sub
 
         ''' <summary>Adds a new visible column for the field.</summary>

@@ -160,12 +160,7 @@ Namespace DevExpress.XtraGrid
     End Class
 
     Public Class ViewRepositoryCollection
-        Inherits System.Collections.ObjectModel.Collection(Of DevExpress.XtraGrid.Views.Base.BaseView)
-        Public Sub AddRange(views As DevExpress.XtraGrid.Views.Base.BaseView())
-            For Each v In views
-                If Not Contains(v) Then Add(v)
-            Next
-        End Sub
+        Inherits DevExpress.Utils.ItemList(Of DevExpress.XtraGrid.Views.Base.BaseView)
     End Class
 
     ''' <summary>A conditional-format rule (kept; the stand-in does not apply it).</summary>
@@ -178,12 +173,7 @@ Namespace DevExpress.XtraGrid
     End Class
 
     Public Class GridFormatRuleCollection
-        Inherits System.Collections.ObjectModel.Collection(Of GridFormatRule)
-        Public Sub AddRange(rules As GridFormatRule())
-            For Each r In rules
-                Add(r)
-            Next
-        End Sub
+        Inherits DevExpress.Utils.ItemList(Of GridFormatRule)
     End Class
 
     ''' <summary>

@@ -15,8 +15,6 @@ Namespace DevExpress.XtraGrid.Views.Base
         [Default] = 0
         ShowAlways = 1
         ShowForFocusedRow = 2
-        ShowForFocusedCell = 3
-        ShowOnlyInEditor = 4
     End Enum
 
     Public Class CellValueChangedEventArgs
@@ -168,13 +166,10 @@ Namespace DevExpress.XtraGrid.Views.Grid
     Public Enum DrawFocusRectStyle
         None = 0
         CellFocus = 1
-        RowFocus = 2
-        RowFullFocus = 3
     End Enum
 
     Public Enum GridMultiSelectMode
         RowSelect = 0
-        CellSelect = 1
         CheckBoxRowSelect = 2
     End Enum
 
@@ -277,16 +272,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
 
     Public Delegate Sub RowCellClickEventHandler(sender As Object, e As RowCellClickEventArgs)
 
-    Public Class FocusedRowChangedEventArgs
-        Inherits EventArgs
-        Public Sub New(prevFocusedRowHandle As Integer, focusedRowHandle As Integer)
-            Me.PrevFocusedRowHandle = prevFocusedRowHandle
-            Me.FocusedRowHandle = focusedRowHandle
-        End Sub
-        Public ReadOnly Property PrevFocusedRowHandle As Integer
-        Public ReadOnly Property FocusedRowHandle As Integer
-    End Class
-
     ''' <summary>The table view of a GridControl (see the file header).</summary>
     Public Class GridView
         Inherits DevExpress.XtraGrid.Views.Base.ColumnView
@@ -332,19 +317,12 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Event CellValueChanged As DevExpress.XtraGrid.Views.Base.CellValueChangedEventHandler
         Public Event CellValueChanging As DevExpress.XtraGrid.Views.Base.CellValueChangedEventHandler
         Public Event ShowingEditor As CancelEventHandler
-        Public Event ShownEditor As EventHandler
-        Public Event HiddenEditor As EventHandler
         Public Event RowCellClick As RowCellClickEventHandler
         Public Event CustomColumnDisplayText As DevExpress.XtraGrid.Views.Base.CustomColumnDisplayTextEventHandler
         Public Event SelectionChanged(sender As Object, e As DevExpress.Data.SelectionChangedEventArgs)
-        Public Event FocusedRowChanged(sender As Object, e As FocusedRowChangedEventArgs)
-        Public Event FocusedColumnChanged As EventHandler
-        Public Event DoubleClick As EventHandler
         Public Event Click As EventHandler
         Public Event KeyDown As KeyEventHandler
         Public Event MouseDown As MouseEventHandler
-        Public Event RowCountChanged As EventHandler
-        Public Event ColumnWidthChanged As EventHandler
         Public Event Layout As EventHandler
 #End Region
 
@@ -382,7 +360,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             AddHandler _dgv.CellEndEdit, AddressOf Dgv_CellEndEdit
             AddHandler _dgv.EditingControlShowing, AddressOf Dgv_EditingControlShowing
             AddHandler _dgv.CellMouseClick, AddressOf Dgv_CellMouseClick
-            AddHandler _dgv.CellMouseDoubleClick, AddressOf Dgv_CellMouseDoubleClick
             AddHandler _dgv.ColumnHeaderMouseClick, AddressOf Dgv_ColumnHeaderMouseClick
             AddHandler _dgv.ColumnWidthChanged, AddressOf Dgv_ColumnWidthChanged
             AddHandler _dgv.ColumnDisplayIndexChanged, AddressOf Dgv_ColumnDisplayIndexChanged
@@ -402,7 +379,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             RemoveHandler _dgv.CellEndEdit, AddressOf Dgv_CellEndEdit
             RemoveHandler _dgv.EditingControlShowing, AddressOf Dgv_EditingControlShowing
             RemoveHandler _dgv.CellMouseClick, AddressOf Dgv_CellMouseClick
-            RemoveHandler _dgv.CellMouseDoubleClick, AddressOf Dgv_CellMouseDoubleClick
             RemoveHandler _dgv.ColumnHeaderMouseClick, AddressOf Dgv_ColumnHeaderMouseClick
             RemoveHandler _dgv.ColumnWidthChanged, AddressOf Dgv_ColumnWidthChanged
             RemoveHandler _dgv.ColumnDisplayIndexChanged, AddressOf Dgv_ColumnDisplayIndexChanged
@@ -512,7 +488,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
                 Finally
                     _building = False
                 End Try
-                RaiseEvent RowCountChanged(Me, EventArgs.Empty)
             End If
         End Sub
 
@@ -787,7 +762,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             If _building Then Return
             Dim col = TryCast(e.Column.Tag, GridColumn)
             If col IsNot Nothing Then col.SetWidthSilently(e.Column.Width)
-            RaiseEvent ColumnWidthChanged(Me, EventArgs.Empty)
         End Sub
 
         Private Sub Dgv_ColumnDisplayIndexChanged(sender As Object, e As DataGridViewColumnEventArgs)
@@ -1055,7 +1029,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             AddHandler _editTextBox.KeyPress, AddressOf EditBox_KeyPress
             AddHandler _editTextBox.KeyDown, AddressOf EditBox_KeyDown
             ShowEditButtons()
-            RaiseEvent ShownEditor(Me, EventArgs.Empty)
         End Sub
 
         ''' <summary>A button of the open cell editor (drawn over the editor; does not take the focus).</summary>
@@ -1167,7 +1140,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             _editColumn = Nothing
             _editRowHandle = -1
             _hasPendingEditingValue = False
-            RaiseEvent HiddenEditor(Me, EventArgs.Empty)
         End Sub
 
         ''' <summary>A check-box cell clicked: ShowingEditor, CellValueChanging, then the value is written (CellValueChanged).</summary>
@@ -1262,22 +1234,8 @@ Namespace DevExpress.XtraGrid.Views.Grid
             End Try
         End Sub
 
-        Private _lastFocusedRow As Integer = -1
-        Private _lastFocusedCol As GridColumn
-
         Private Sub Dgv_CurrentCellChanged(sender As Object, e As EventArgs)
             If _building OrElse _dgv Is Nothing Then Return
-            Dim r = If(_dgv.CurrentCell Is Nothing, -1, _dgv.CurrentCell.RowIndex)
-            Dim c = FocusedColumn
-            If r <> _lastFocusedRow Then
-                Dim prev = _lastFocusedRow
-                _lastFocusedRow = r
-                RaiseEvent FocusedRowChanged(Me, New FocusedRowChangedEventArgs(prev, r))
-            End If
-            If c IsNot _lastFocusedCol Then
-                _lastFocusedCol = c
-                RaiseEvent FocusedColumnChanged(Me, EventArgs.Empty)
-            End If
             _dgv.Invalidate()
         End Sub
 
@@ -1400,10 +1358,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             DirectCast(col.ColumnEdit, DevExpress.XtraEditors.Repository.RepositoryItemButtonEdit).RaiseButtonClick(GridControl, button)
         End Sub
 
-        Private Sub Dgv_CellMouseDoubleClick(sender As Object, e As DataGridViewCellMouseEventArgs)
-            If e.RowIndex >= 0 Then RaiseEvent DoubleClick(Me, EventArgs.Empty)
-        End Sub
-
         Private Sub Dgv_ColumnHeaderMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs)
             If e.Button = MouseButtons.Right Then
                 ShowColumnMenu(e.ColumnIndex)
@@ -1497,10 +1451,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
                     hi.InRow = True
             End Select
             Return hi
-        End Function
-
-        Public Function CalcHitInfo(x As Integer, y As Integer) As DevExpress.XtraGrid.Views.Grid.ViewInfo.GridHitInfo
-            Return CalcHitInfo(New Point(x, y))
         End Function
 
         Public Function GetViewInfo() As Object

@@ -46,8 +46,6 @@ Namespace DevExpress.XtraLayout
         Private ReadOnly _frames As New List(Of Tuple(Of LayoutControlGroup, Rectangle, Rectangle))
 
         Public Event ItemAdded As EventHandler
-        Public Event LayoutUpdate As EventHandler
-        Public Event GroupExpandChanged As EventHandler
 
         Public Sub New()
             AutoScroll = True
@@ -221,7 +219,6 @@ Namespace DevExpress.XtraLayout
                 _inLayout = False
             End Try
             Invalidate()
-            RaiseEvent LayoutUpdate(Me, EventArgs.Empty)
         End Sub
 
         Private Function Measure(width As Integer) As Integer
@@ -491,7 +488,6 @@ Namespace DevExpress.XtraLayout
                                               If _syncingButton Then Return
                                               b.Properties.Checked = cb.Checked
                                           End Sub
-            AddHandler cb.Click, Sub(s, e) g.RaiseCustomButtonClick(b)
             _buttonBoxes(b) = cb
             _buttonGroups(b) = g
             Controls.Add(cb)
@@ -575,7 +571,6 @@ Namespace DevExpress.XtraLayout
                 If fr.Item3.IsEmpty OrElse Not g.ExpandButtonVisible Then Continue For
                 If ExpandButtonRect(fr.Item3).Contains(e.Location) Then
                     g.Expanded = Not g.Expanded
-                    RaiseEvent GroupExpandChanged(g, EventArgs.Empty)
                     Return
                 End If
             Next

@@ -61,14 +61,12 @@ Namespace DevExpress.XtraLayout
     Public Enum TextAlignModeGroup
         UseParentOptions = 0
         AlignLocal = 1
-        AlignWithChildren = 2
         AutoSize = 3
         CustomSize = 4
     End Enum
 
     Public Enum SizeConstraintsType
         [Default] = 0
-        SupportHorzAlignment = 1
         Custom = 2
     End Enum
 
@@ -110,10 +108,7 @@ Namespace DevExpress.XtraLayout
         Friend _parent As LayoutControlGroup
         Friend _owner As LayoutControl
 
-        Public Event EnabledChanged As EventHandler
-        Public Event VisibilityChanged As EventHandler
         Public Event TextChanged As EventHandler
-        Public Event BindingContextChanged As EventHandler
 
         Public Sub New()
             ViewInfo = New BaseLayoutItemViewInfo(Me)
@@ -166,7 +161,6 @@ Namespace DevExpress.XtraLayout
             Set(value As LayoutVisibility)
                 If _visibility = value Then Return
                 _visibility = value
-                RaiseEvent VisibilityChanged(Me, EventArgs.Empty)
                 Invalidate(True)
             End Set
         End Property
@@ -179,7 +173,6 @@ Namespace DevExpress.XtraLayout
             Set(value As Boolean)
                 If _enabled = value Then Return
                 _enabled = value
-                RaiseEvent EnabledChanged(Me, EventArgs.Empty)
                 Invalidate(False)
             End Set
         End Property
@@ -313,7 +306,6 @@ Namespace DevExpress.XtraLayout
             End Get
             Set(value As BindingContext)
                 _bindingContext = value
-                RaiseEvent BindingContextChanged(Me, EventArgs.Empty)
             End Set
         End Property
 
@@ -394,18 +386,12 @@ Namespace DevExpress.XtraLayout
     End Class
 
     Public Class LayoutGroupItemCollection
-        Inherits System.Collections.ObjectModel.Collection(Of BaseLayoutItem)
+        Inherits DevExpress.Utils.ItemList(Of BaseLayoutItem)
 
         Private ReadOnly _group As LayoutControlGroup
 
         Friend Sub New(group As LayoutControlGroup)
             _group = group
-        End Sub
-
-        Public Sub AddRange(items As BaseLayoutItem())
-            For Each i In items
-                Add(i)
-            Next
         End Sub
 
         Protected Overrides Sub InsertItem(index As Integer, item As BaseLayoutItem)
@@ -425,18 +411,12 @@ Namespace DevExpress.XtraLayout
 
     ''' <summary>The custom header buttons of a group.</summary>
     Public Class GroupBoxButtonCollection
-        Inherits System.Collections.ObjectModel.Collection(Of DevExpress.XtraEditors.ButtonPanel.IBaseButton)
+        Inherits DevExpress.Utils.ItemList(Of DevExpress.XtraEditors.ButtonPanel.IBaseButton)
 
         Private ReadOnly _group As LayoutControlGroup
 
         Friend Sub New(group As LayoutControlGroup)
             _group = group
-        End Sub
-
-        Public Sub AddRange(buttons As DevExpress.XtraEditors.ButtonPanel.IBaseButton())
-            For Each b In buttons
-                Add(b)
-            Next
         End Sub
 
         Protected Overrides Sub InsertItem(index As Integer, item As DevExpress.XtraEditors.ButtonPanel.IBaseButton)
@@ -455,9 +435,6 @@ Namespace DevExpress.XtraLayout
 
         Public Event CustomButtonChecked(sender As Object, e As DevExpress.XtraBars.Docking2010.BaseButtonEventArgs)
         Public Event CustomButtonUnchecked(sender As Object, e As DevExpress.XtraBars.Docking2010.BaseButtonEventArgs)
-        Public Event CustomButtonClick(sender As Object, e As DevExpress.XtraBars.Docking2010.BaseButtonEventArgs)
-        Public Event ExpandedChanged As EventHandler
-        Public Event ExpandedChanging As EventHandler
 
         Public Sub New()
             Items = New LayoutGroupItemCollection(Me)
@@ -493,9 +470,7 @@ Namespace DevExpress.XtraLayout
             End Get
             Set(value As Boolean)
                 If _expanded = value Then Return
-                RaiseEvent ExpandedChanging(Me, EventArgs.Empty)
                 _expanded = value
-                RaiseEvent ExpandedChanged(Me, EventArgs.Empty)
                 Invalidate(True)
             End Set
         End Property
@@ -534,22 +509,6 @@ Namespace DevExpress.XtraLayout
                 RaiseEvent CustomButtonUnchecked(Me, e)
             End If
         End Sub
-
-        Friend Sub RaiseCustomButtonClick(b As DevExpress.XtraEditors.ButtonPanel.IBaseButton)
-            RaiseEvent CustomButtonClick(Me, New DevExpress.XtraBars.Docking2010.BaseButtonEventArgs(b))
-        End Sub
-
-        Public Function AddGroup() As LayoutControlGroup
-            Dim g As New LayoutControlGroup()
-            Items.Add(g)
-            Return g
-        End Function
-
-        Public Function AddGroup(text As String) As LayoutControlGroup
-            Dim g = AddGroup()
-            g.Text = text
-            Return g
-        End Function
 
         ''' <summary>All items below this group (depth first).</summary>
         Friend Iterator Function Descendants() As IEnumerable(Of BaseLayoutItem)

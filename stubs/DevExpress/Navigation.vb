@@ -9,26 +9,6 @@ Namespace DevExpress.XtraBars.Navigation
         Public Property FrameCount As Integer
     End Class
 
-    Public Class SelectedPageChangedEventArgs
-        Inherits EventArgs
-        Public Sub New(oldPage As NavigationPageBase, page As NavigationPageBase)
-            Me.OldPage = oldPage
-            Me.Page = page
-        End Sub
-        Public ReadOnly Property OldPage As NavigationPageBase
-        Public ReadOnly Property Page As NavigationPageBase
-    End Class
-
-    Public Class SelectedPageChangingEventArgs
-        Inherits CancelEventArgs
-        Public Sub New(oldPage As NavigationPageBase, page As NavigationPageBase)
-            Me.OldPage = oldPage
-            Me.Page = page
-        End Sub
-        Public ReadOnly Property OldPage As NavigationPageBase
-        Public ReadOnly Property Page As NavigationPageBase
-    End Class
-
     ''' <summary>A page of a navigation frame: a plain panel.</summary>
     <ToolboxItem(False)>
     Public Class NavigationPageBase
@@ -47,17 +27,11 @@ Namespace DevExpress.XtraBars.Navigation
     End Class
 
     Public Class NavigationPageCollection
-        Inherits System.Collections.ObjectModel.Collection(Of NavigationPageBase)
+        Inherits DevExpress.Utils.ItemList(Of NavigationPageBase)
         Private ReadOnly _frame As NavigationFrame
 
         Public Sub New(frame As NavigationFrame)
             _frame = frame
-        End Sub
-
-        Public Sub AddRange(pages As IEnumerable(Of NavigationPageBase))
-            For Each p In pages
-                If p IsNot Nothing AndAlso Not Contains(p) Then Add(p)
-            Next
         End Sub
 
         Protected Overrides Sub InsertItem(index As Integer, item As NavigationPageBase)
@@ -80,9 +54,6 @@ Namespace DevExpress.XtraBars.Navigation
 
         Private _selected As NavigationPageBase
 
-        Public Event SelectedPageChanged As EventHandler(Of SelectedPageChangedEventArgs)
-        Public Event SelectedPageChanging As EventHandler(Of SelectedPageChangingEventArgs)
-
         Public Sub New()
             Pages = New NavigationPageCollection(Me)
         End Sub
@@ -100,14 +71,9 @@ Namespace DevExpress.XtraBars.Navigation
                     ShowSelected()
                     Return
                 End If
-                Dim c As New SelectedPageChangingEventArgs(_selected, value)
-                RaiseEvent SelectedPageChanging(Me, c)
-                If c.Cancel Then Return
-                Dim old = _selected
                 _selected = value
                 If value IsNot Nothing AndAlso Not Pages.Contains(value) Then Pages.Add(value)
                 ShowSelected()
-                RaiseEvent SelectedPageChanged(Me, New SelectedPageChangedEventArgs(old, value))
             End Set
         End Property
 

@@ -19,7 +19,6 @@ Namespace DevExpress.XtraPrinting
     Public Enum XlsxExportMode
         SingleFile = 0
         SingleFilePageByPage = 1
-        DifferentFiles = 2
     End Enum
 
     Public Enum TextExportMode
@@ -153,14 +152,6 @@ Namespace DevExpress.XtraPrinting
         Public Property PrintingSystem As PrintingSystem
         Public Property PageHeaderFooter As Object
 
-        Public Overridable Sub CreateDocument()
-        End Sub
-
-        Public Sub CreateDocument(ps As PrintingSystem)
-            PrintingSystem = ps
-            CreateDocument()
-        End Sub
-
         ''' <summary>The tables this link exports (one per grid).</summary>
         Friend MustOverride Function GetTables() As List(Of ExportTable)
 
@@ -180,17 +171,6 @@ Namespace DevExpress.XtraPrinting
             opt.Assign(PrintingSystem.ExportOptions.Xlsx)
             If options IsNot Nothing Then opt.Assign(options)
             XlsxWriter.Write(path, Me, opt)
-        End Sub
-
-        Public Sub ExportToXlsx(stream As IO.Stream)
-            Dim tmp = IO.Path.GetTempFileName()
-            Try
-                ExportToXlsx(tmp)
-                Dim bytes = IO.File.ReadAllBytes(tmp)
-                stream.Write(bytes, 0, bytes.Length)
-            Finally
-                IO.File.Delete(tmp)
-            End Try
         End Sub
 
         ''' <summary>True when each link goes on its own sheet.</summary>
@@ -461,13 +441,7 @@ End Namespace
 Namespace DevExpress.XtraPrintingLinks
 
     Public Class LinkCollection
-        Inherits System.Collections.ObjectModel.Collection(Of DevExpress.XtraPrinting.LinkBase)
-
-        Public Sub AddRange(links As DevExpress.XtraPrinting.LinkBase())
-            For Each l In links
-                Add(l)
-            Next
-        End Sub
+        Inherits DevExpress.Utils.ItemList(Of DevExpress.XtraPrinting.LinkBase)
     End Class
 
     ''' <summary>Several links exported together (one sheet per link after CreatePageForEachLink).</summary>

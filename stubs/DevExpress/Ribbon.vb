@@ -19,7 +19,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Title = 1
         Subtitle = 2
         OrdinaryText = 3
-        SmallText = 4
     End Enum
 
     Public Class RecentItemAppearances
@@ -177,18 +176,11 @@ Namespace DevExpress.XtraBars.Ribbon
     End Class
 
     Public Class RecentItemCollection
-        Inherits System.Collections.ObjectModel.Collection(Of RecentItemBase)
+        Inherits DevExpress.Utils.ItemList(Of RecentItemBase)
         Private ReadOnly _owner As RecentStackPanel
 
         Friend Sub New(owner As RecentStackPanel)
             _owner = owner
-        End Sub
-
-        Public Sub AddRange(items As IEnumerable(Of RecentItemBase))
-            If items Is Nothing Then Return
-            For Each i In items.ToArray()
-                If i IsNot Nothing Then MyBase.Add(i)
-            Next
         End Sub
 
         Protected Overrides Sub InsertItem(index As Integer, item As RecentItemBase)
@@ -282,7 +274,6 @@ Namespace DevExpress.XtraBars.Ribbon
         Private _building As Boolean
         Private _shownPanel As RecentStackPanel
 
-        Public Event SelectedTabChanged As EventHandler
         Public Event ItemClick As RecentItemEventHandler
 
         Public Sub New()
@@ -358,7 +349,6 @@ Namespace DevExpress.XtraBars.Ribbon
                 _selectedTab = value
                 If _mainPanel IsNot Nothing Then _mainPanel.SelectedItem = value
                 RefreshView()
-                RaiseEvent SelectedTabChanged(Me, EventArgs.Empty)
             End Set
         End Property
 

@@ -6,17 +6,12 @@ Namespace DevExpress.LookAndFeel
 
     Public Enum LookAndFeelStyle
         Flat = 0
-        UltraFlat = 1
-        Style3D = 2
-        Office2003 = 3
         Skin = 4
     End Enum
 
     ''' <summary>Look-and-feel settings of a control (or the application default).</summary>
     Public Class UserLookAndFeel
         Private Shared ReadOnly _default As New UserLookAndFeel(Nothing)
-
-        Public Event StyleChanged As EventHandler
 
         Public Sub New(owner As Object)
             Me.Owner = owner
@@ -32,7 +27,6 @@ Namespace DevExpress.LookAndFeel
         Public Property SkinName As String = "Basic"
         Public Property Style As LookAndFeelStyle = LookAndFeelStyle.Skin
         Public Property UseDefaultLookAndFeel As Boolean = True
-        Public Property ActiveSvgPaletteName As String = "DefaultSkinPalette"
 
         Public ReadOnly Property ActiveLookAndFeel As UserLookAndFeel
             Get
@@ -46,24 +40,6 @@ Namespace DevExpress.LookAndFeel
             End Get
         End Property
 
-        Public Sub SetSkinStyle(skinName As String)
-            Me.SkinName = skinName
-            Style = LookAndFeelStyle.Skin
-            OnStyleChanged()
-        End Sub
-
-        Public Sub SetSkinStyle(skinName As String, paletteName As String)
-            ActiveSvgPaletteName = paletteName
-            SetSkinStyle(skinName)
-        End Sub
-
-        Public Sub SetSkinStyle(skin As Object)
-            SetSkinStyle(If(skin Is Nothing, "Basic", skin.ToString()))
-        End Sub
-
-        Friend Sub OnStyleChanged()
-            RaiseEvent StyleChanged(Me, EventArgs.Empty)
-        End Sub
     End Class
 
     Public NotInheritable Class LookAndFeelHelper
@@ -73,7 +49,6 @@ Namespace DevExpress.LookAndFeel
         ''' <summary>Tells everyone the default look and feel changed: re-applies the palette colours to open forms.</summary>
         Public Shared Sub ForceDefaultLookAndFeelChanged()
             PaletteColors.ApplyToOpenForms()
-            UserLookAndFeel.Default.OnStyleChanged()
         End Sub
     End Class
 
@@ -106,14 +81,12 @@ Namespace DevExpress.LookAndFeel
         End Property
 
         ''' <summary>Raised after a palette was chosen (other stand-ins recolour what they draw themselves).</summary>
-        Public Shared Event PaletteChanged As EventHandler
 
         Public Shared Sub SetPalette(dark As Boolean, accent As Color)
             IsDark = dark
             If Not accent.IsEmpty Then AccentColor = accent
             _isSet = True
             ApplyToOpenForms()
-            RaiseEvent PaletteChanged(Nothing, EventArgs.Empty)
         End Sub
 
         ''' <summary>A new form takes the palette colours once one was chosen.</summary>

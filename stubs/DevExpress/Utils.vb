@@ -4,6 +4,19 @@ Imports System.ComponentModel
 
 Namespace DevExpress.Utils
 
+    ''' <summary>The list behind the stand-ins' collections: AddRange (how the designer code fills them)
+    ''' adds each item once, skipping Nothing.</summary>
+    Public Class ItemList(Of T)
+        Inherits System.Collections.ObjectModel.Collection(Of T)
+
+        Public Sub AddRange(items As IEnumerable(Of T))
+            If items Is Nothing Then Return
+            For Each i In items.ToArray()
+                If i IsNot Nothing AndAlso Not Contains(i) Then Add(i)
+            Next
+        End Sub
+    End Class
+
     Public Enum DefaultBoolean
         [True] = 0
         [False] = 1
@@ -19,8 +32,6 @@ Namespace DevExpress.Utils
 
     Public Enum WordWrap
         [Default] = 0
-        Wrap = 1
-        NoWrap = 2
     End Enum
 
     Public Enum Trimming
@@ -29,8 +40,6 @@ Namespace DevExpress.Utils
         Character = 2
         Word = 3
         EllipsisCharacter = 4
-        EllipsisWord = 5
-        EllipsisPath = 6
     End Enum
 
     Public Enum ToolTipAnchor
@@ -57,14 +66,12 @@ Namespace DevExpress.Utils
     Public Enum GroupStyle
         [Default] = 0
         Title = 1
-        Card = 2
         Light = 3
         Inherited = 4
     End Enum
 
     Public Enum GroupElementLocation
         [Default] = 0
-        BeforeText = 1
         AfterText = 2
     End Enum
 
@@ -420,9 +427,6 @@ Namespace DevExpress.Utils.Svg
             Return New Bitmap(w, h)
         End Function
 
-        Public Function Render(size As Size, palette As Object) As Image
-            Return Render(size)
-        End Function
     End Class
 
 End Namespace
@@ -457,12 +461,6 @@ Namespace DevExpress.Utils
                 _images.Add(image)
             End If
         End Sub
-
-        Public Function Add(image As DevExpress.Utils.Svg.SvgImage) As Integer
-            _names.Add(If(image?.Name, ""))
-            _images.Add(image)
-            Return _images.Count - 1
-        End Function
 
         Public ReadOnly Property Count As Integer
             Get

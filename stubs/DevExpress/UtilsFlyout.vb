@@ -17,8 +17,6 @@ Namespace DevExpress.Utils.Win
 
     Public Enum PopupToolWindowAnimation
         None = 0
-        Fade = 1
-        Slide = 2
     End Enum
 
 End Namespace
@@ -30,7 +28,6 @@ Namespace DevExpress.Utils.Controls
         None = 0
         OwnerControl = 1
         OwnerForm = 2
-        SnapForms = 4
         Screen = 8
         All = 15
     End Enum
@@ -138,10 +135,6 @@ Namespace DevExpress.Utils
             End Set
         End Property
 
-        Public Sub ShowPopup()
-            ShowPopup(False)
-        End Sub
-
         Public Sub ShowPopup(immediate As Boolean)
             Dim owner = If(OwnerControl, CType(ParentForm, Control))
             Dim r As Rectangle
@@ -171,27 +164,6 @@ Namespace DevExpress.Utils
             End Select
             loc.Offset(Options.HorzIndent, Options.VertIndent)
             ShowAt(loc)
-        End Sub
-
-        Public Sub ShowBeakForm()
-            Dim owner = OwnerControl
-            If owner IsNot Nothing AndAlso owner.IsHandleCreated Then
-                ShowBeakForm(owner.RectangleToScreen(owner.ClientRectangle))
-            Else
-                ShowPopup()
-            End If
-        End Sub
-
-        Public Sub ShowBeakForm(immediate As Boolean)
-            ShowBeakForm()
-        End Sub
-
-        Public Sub ShowBeakForm(screenPoint As Point)
-            ShowBeakForm(New Rectangle(screenPoint, Size.Empty))
-        End Sub
-
-        Public Sub ShowBeakForm(screenPoint As Point, immediate As Boolean)
-            ShowBeakForm(screenPoint)
         End Sub
 
         ''' <summary>Shows the popup beside the given screen rectangle; the beak location tells which side of the
@@ -288,15 +260,7 @@ Namespace DevExpress.Utils
             RaiseEvent Hidden(Me, EventArgs.Empty)
         End Sub
 
-        Public Sub HidePopup(immediate As Boolean)
-            HidePopup()
-        End Sub
-
         Public Sub HideBeakForm()
-            HidePopup()
-        End Sub
-
-        Public Sub HideBeakForm(immediate As Boolean)
             HidePopup()
         End Sub
 

@@ -24,8 +24,6 @@ Namespace DevExpress.XtraWaitForm
         Public ReadOnly Property Appearance As New AppearanceObject()
         Public Property BarAnimationElementThickness As Integer = 2
         Public Property ImageHorzOffset As Integer
-        Public Property ShowCaption As Boolean = True
-        Public Property ShowDescription As Boolean = True
         Public Property ContentAlignment As HorzAlignment
         Public Property AutoHeight As Boolean
 

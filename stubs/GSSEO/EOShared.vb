@@ -1,8 +1,8 @@
 ' Stand-in for the GSSEO business-object base (GSSEO.EOShared) and GSSEO.Common: the shared base of
-' the business objects, which write their own row with Update and Insert.
+' the business objects, which write their own row with Update.
 Namespace GSSEO
 
-    ''' <summary>Base of the business objects: Update and Insert write the object's row to the company database.</summary>
+    ''' <summary>Base of the business objects: Update writes the object's row to the company database.</summary>
     Public MustInherit Class EOShared
 
         Private _db As DataAccess.DB
@@ -36,36 +36,38 @@ Namespace GSSEO
         ''' <summary>Writes the object's row (inserted when it is not there yet).</summary>
         Public MustOverride Sub Update()
 
-        ''' <summary>Writes the object's row as a new row.</summary>
-        Public MustOverride Sub Insert()
+    End Class
 
-        Protected Shared Function Str(ByVal v As Object) As String
+    ''' <summary>Column values of a data row as plain values (DBNull gives the empty value).</summary>
+    Friend Module M_Values
+
+        Friend Function Str(ByVal v As Object) As String
             If v Is Nothing OrElse v Is DBNull.Value Then Return ""
             Return CStr(v).TrimEnd()
         End Function
 
-        Protected Shared Function Dec(ByVal v As Object) As Decimal
+        Friend Function Dec(ByVal v As Object) As Decimal
             If v Is Nothing OrElse v Is DBNull.Value Then Return 0D
             ' Without trailing zeros of the column's scale (10.0000 -> 10).
             Return Convert.ToDecimal(v) / 1.0000000000000000000000000000D
         End Function
 
-        Protected Shared Function Int(ByVal v As Object) As Integer
+        Friend Function Int(ByVal v As Object) As Integer
             If v Is Nothing OrElse v Is DBNull.Value Then Return 0
             Return Convert.ToInt32(v)
         End Function
 
-        Protected Shared Function Bool(ByVal v As Object) As Boolean
+        Friend Function Bool(ByVal v As Object) As Boolean
             If v Is Nothing OrElse v Is DBNull.Value Then Return False
             Return Convert.ToBoolean(v)
         End Function
 
-        Protected Shared Function Dat(ByVal v As Object) As Date
+        Friend Function Dat(ByVal v As Object) As Date
             If v Is Nothing OrElse v Is DBNull.Value Then Return Common.EODefaults.EmptyDate
             Return Convert.ToDateTime(v)
         End Function
 
-    End Class
+    End Module
 
 End Namespace
 

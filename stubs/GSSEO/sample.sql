@@ -3,10 +3,8 @@
 
 SET search_path = public;
 
-INSERT INTO users (user_id, user_name, full_name, is_internal) VALUES
-    (1, 'planner', 'Sample Planner', false);
-
-INSERT INTO companies (company_code, company_name) VALUES ('01', 'Sample Manufacturing Co.');
+INSERT INTO users (user_id, user_name, is_internal) VALUES
+    (1, 'planner', false);
 
 -- Function security of the program (no row = not allowed): 507 inventory view, 504 show dollars.
 INSERT INTO function_security (user_id, program, function_code, is_allowed) VALUES
@@ -29,9 +27,9 @@ INSERT INTO gab_hook_sequences (hook_id, program, sequence_number, script_name, 
 
 SET search_path = co01, public;
 
-INSERT INTO company_options (company_code, company_name, use_revision, use_multiple_locations, multi_part_option,
+INSERT INTO company_options (company_code, use_revision, use_multiple_locations, multi_part_option,
     default_scheduling_priority, standard_day_length_hours, work_order_numbering, next_work_order_number) VALUES
-    ('01', 'Sample Manufacturing Co.', true, true, true, 50, 8, 4, 100001);
+    ('01', true, true, true, 50, 8, 4, 100001);
 
 INSERT INTO product_lines (product_line_code, description) VALUES
     ('FG', 'Finished Goods'),
@@ -61,14 +59,14 @@ INSERT INTO parts (part_number, part_revision, location_code, description, produ
     ('S-500',  '',  '01', 'Custom Fixture',      'SA', 'ASSY', 'EA', 'J', false,  8,   0,   1,  0,   0),  -- non-inventory, SO demand
     ('P-900',  '',  '01', 'Hex Bolt M8',         'SA', 'MACH', 'EA', 'P', true,  14, 500, 1000, 0, 100);  -- purchased
 
-INSERT INTO customers (customer_number, billing_name, billing_address1, billing_city, billing_state, billing_zip) VALUES
-    ('C100', 'Acme Industrial', '100 Main Street', 'Springfield', 'IL', '62701'),
-    ('C200', 'Borealis Pumps',  '7 Harbor Road',   'Duluth',      'MN', '55802');
+INSERT INTO customers (customer_number, billing_name) VALUES
+    ('C100', 'Acme Industrial'),
+    ('C200', 'Borealis Pumps');
 
-INSERT INTO sales_orders (sales_order_number, customer_number, customer_po_number, order_date, status) VALUES
-    (5001, 'C100', 'PO-7781', current_date - 10, 'O'),
-    (5002, 'C200', 'BP-220',  current_date - 3,  'O'),
-    (5003, 'C100', 'PO-7700', current_date - 60, 'C');
+INSERT INTO sales_orders (sales_order_number, customer_number, customer_po_number, status) VALUES
+    (5001, 'C100', 'PO-7781', 'O'),
+    (5002, 'C200', 'BP-220',  'O'),
+    (5003, 'C100', 'PO-7700', 'C');
 
 INSERT INTO sales_order_lines (sales_order_number, line_number, part_number, part_revision, location_code,
     quantity_ordered, quantity_shipped, due_date, status) VALUES

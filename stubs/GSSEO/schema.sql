@@ -19,14 +19,7 @@ SET search_path = public;
 CREATE TABLE users (
     user_id         integer PRIMARY KEY,
     user_name       varchar(30) NOT NULL UNIQUE,
-    full_name       varchar(60) NOT NULL DEFAULT '',
     is_internal     boolean     NOT NULL DEFAULT false
-);
-
--- Companies known to the system (one schema co<code> each).
-CREATE TABLE companies (
-    company_code    varchar(3)  PRIMARY KEY,
-    company_name    varchar(60) NOT NULL DEFAULT ''
 );
 
 -- Per-user settings (settings managers of GssLibrary: db, form, layout, grid settings, views,
@@ -89,7 +82,6 @@ SET search_path = co01, public;
 -- work_order_numbering: the numbering option (4 and 7 allow breaking a quantity into several WOs).
 CREATE TABLE company_options (
     company_code                    varchar(3)    PRIMARY KEY,
-    company_name                    varchar(60)   NOT NULL DEFAULT '',
     use_revision                    boolean       NOT NULL DEFAULT false,
     use_multiple_locations          boolean       NOT NULL DEFAULT false,
     multi_part_option               boolean       NOT NULL DEFAULT false,
@@ -136,11 +128,7 @@ CREATE TABLE parts (
 
 CREATE TABLE customers (
     customer_number     varchar(10)  PRIMARY KEY,
-    billing_name        varchar(60)  NOT NULL DEFAULT '',
-    billing_address1    varchar(60)  NOT NULL DEFAULT '',
-    billing_city        varchar(40)  NOT NULL DEFAULT '',
-    billing_state       varchar(10)  NOT NULL DEFAULT '',
-    billing_zip         varchar(12)  NOT NULL DEFAULT ''
+    billing_name        varchar(60)  NOT NULL DEFAULT ''
 );
 
 -- status: 'O' open, 'C' closed.
@@ -148,7 +136,6 @@ CREATE TABLE sales_orders (
     sales_order_number  integer      PRIMARY KEY,
     customer_number     varchar(10)  NOT NULL REFERENCES customers,
     customer_po_number  varchar(30)  NOT NULL DEFAULT '',
-    order_date          date         NOT NULL DEFAULT current_date,
     status              char(1)      NOT NULL DEFAULT 'O'
 );
 
@@ -221,7 +208,6 @@ CREATE TABLE work_orders (
     project_phase_code  varchar(10)   NOT NULL DEFAULT '',
     status              char(1)       NOT NULL DEFAULT 'O',
     created_by          varchar(30)   NOT NULL DEFAULT '',
-    created_at          timestamp     NOT NULL DEFAULT now(),
     PRIMARY KEY (work_order_number, work_order_suffix)
 );
 

@@ -27,12 +27,12 @@ Namespace GabRunner
                 Return 3
             End If
 
-            Dim psi As ProcessStartInfo = ScriptStartInfo(script, args.Skip(1).ToArray())
-            psi.UseShellExecute = False
-            psi.RedirectStandardOutput = True
-            psi.RedirectStandardError = True
-            psi.CreateNoWindow = True
-            psi.WorkingDirectory = Path.GetDirectoryName(Path.GetFullPath(script))
+            ' By the extension: .bat/.cmd with cmd, a shell script otherwise.
+            Dim isBatch = {".bat", ".cmd"}.Contains(Path.GetExtension(script).ToLowerInvariant())
+            Dim shell = If(isBatch, "cmd.exe", If(Environment.OSVersion.Platform = PlatformID.Win32NT, "sh.exe", "/bin/sh"))
+            Dim psi As New ProcessStartInfo(shell, If(isBatch, "/c """, """") & script & """") With {
+                .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True, .CreateNoWindow = True,
+                .WorkingDirectory = Path.GetDirectoryName(Path.GetFullPath(script))}
 
             Try
                 Using proc = Process.Start(psi)
@@ -56,22 +56,6 @@ Namespace GabRunner
                 Console.Error.WriteLine("GabRunner: could not run " & script & ": " & ex.Message)
                 Return 1
             End Try
-        End Function
-
-        ''' <summary>How to start the script: by its extension, a shell script otherwise.</summary>
-        Private Function ScriptStartInfo(script As String, extra As String()) As ProcessStartInfo
-            Dim quoted = """" & script & """" & If(extra.Length > 0, " " & String.Join(" ", extra.Select(Function(a) """" & a & """")), "")
-            Dim isWindows = (Environment.OSVersion.Platform = PlatformID.Win32NT)
-            Select Case Path.GetExtension(script).ToLowerInvariant()
-                Case ".bat", ".cmd"
-                    Return New ProcessStartInfo("cmd.exe", "/c " & quoted)
-                Case ".ps1"
-                    Return New ProcessStartInfo("powershell.exe", "-NoProfile -ExecutionPolicy Bypass -File " & quoted)
-                Case ".vbs", ".js"
-                    Return New ProcessStartInfo("cscript.exe", "//Nologo " & quoted)
-                Case Else
-                    Return New ProcessStartInfo(If(isWindows, "sh.exe", "/bin/sh"), quoted)
-            End Select
         End Function
 
     End Module

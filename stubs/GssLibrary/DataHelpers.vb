@@ -4,35 +4,14 @@
 Namespace GssLibrary.ProjectTools.GssDataHelpers
 
     Public Class PartsHelper
-        Public Const PartLength As Integer = 30
-        Public Const RevLength As Integer = 6
-        Public Const LocLength As Integer = 3
-        Public Const LongPartSplit As Integer = 15
+        Private Const LongPartSplit As Integer = 15
 
-        Private Shared _lock As Object = New Object
-        Private Shared _useLongPart As Boolean? = Nothing
-
-        ''' <summary>Sets the object used to serialize part loading.</summary>
+        ''' <summary>Turns long-part mode off (lockObject, the object serializing part loading, is accepted).</summary>
         Public Shared Sub Initialize(Optional lockObject As Object = Nothing)
-            If lockObject IsNot Nothing Then _lock = lockObject
-            _useLongPart = Nothing
+            UseLongPart = False
         End Sub
 
-        Public Shared ReadOnly Property LockObject As Object
-            Get
-                Return _lock
-            End Get
-        End Property
-
         Public Shared Property UseLongPart As Boolean
-            Get
-                If _useLongPart Is Nothing Then _useLongPart = False
-                Return _useLongPart.Value
-            End Get
-            Set(value As Boolean)
-                _useLongPart = value
-            End Set
-        End Property
 
         Private Shared Function S(v As Object) As String
             If v Is Nothing OrElse TypeOf v Is DBNull Then Return ""
@@ -66,10 +45,10 @@ Namespace GssLibrary.ProjectTools.GssDataHelpers
             Return S(systemRev)
         End Function
 
-        ''' <summary>Part, revision and location padded to their full widths, for ordinal range comparison.</summary>
+        ''' <summary>Part, revision and location padded to their full widths (30, 6, 3), for ordinal range comparison.</summary>
         Public Shared Function GetFullySpacedPartRevLoc(part As Object, rev As Object, loc As Object) As String
             Dim sp = GetSystemPart(part, rev), sr = GetSystemRev(part, rev)
-            Return sp.PadRight(PartLength) & sr.PadRight(RevLength) & S(loc).PadRight(LocLength)
+            Return sp.PadRight(30) & sr.PadRight(6) & S(loc).PadRight(3)
         End Function
     End Class
 

@@ -20,12 +20,6 @@ Namespace GssLibrary.Icons
                 Return img
             End SyncLock
         End Function
-
-        ''' <summary>A blank bitmap of the size (placeholder art).</summary>
-        Public Shared Function GetImage(name As String, Optional size As Size = Nothing) As Image
-            If size.IsEmpty Then size = New Size(16, 16)
-            Return New Bitmap(size.Width, size.Height)
-        End Function
     End Class
 
 End Namespace

@@ -1,47 +1,11 @@
 ' Stand-in for GssLibrary.Controls.Forms.SplashAndWait (the maker's wait dialog): a small real wait window with a
-' caption and a status line, shown on the calling thread (the caller pumps messages).
+' caption and a status line (the DevExpress stand-in's progress panel), shown on the calling thread (the caller pumps messages).
 Namespace GssLibrary.Controls.Forms.SplashAndWait
 
-    Public Class GssWaitForm
-        Inherits System.Windows.Forms.Form
-
-        Private ReadOnly _caption As New Label With {.Dock = DockStyle.Top, .Height = 34, .TextAlign = ContentAlignment.MiddleLeft, .Font = New Font(SystemFonts.DefaultFont.FontFamily, 10, FontStyle.Bold), .Padding = New Padding(10, 0, 10, 0)}
-        Private ReadOnly _status As New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.TopLeft, .Padding = New Padding(10, 2, 10, 0)}
-
-        Public Sub New()
-            FormBorderStyle = FormBorderStyle.FixedSingle
-            ControlBox = False
-            ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterScreen
-            TopMost = True
-            Size = New Size(340, 100)
-            Text = ""
-            Controls.Add(_status)
-            Controls.Add(_caption)
-        End Sub
-
-        Public Property Caption As String
-            Get
-                Return _caption.Text
-            End Get
-            Set(value As String)
-                _caption.Text = value
-            End Set
-        End Property
-
-        Public Property Description As String
-            Get
-                Return _status.Text
-            End Get
-            Set(value As String)
-                _status.Text = value
-            End Set
-        End Property
-    End Class
-
-    ''' <summary>Shows, updates and closes the wait window.</summary>
+    ''' <summary>Shows, updates and closes the wait window (a small window holding the progress panel).</summary>
     Public Class WaitDialogManager
-        Private _form As GssWaitForm
+        Private _form As Form
+        Private _panel As DevExpress.XtraWaitForm.ProgressPanel
 
         Public ReadOnly Property IsWaitDialogShown As Boolean
             Get
@@ -52,9 +16,14 @@ Namespace GssLibrary.Controls.Forms.SplashAndWait
         ''' <summary>Opens the window with the status text and caption.</summary>
         Public Sub InvokeWaitDialog(description As String, Optional caption As String = "")
             Try
-                If Not IsWaitDialogShown Then _form = New GssWaitForm()
-                _form.Description = description
-                _form.Caption = caption
+                If Not IsWaitDialogShown Then
+                    _panel = New DevExpress.XtraWaitForm.ProgressPanel With {.Dock = DockStyle.Fill}
+                    _form = New Form With {.FormBorderStyle = FormBorderStyle.FixedSingle, .ControlBox = False, .ShowInTaskbar = False,
+                                           .StartPosition = FormStartPosition.CenterScreen, .TopMost = True, .Size = New Size(340, 100)}
+                    _form.Controls.Add(_panel)
+                End If
+                _panel.Description = description
+                _panel.Caption = caption
                 _form.Text = caption
                 If Not _form.Visible Then _form.Show()
                 _form.Refresh()
@@ -66,7 +35,7 @@ Namespace GssLibrary.Controls.Forms.SplashAndWait
 
         ''' <summary>Changes caption and status of the open window (opens it when closed).</summary>
         Public Sub ChangeWaitStatus(caption As String, Optional description As String = Nothing)
-            InvokeWaitDialog(If(description, If(IsWaitDialogShown, _form.Description, "")), caption)
+            InvokeWaitDialog(If(description, If(IsWaitDialogShown, _panel.Description, "")), caption)
         End Sub
 
         Public Sub CloseWaitDialog()

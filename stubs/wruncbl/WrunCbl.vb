@@ -84,13 +84,20 @@ Public Module WrunCbl
         Return rc
     End Function
 
-    Private Function RunSys050(inputFile As String, ByRef report As String) As Integer
-        Dim found As String = FindFile(inputFile)
+    ' Finds the input or launch file and keeps its folder; Nothing (with the report) when it is missing.
+    Private Function FindInput(p As String, what As String, ByRef report As String) As String
+        Dim found As String = FindFile(p)
         If found Is Nothing Then
-            report = "input file not found: " & inputFile
-            Return 3
+            report = what & " file not found: " & p
+        Else
+            inputDir = IO.Path.GetDirectoryName(found)
         End If
-        inputDir = IO.Path.GetDirectoryName(found)
+        Return found
+    End Function
+
+    Private Function RunSys050(inputFile As String, ByRef report As String) As Integer
+        Dim found As String = FindInput(inputFile, "input", report)
+        If found Is Nothing Then Return 3
         Dim lines As List(Of String) = ReadLines(found)
         If lines.Count = 0 Then
             report = "input file is empty: " & inputFile
@@ -104,28 +111,19 @@ Public Module WrunCbl
         End If
         Dim program As String = header(2)
 
-        Dim sb As New StringBuilder()
-        sb.Append("PROGRAM*!*").Append(program).Append(Environment.NewLine)
-        sb.Append("COMPANY*!*").Append(header(0)).Append(Environment.NewLine)
-        sb.Append("USER*!*").Append(header(1)).Append(Environment.NewLine)
-        If header.Length > 4 Then sb.Append("SYS050-MODE*!*").Append(header(4)).Append(Environment.NewLine)
-        For n As Integer = 1 To lines.Count - 1
-            sb.Append(lines(n)).Append(Environment.NewLine)
-        Next
+        Dim out As New List(Of String) From {"PROGRAM*!*" & program, "COMPANY*!*" & header(0), "USER*!*" & header(1)}
+        If header.Length > 4 Then out.Add("SYS050-MODE*!*" & header(4))
+        out.AddRange(lines.Skip(1))
 
         Dim returnFile As String = OutputPath(header(3).Trim())
-        File.WriteAllText(returnFile, sb.ToString())
+        File.WriteAllLines(returnFile, out)
         report = String.Format("program={0} fields={1} return={2}", program, lines.Count - 1, returnFile)
         Return 0
     End Function
 
     Private Function RunSys100(launchFile As String, paramFile As String, ByRef report As String) As Integer
-        Dim foundLaunch As String = FindFile(launchFile)
-        If foundLaunch Is Nothing Then
-            report = "launch file not found: " & launchFile
-            Return 3
-        End If
-        inputDir = IO.Path.GetDirectoryName(foundLaunch)
+        Dim foundLaunch As String = FindInput(launchFile, "launch", report)
+        If foundLaunch Is Nothing Then Return 3
 
         ' The launch file: settings, then PROGRAM001::<program>, then the job lines.
         Dim program As String = ""
@@ -165,13 +163,8 @@ Public Module WrunCbl
         fields.AddRange(jobLines)
         If returnFile = "" Then returnFile = paramFile & ".ret"
 
-        Dim sb As New StringBuilder()
-        sb.Append("PROGRAM::").Append(program).Append(Environment.NewLine)
-        For Each f As String In fields
-            sb.Append(f).Append(Environment.NewLine)
-        Next
         returnFile = OutputPath(returnFile)
-        File.WriteAllText(returnFile, sb.ToString())
+        File.WriteAllLines(returnFile, {"PROGRAM::" & program}.Concat(fields))
         report = String.Format("program={0} fields={1} return={2}", program, fields.Count, returnFile)
         Return 0
     End Function

@@ -84,24 +84,18 @@ Namespace GSSEO.DataAccess
         End Property
 
         ''' <summary>Schema holding the company's tables (co01 for company 01).</summary>
-        Public ReadOnly Property SchemaName As String
+        Private ReadOnly Property SchemaName As String
             Get
                 Return "co" & _coCode.ToLowerInvariant()
             End Get
         End Property
 
-        Public ReadOnly Property Host As String
-        Public ReadOnly Property DatabaseName As String
-        Public ReadOnly Property UserName As String
-
-        Public ReadOnly Property ConnectionString As String
-            Get
-                Return _connectionString
-            End Get
-        End Property
+        Private ReadOnly Property Host As String
+        Private ReadOnly Property DatabaseName As String
+        Private ReadOnly Property UserName As String
 
         ''' <summary>A new open connection; the caller disposes it.</summary>
-        Public Function OpenConnection() As NpgsqlConnection
+        Private Function OpenConnection() As NpgsqlConnection
             Dim cn As New NpgsqlConnection(_connectionString)
             Try
                 cn.Open()

@@ -125,9 +125,6 @@ Namespace GSSEO.Manufacturing
         Public Property SalesOrderLine As New SalesOrderLineReference
         Public Property Customer As New CustomerReference
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal db As DataAccess.DB)
             MyBase.New(db)
         End Sub
@@ -227,7 +224,6 @@ Namespace GSSEO.Manufacturing
             a.Scheduling.Quantity.Run = Dec(r("run_quantity"))
             a.Scheduling.Quantity.Required = Dec(r("required_quantity"))
             Dim p As Inventory.Part = a.Part
-            p.Database = db
             p.PartNumber = Str(r("part_number"))
             p.PartNumberRevision = Str(r("part_revision"))
             p.LocationCode = Str(r("location_code"))
@@ -293,7 +289,8 @@ Namespace GSSEO.Manufacturing
                 "@c36", Nz(Customer.CustomerNumber), "@c37", Nz(Customer.Billing.Address.Name)}
         End Function
 
-        Private Sub Write()
+        ''' <summary>Writes the line's row (inserted when the user/sequence is not there yet).</summary>
+        Public Overrides Sub Update()
             Dim values As New List(Of String)
             Dim sets As New List(Of String)
             Dim cols() As String = ColumnList.Split(","c)
@@ -308,19 +305,9 @@ Namespace GSSEO.Manufacturing
             Database.ExecuteNonQuery(sql, Params())
         End Sub
 
-        ''' <summary>Writes the line's row (inserted when the user/sequence is not there yet).</summary>
-        Public Overrides Sub Update()
-            Write()
-        End Sub
-
         ''' <summary>Writes the line as a row (updates the row when the user/sequence is already there).</summary>
-        Public Overrides Sub Insert()
-            Write()
-        End Sub
-
-        ''' <summary>Deletes the line's row.</summary>
-        Public Sub Delete()
-            Database.ExecuteNonQuery("DELETE FROM automated_work_orders WHERE user_name = @u AND sequence_number = @s", "@u", UserName, "@s", AutomatedWorkOrderSequence)
+        Public Sub Insert()
+            Update()
         End Sub
 
     End Class

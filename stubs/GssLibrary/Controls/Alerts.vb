@@ -28,9 +28,6 @@ Namespace GssLibrary.Controls.Alerts
     ''' <summary>The progress element of an alert.</summary>
     Public Class GssAlertProgressArgs
         Public Property Visible As TriState = TriState.UseDefault
-        Public Property Minimum As Integer
-        Public Property Maximum As Integer = 100
-        Public Property Value As Integer
     End Class
 
     ''' <summary>One alert: caption, text, image, duration, click handler and tag.</summary>
@@ -47,7 +44,6 @@ Namespace GssLibrary.Controls.Alerts
 
         Public Sub New(caption As String, text As String, imageArgs As SvgImageArguments)
             Me.New(caption, text)
-            Me.ImageArgs = imageArgs
             If imageArgs IsNot Nothing Then
                 SvgImage = imageArgs.GetSvgImage()
                 If imageArgs.PopupDurationInMS > 0 Then PopupDurationInMS = imageArgs.PopupDurationInMS
@@ -59,17 +55,12 @@ Namespace GssLibrary.Controls.Alerts
         Public Sub New(caption As String, text As String, showWarningIcon As Boolean)
             Me.New(caption, text)
             IsWarning = showWarningIcon
-            If showWarningIcon Then
-                ImageArgs = New SvgImageArguments("icon_warning_black")
-                SvgImage = ImageArgs.GetSvgImage()
-            End If
+            If showWarningIcon Then SvgImage = New SvgImageArguments("icon_warning_black").GetSvgImage()
         End Sub
 
         Public Property Caption As String = ""
         Public Property Text As String = ""
-        Public Property ImageArgs As SvgImageArguments
         Public Property SvgImage As DevExpress.Utils.Svg.SvgImage
-        Public Property Image As Image
         Public Property AllowGlyphSkinning As Boolean
         Public Property IsWarning As Boolean
         Public Property PopupDurationInMS As Integer = DefaultDurationInMS
@@ -94,16 +85,11 @@ Namespace GssLibrary.Controls.Alerts
         Public ReadOnly Property AlertInfo As GssAlertInfo
     End Class
 
-    Public Delegate Sub GssAlertInfoEventHandler(sender As Object, e As GssAlertInfoEventArgs)
-
     ''' <summary>Shows alerts as toast windows stacked at the lower right of the form.</summary>
     Public Class AlertManager
         Inherits Component
 
         Private ReadOnly _open As New List(Of AlertToast)
-
-        Public Event AlertShown As GssAlertInfoEventHandler
-        Public Event AlertClicked As GssAlertInfoEventHandler
 
         Public Sub New(form As Form, Optional components As IContainer = Nothing)
             Me.Form = form
@@ -114,13 +100,6 @@ Namespace GssLibrary.Controls.Alerts
 
         ''' <summary>Every alert shown so far (newest last).</summary>
         Public ReadOnly Property History As New List(Of GssAlertInfo)
-
-        ''' <summary>The toast windows now open.</summary>
-        Public ReadOnly Property OpenAlerts As IList(Of GssAlertInfo)
-            Get
-                Return _open.Select(Function(t) t.Info).ToList()
-            End Get
-        End Property
 
         Public Sub ShowNotification(info As GssAlertInfo)
             If info Is Nothing Then Return
@@ -142,11 +121,6 @@ Namespace GssLibrary.Controls.Alerts
             Catch ex As Exception
                 GssLibrary.ProjectTools.Logging.M_GssLog.LibDL("AlertManager.ShowNotification: could not show the alert window", ProjectTools.Logging.DebugLevelType.Info, ex)
             End Try
-            RaiseEvent AlertShown(Me, New GssAlertInfoEventArgs(info))
-        End Sub
-
-        Public Sub ShowNotification(caption As String, text As String)
-            ShowNotification(New GssAlertInfo(caption, text))
         End Sub
 
         ''' <summary>Closes every open alert window.</summary>
@@ -158,7 +132,6 @@ Namespace GssLibrary.Controls.Alerts
 
         Friend Sub Clicked(toast As AlertToast)
             Dim info = toast.Info
-            RaiseEvent AlertClicked(Me, New GssAlertInfoEventArgs(info))
             toast.Close()
             If info.OnClickHandler IsNot Nothing Then
                 Try

@@ -20,24 +20,12 @@ Namespace GssLibrary.Controls.Bar
         End Sub
     End Class
 
-    ''' <summary>A search box on the bar (an edit item); raises Search with the text.</summary>
+    ''' <summary>A search box on the bar (an edit item) with the search options the designer sets.</summary>
     Public Class GssSearchBox
         Inherits BarEditItem
 
-        Public Event Search(sender As Object, e As GssLibrary.Shared.EventArgs.StringEventArgs)
-
         Public Property SearchAsYouType As Boolean
         Public Property SearchAsYouTypeDelay As Integer = 250
-
-        Public ReadOnly Property SearchText As String
-            Get
-                Return If(EditValue Is Nothing, "", EditValue.ToString().Trim())
-            End Get
-        End Property
-
-        Public Sub PerformSearch()
-            RaiseEvent Search(Me, New GssLibrary.Shared.EventArgs.StringEventArgs(SearchText))
-        End Sub
     End Class
 
     ''' <summary>"Manage Layout": saves the managed layouts and grids for the user, or resets them; tells the result through ShowAlert.</summary>
@@ -54,10 +42,8 @@ Namespace GssLibrary.Controls.Bar
         Public Class LayoutButtonManagerArgs
             Public Sub New(manager As Object, managerType As LayoutButtonManagerTypes)
                 Me.Manager = manager
-                Me.ManagerType = managerType
             End Sub
             Public ReadOnly Property Manager As Object
-            Public ReadOnly Property ManagerType As LayoutButtonManagerTypes
         End Class
 
         Public Event ShowAlert(sender As Object, e As GssAlertInfoEventArgs)
@@ -69,43 +55,36 @@ Namespace GssLibrary.Controls.Bar
             Caption = "Manage Layout"
         End Sub
 
-        Public ReadOnly Property SettingsManager As ApplicationSettingsManager
-        Public ReadOnly Property ManagerArgs As New List(Of LayoutButtonManagerArgs)
-        Public ReadOnly Property IsInitialized As Boolean
+        Private ReadOnly ManagerArgs As New List(Of LayoutButtonManagerArgs)
 
+        ''' <summary>The managers the button saves and resets (settingsManager is accepted).</summary>
         Public Sub Initialize(settingsManager As ApplicationSettingsManager, ParamArray managers() As LayoutButtonManagerArgs)
-            _SettingsManager = settingsManager
             ManagerArgs.Clear()
             If managers IsNot Nothing Then ManagerArgs.AddRange(managers.Where(Function(m) m IsNot Nothing))
-            _IsInitialized = True
         End Sub
 
         ''' <summary>Saves every managed layout and grid for the current user.</summary>
         Public Sub SaveLayouts()
-            Try
-                Dim args As New SaveSettingArgs()
-                For Each m In ManagerArgs
-                    Dim mgr = TryCast(m.Manager, SettingsManagerBase)
-                    If mgr IsNot Nothing Then mgr.SaveChanges(args)
-                Next
-                RaiseAlert(New GssAlertInfo("Layout", "The layout was saved.", New SvgImageArguments("icon_save_black")))
-            Catch ex As Exception
-                ProjectTools.Logging.M_GssLog.LibDL("GssLayoutButton.SaveLayouts failed", ProjectTools.Logging.DebugLevelType.Info, ex)
-                RaiseAlert(New GssAlertInfo("Layout", "The layout could not be saved: " & ex.Message, True))
-            End Try
+            Dim args As New SaveSettingArgs()
+            ForEachManager(Sub(m) m.SaveChanges(args), "The layout was saved.", "icon_save_black", "The layout could not be saved: ")
         End Sub
 
         ''' <summary>Puts every managed layout and grid back to its default.</summary>
         Public Sub ResetLayouts()
+            ForEachManager(Sub(m) m.RestoreDefaults(), "The default layout was restored.", "icon_undo_all_black", "The layout could not be reset: ")
+        End Sub
+
+        ''' <summary>Runs work on every managed settings manager, then alerts doneText (or failText with the error).</summary>
+        Private Sub ForEachManager(work As Action(Of SettingsManagerBase), doneText As String, icon As String, failText As String)
             Try
                 For Each m In ManagerArgs
                     Dim mgr = TryCast(m.Manager, SettingsManagerBase)
-                    If mgr IsNot Nothing Then mgr.RestoreDefaults()
+                    If mgr IsNot Nothing Then work(mgr)
                 Next
-                RaiseAlert(New GssAlertInfo("Layout", "The default layout was restored.", New SvgImageArguments("icon_undo_all_black")))
+                RaiseAlert(New GssAlertInfo("Layout", doneText, New SvgImageArguments(icon)))
             Catch ex As Exception
-                ProjectTools.Logging.M_GssLog.LibDL("GssLayoutButton.ResetLayouts failed", ProjectTools.Logging.DebugLevelType.Info, ex)
-                RaiseAlert(New GssAlertInfo("Layout", "The layout could not be reset: " & ex.Message, True))
+                ProjectTools.Logging.M_GssLog.LibDL("GssLayoutButton: " & failText, ProjectTools.Logging.DebugLevelType.Info, ex)
+                RaiseAlert(New GssAlertInfo("Layout", failText & ex.Message, True))
             End Try
         End Sub
 
@@ -177,17 +156,14 @@ Namespace GssLibrary.Controls.Bar
         End Function
 
         ''' <summary>The program's help file (HelpID or ProgramName with .htm, .html, .pdf, .chm or .txt), or Nothing.</summary>
-        Public Function FindHelpFile() As String
+        Private Function FindHelpFile() As String
             Dim folder = GetHelpFolder()
             If folder Is Nothing OrElse Not IO.Directory.Exists(folder) Then Return Nothing
-            Dim names As New List(Of String)
-            If Not String.IsNullOrEmpty(HelpID) Then names.Add(HelpID)
-            If Not String.IsNullOrEmpty(ProgramName) Then names.Add(ProgramName)
-            For Each n In names
+            Dim files = IO.Directory.GetFiles(folder)
+            For Each n In {HelpID, ProgramName}.Where(Function(x) Not String.IsNullOrEmpty(x))
                 For Each ext In {".htm", ".html", ".pdf", ".chm", ".txt"}
-                    For Each f In IO.Directory.GetFiles(folder)
-                        If String.Equals(IO.Path.GetFileName(f), n & ext, StringComparison.OrdinalIgnoreCase) Then Return f
-                    Next
+                    Dim f = files.FirstOrDefault(Function(x) String.Equals(IO.Path.GetFileName(x), n & ext, StringComparison.OrdinalIgnoreCase))
+                    If f IsNot Nothing Then Return f
                 Next
             Next
             Return Nothing

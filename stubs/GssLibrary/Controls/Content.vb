@@ -125,19 +125,15 @@ Namespace GssLibrary.Controls.Content.ContentBaseTypes
             Try
                 Dim ctrl As Control = TryCast(target, Control)
                 If ctrl Is Nothing AndAlso target IsNot Nothing Then
-                    ' a layout group or item: the control of its first item, else the group's own bounds
-                    For Each propName In {"Control"}
-                        Dim pi = target.GetType().GetProperty(propName)
-                        If pi IsNot Nothing Then ctrl = TryCast(pi.GetValue(target, Nothing), Control)
-                        If ctrl IsNot Nothing Then Exit For
-                    Next
+                    ' a layout item: its control; a layout group: the control of its first item that has one
+                    Dim controlOf = Function(o As Object) TryCast(o?.GetType().GetProperty("Control")?.GetValue(o, Nothing), Control)
+                    ctrl = controlOf(target)
                     If ctrl Is Nothing Then
                         Dim items = TryCast(target.GetType().GetMethod("GetAllVisibleLayoutItems")?.Invoke(target, Nothing), IEnumerable)
                         If items Is Nothing Then items = TryCast(target.GetType().GetProperty("Items")?.GetValue(target, Nothing), IEnumerable)
                         If items IsNot Nothing Then
                             For Each it In items
-                                Dim pi = it.GetType().GetProperty("Control")
-                                If pi IsNot Nothing Then ctrl = TryCast(pi.GetValue(it, Nothing), Control)
+                                ctrl = controlOf(it)
                                 If ctrl IsNot Nothing Then Exit For
                             Next
                         End If
@@ -154,19 +150,6 @@ Namespace GssLibrary.Controls.Content.ContentBaseTypes
             Catch ex As Exception
                 GssLibrary.ProjectTools.Logging.M_GssLog.LibDL("GssContentBaseOld.ScrollTo failed", ProjectTools.Logging.DebugLevelType.Debug, ex)
             End Try
-        End Sub
-
-        ''' <summary>Raises ShowMessage (the form shows the alert).</summary>
-        Public Sub RaiseShowMessage(info As GssLibrary.Controls.Alerts.GssAlertInfo)
-            RaiseEvent ShowMessage(Me, New GssLibrary.Controls.Alerts.GssAlertInfoEventArgs(info))
-        End Sub
-
-        Public Sub RaiseShowContextMenu(name As String)
-            RaiseEvent ShowContextMenu(Me, New GssLibrary.Shared.EventArgs.StringEventArgs(name))
-        End Sub
-
-        Public Sub RaiseHideContextMenu(name As String)
-            RaiseEvent HideContextMenu(Me, New GssLibrary.Shared.EventArgs.StringEventArgs(name))
         End Sub
     End Class
 
@@ -292,13 +275,6 @@ Namespace GssLibrary.Controls.Content.ContentBaseTypes
         Public ReadOnly Property IsDocked As Boolean
             Get
                 Return _popForm Is Nothing
-            End Get
-        End Property
-
-        ''' <summary>The window the lines are popped out into (Nothing while docked).</summary>
-        Public ReadOnly Property PopoutForm As Form
-            Get
-                Return _popForm
             End Get
         End Property
 

@@ -34,7 +34,7 @@ Namespace GssLibrary.Controls.Docking
         Public Property UseAutoSize As Boolean
 
         ''' <summary>The dock manager's panels docked on the given side (an empty list when there are none).</summary>
-        Public Function GetPanels(side As DockStyle) As List(Of Control)
+        Friend Function GetPanels(side As DockStyle) As List(Of Control)
             Dim result As New List(Of Control)
             If DockManager Is Nothing Then Return result
             Try
@@ -88,7 +88,7 @@ Namespace GssLibrary.Controls.Docking
         End Sub
 
         ''' <summary>The controls this splitter collapses: the siblings docked on its side and the dock panels there.</summary>
-        Public Function GetTargets() As List(Of Control)
+        Private Function GetTargets() As List(Of Control)
             Dim result As New List(Of Control)
             If Parent IsNot Nothing Then
                 For Each c As Control In Parent.Controls

@@ -41,8 +41,6 @@ Namespace GssLibrary.Controls.GAB
             Public Property Description As String
             Public Property DataType As ParameterDataType
             Public Property Length As Integer
-            ''' <summary>True when a script set the value.</summary>
-            Public Property IsReturned As Boolean
 
             Public Overrides Function ToString() As String
                 Return $"{ID}={DataVal}"
@@ -80,57 +78,25 @@ Namespace GssLibrary.Controls.GAB
             Public Sub New(hookFile As Object, caller As Object, scriptName As String, runtime As RuntimeType, grid As Object, rowHandle As Integer,
                            parameters As List(Of Parameter), isOverridden As Boolean, isAsync As Boolean, tag As Object,
                            suppressMessages As Boolean, timeoutSeconds As Integer)
-                Me.HookFile = hookFile
-                Me.Caller = caller
-                Me.ScriptName = scriptName
                 Me.Runtime = runtime
-                Me.Grid = grid
-                Me.RowHandle = rowHandle
                 Me.Parameters = If(parameters, New List(Of Parameter))
                 Me.IsOverridden = isOverridden
-                Me.IsAsync = isAsync
-                Me.Tag = tag
-                Me.SuppressMessages = suppressMessages
                 Me.TimeoutSeconds = timeoutSeconds
             End Sub
 
-            Public Property HookFile As Object
-            Public Property Caller As Object
-            Public Property ScriptName As String = ""
             Public Property Runtime As RuntimeType = RuntimeType.Default
-            Public Property Grid As Object
-            Public Property RowHandle As Integer = -1
             Public Property Parameters As New List(Of Parameter)
             ''' <summary>A script asked the program to skip its own action (e.g. an exit hook keeps the window open).</summary>
             Public Property IsOverridden As Boolean
-            Public Property IsAsync As Boolean
-            Public Property Tag As Object
-            Public Property SuppressMessages As Boolean
             Public Property TimeoutSeconds As Integer = -1
-            ''' <summary>The hook that ran, and the scripts that ran.</summary>
-            Public Property HookNumber As Integer
-            Public Property ScriptsRun As New List(Of String)
-            ''' <summary>The lines the scripts printed.</summary>
-            Public Property Output As New List(Of String)
 
-            Public Function GetParameter(id As String) As Parameter
+            Friend Function GetParameter(id As String) As Parameter
                 Return Parameters.FirstOrDefault(Function(p) p.ID IsNot Nothing AndAlso String.Equals(p.ID.ToString(), id, StringComparison.OrdinalIgnoreCase))
             End Function
         End Class
 
         ''' <summary>The hooks loaded by FillHooks.</summary>
         Public Property Hooks As New List(Of Hook)
-
-        ''' <summary>The program name the hook rows are stored under (the entry assembly's name when not set).</summary>
-        Public Property ProgramName As String
-
-        ''' <summary>The runner to use (GLOBALDIR\GAB when not set).</summary>
-        Public Property RunnerPath As String
-
-        Private Function GetProgramName() As String
-            If Not String.IsNullOrEmpty(ProgramName) Then Return ProgramName
-            Return GssLibrary.ProjectTools.M_GssDb.ProgramKey()
-        End Function
 
         ''' <summary>The GAB folder: GLOBALDIR\GAB.</summary>
         Public Function GetGabFolder() As String
@@ -147,7 +113,7 @@ Namespace GssLibrary.Controls.GAB
 
         ''' <summary>Loads the hooks with these numbers (and their sequences) from the database; a number with no row is an inactive hook.</summary>
         Public Sub FillHooks(hookNumbers As IEnumerable(Of Integer))
-            Dim program = GetProgramName()
+            Dim program = GssLibrary.ProjectTools.M_GssDb.ProgramKey()
             Dim list As New List(Of Hook)
             Dim wanted = If(hookNumbers, Enumerable.Empty(Of Integer)()).Distinct().ToList()
             Dim hookRows As DataTable = Nothing
@@ -190,7 +156,6 @@ Namespace GssLibrary.Controls.GAB
                                    Optional ignoreList As List(Of Object) = Nothing, Optional arg6 As Object = Nothing) As HookFileHeader
             If header Is Nothing Then header = New HookFileHeader()
             If header.Parameters Is Nothing Then header.Parameters = New List(Of Parameter)
-            header.HookNumber = hookNumber
             Dim hook = Hooks.FirstOrDefault(Function(h) h.ID = hookNumber)
             If hook Is Nothing Then Throw New KeyNotFoundException($"Hook {hookNumber} was not found.")
             If Not hook.Active Then Return header
@@ -244,13 +209,11 @@ Namespace GssLibrary.Controls.GAB
                 errors = errTask.Result
                 exitCode = proc.ExitCode
             End Using
-            header.ScriptsRun.Add(script)
             If exitCode = 3 Then Throw New IO.FileNotFoundException($"GAB script {seq.ScriptName} was not found.", script)
             If exitCode <> 0 Then
                 GssLibrary.ProjectTools.Logging.M_GssLog.LibDL($"GAB.InvokeHook: {seq.ScriptName} ended with {exitCode}: {errors}", ProjectTools.Logging.DebugLevelType.Info)
             End If
             For Each raw In output.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
-                header.Output.Add(raw)
                 Dim i = raw.IndexOf("="c)
                 If i <= 0 Then Continue For
                 Dim name = raw.Substring(0, i).Trim()
@@ -268,7 +231,6 @@ Namespace GssLibrary.Controls.GAB
                 Else
                     p.DataVal = value
                 End If
-                p.IsReturned = True
             Next
         End Sub
 
@@ -278,16 +240,10 @@ Namespace GssLibrary.Controls.GAB
             Return name.All(Function(c) Char.IsLetterOrDigit(c) OrElse c = "_"c)
         End Function
 
-        ''' <summary>GabRunner.exe: RunnerPath when set, else GLOBALDIR\GAB (run.sh puts it there).</summary>
-        Public Function FindRunner() As String
-            Dim candidates As New List(Of String)
-            If Not String.IsNullOrEmpty(RunnerPath) Then candidates.Add(RunnerPath)
-            candidates.Add(IO.Path.Combine(GetGabFolder(), "GabRunner.exe"))
-            For Each c In candidates
-                Dim p = NativePath(c)
-                If IO.File.Exists(p) Then Return p
-            Next
-            Return Nothing
+        ''' <summary>GabRunner.exe in GLOBALDIR\GAB (run.sh puts it there), or Nothing.</summary>
+        Private Function FindRunner() As String
+            Dim p = IO.Path.Combine(GetGabFolder(), "GabRunner.exe")
+            Return If(IO.File.Exists(p), p, Nothing)
         End Function
 
     End Module

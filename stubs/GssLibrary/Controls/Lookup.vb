@@ -40,25 +40,17 @@ Namespace GssLibrary.Lookup
         End Sub
 
         Public Property DataTable As DataTable
-        Public ReadOnly Property ColumnIndices As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
-        Public ReadOnly Property ColumnNames As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        Friend ColumnIndices As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
+        Friend ColumnNames As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
         ''' <summary>Shows the named columns at these positions (only these columns are shown).</summary>
         Public Sub SetColumnIndices(indices As Dictionary(Of String, Integer))
-            ColumnIndices.Clear()
-            If indices Is Nothing Then Return
-            For Each kv In indices
-                ColumnIndices(kv.Key) = kv.Value
-            Next
+            ColumnIndices = New Dictionary(Of String, Integer)(If(indices, New Dictionary(Of String, Integer)), StringComparer.OrdinalIgnoreCase)
         End Sub
 
         ''' <summary>Header captions by column name.</summary>
         Public Sub SetColumnNames(names As Dictionary(Of String, String))
-            ColumnNames.Clear()
-            If names Is Nothing Then Return
-            For Each kv In names
-                ColumnNames(kv.Key) = kv.Value
-            Next
+            ColumnNames = New Dictionary(Of String, String)(If(names, New Dictionary(Of String, String)), StringComparer.OrdinalIgnoreCase)
         End Sub
     End Class
 
@@ -80,13 +72,11 @@ End Namespace
 
 Namespace GssLibrary.Lookup.Controls
 
-    ''' <summary>One returned cell: the column name and value.</summary>
+    ''' <summary>One returned cell: its value.</summary>
     Public Class GssLookupReturnCell
-        Public Sub New(columnName As String, value As Object)
-            Me.ColumnName = columnName
+        Public Sub New(value As Object)
             Me.Value = value
         End Sub
-        Public ReadOnly Property ColumnName As String
         Public ReadOnly Property Value As Object
         Public Overrides Function ToString() As String
             Return If(Value Is Nothing, "", Value.ToString())
@@ -292,7 +282,7 @@ Namespace GssLibrary.Lookup.Controls
                 Dim r = _table.Rows(i)
                 Dim row As New GssLookupReturnRow
                 For Each c As DataColumn In _table.Columns
-                    row.Add(New GssLookupReturnCell(c.ColumnName, If(IsDBNull(r(c)), Nothing, r(c))))
+                    row.Add(New GssLookupReturnCell(If(IsDBNull(r(c)), Nothing, r(c))))
                 Next
                 rows.Add(row)
                 objs.Add(If(_objects IsNot Nothing AndAlso i < _objects.Count, _objects(i), r))

@@ -32,7 +32,7 @@ Namespace GssLibrary.Controls.UiHelpers.Validation
         End Sub
 
         ''' <summary>Every provider still alive.</summary>
-        Public Shared Function GetAllProviders() As List(Of GssValidationProvider)
+        Private Shared Function GetAllProviders() As List(Of GssValidationProvider)
             SyncLock _all
                 Return _all.Select(Function(w) TryCast(w.Target, GssValidationProvider)).Where(Function(p) p IsNot Nothing).ToList()
             End SyncLock
@@ -92,12 +92,9 @@ Namespace GssLibrary.Controls.UiHelpers.Grids
         ''' <summary>How a link-styled column looks.</summary>
         Public Class ColumnLinkStyleArgs
             Public Property ForeColor As Color = Color.RoyalBlue
-            Public Property Underline As Boolean = True
-            Public Property HandCursor As Boolean = True
         End Class
 
         Private ReadOnly _linkColumns As New Dictionary(Of Object, ColumnLinkStyleArgs)
-        Private ReadOnly _cursorViews As New HashSet(Of Object)
 
         ''' <summary>Turns text trimming (ellipsis) of the view's cells on or off.</summary>
         Public Sub SetGridDisplayTrimming(view As Object, trim As Boolean)
@@ -122,10 +119,8 @@ Namespace GssLibrary.Controls.UiHelpers.Grids
                 Dim app As Object = CObj(column).AppearanceCell
                 app.ForeColor = args.ForeColor
                 app.Options.UseForeColor = True
-                If args.Underline Then
-                    app.Font = New Font(SystemFonts.DefaultFont, FontStyle.Underline)
-                    app.Options.UseFont = True
-                End If
+                app.Font = New Font(SystemFonts.DefaultFont, FontStyle.Underline)
+                app.Options.UseFont = True
             Catch
             End Try
         End Sub

@@ -79,8 +79,6 @@ Namespace GssLibrary.ProjectTools.AppData
             PelvitiaDir = GlobalDir & "\BIN\Client"
             PluginsDir = GlobalDir & "\BIN\Client\Plugins"
             FileDir = GlobalDir & "\Files"
-            DBServer = Env("CDBSERVER", "127.0.0.1")
-            CommonDB = Env("COMMONDB", "autowo")
             DefaultCoCode = Env("GS_CMPNY", "01")
             User = Env("GS_USER", Env("USER", "USER"))
             Dim uid As Integer = 0
@@ -93,9 +91,6 @@ Namespace GssLibrary.ProjectTools.AppData
             LanguageCode2 = Env("LC2", LanguageCode1).Trim
             LC1 = LanguageNumber(LanguageCode1)
             LC2 = LanguageNumber(LanguageCode2)
-            GSSSELID = Env("GSSSELID", "")
-            IPMNotify = Env("IPMNOTIFY", "")
-            InitialPath = Env("INITIALPATH", "")
             ' No menu program runs here: plain defaults.
             MenuIPM = "0"
             ThemeIsDarkOrig = False
@@ -104,7 +99,6 @@ Namespace GssLibrary.ProjectTools.AppData
             IsRemote = False
             _isInternal = Nothing
             PID = Process.GetCurrentProcess.Id
-            IsLoaded = True
             RaiseEvent ApplicationDataLoaded(Me, EventArgs.Empty)
         End Sub
 
@@ -125,7 +119,6 @@ Namespace GssLibrary.ProjectTools.AppData
         Public Property LanguageCode1 As String
         Public Property LanguageCode2 As String
 
-        Public Property IsLoaded As Boolean
         Public Property Debug As Boolean Implements IAppData.Debug
         Public Property DefaultCoCode As String Implements IAppData.DefaultCoCode
         Public Property User As String Implements IAppData.User
@@ -141,11 +134,6 @@ Namespace GssLibrary.ProjectTools.AppData
         Public Property LC1 As String Implements IAppData.LC1
         Public Property LC2 As String Implements IAppData.LC2
         Public Property PID As Integer Implements IAppData.PID
-        Public Property DBServer As String
-        Public Property CommonDB As String
-        Public Property GSSSELID As String
-        Public Property IPMNotify As String
-        Public Property InitialPath As String
         Public Property ThemeIsDark As Boolean
         Public Property ThemeIsDarkOrig As Boolean
         Public Property AccentColor As AccentColors
@@ -169,13 +157,6 @@ Namespace GssLibrary.ProjectTools.AppData
                 _isInternal = value
             End Set
         End Property
-
-        ''' <summary>The debug folder: GlobalDir\Debug.</summary>
-        Public ReadOnly Property DebugDir As String
-            Get
-                Return GlobalDir & "\Debug"
-            End Get
-        End Property
     End Class
 
     Public Module M_AppData
@@ -198,16 +179,11 @@ Namespace GssLibrary.ProjectTools.AppData
             End Get
         End Property
 
-        ''' <summary>The value of a "NAME::value" line of a launch/parameter text ("" when absent).</summary>
-        Public Function GetPEValue(text As String, fieldName As String) As String
+        ''' <summary>The numeric value of a "NAME::value" line of a launch/parameter text (0 when absent or not a number).</summary>
+        Public Function GetPENumeric(text As String, fieldName As String) As Integer
             Dim m = System.Text.RegularExpressions.Regex.Match(If(text, ""), "^\s*" & System.Text.RegularExpressions.Regex.Escape(fieldName) & "::(.*?)\s*$",
                                                                 System.Text.RegularExpressions.RegexOptions.IgnoreCase Or System.Text.RegularExpressions.RegexOptions.Multiline)
-            Return If(m.Success, m.Groups(1).Value, "")
-        End Function
-
-        ''' <summary>The numeric value of a "NAME::value" line (0 when absent or not a number).</summary>
-        Public Function GetPENumeric(text As String, fieldName As String) As Integer
-            Dim v = GetPEValue(text, fieldName).Trim
+            Dim v = If(m.Success, m.Groups(1).Value, "").Trim
             Dim n As Integer
             If Integer.TryParse(v, n) Then Return n
             Return 0

@@ -69,13 +69,6 @@ Namespace GssLibrary.ProjectTools.File_IO
             Return n
         End Function
 
-        Public Function GetFileExt(filePath As String) As String
-            Dim n = GetFileName(filePath)
-            Dim i = n.LastIndexOf("."c)
-            If i < 0 Then Return ""
-            Return n.Substring(i + 1)
-        End Function
-
         ''' <summary>Full path of the running program.</summary>
         Public Function GetAppFQN() As String
             Return VBHelper.M_VBHelper.GetProgramInfo.Location
@@ -84,12 +77,6 @@ Namespace GssLibrary.ProjectTools.File_IO
         ''' <summary>GlobalDir\Debug (created when missing).</summary>
         Public Function GetDebugDir() As String
             Dim d = FDir(AppData.M_AppData.uApp.GlobalDir) & "\Debug"
-            DirExists(d, True)
-            Return d
-        End Function
-
-        Public Function GetTempDir() As String
-            Dim d = FDir(AppData.M_AppData.uApp.TempDir)
             DirExists(d, True)
             Return d
         End Function
@@ -147,15 +134,6 @@ Namespace GssLibrary.ProjectTools.File_IO
                     File.SetLastWriteTimeUtc(t, File.GetLastWriteTimeUtc(s))
                 End If
                 Return File.Exists(t)
-            Catch
-                Return False
-            End Try
-        End Function
-
-        Public Function CopyFile(source As String, target As String, Optional overwrite As Boolean = True) As Boolean
-            Try
-                File.Copy(NormalizePath(source), NormalizePath(target), overwrite)
-                Return True
             Catch
                 Return False
             End Try

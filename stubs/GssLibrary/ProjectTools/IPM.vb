@@ -11,11 +11,7 @@ Namespace GssLibrary.ProjectTools.IPM
     ''' <summary>One received message.</summary>
     Public Class IpmInformation
         Public Property IPM As Integer
-        Public Property hWnd As String
-        Public Property wParam As String
         Public Property ApplicationName As String
-        Public Property Texts As String()
-        Public Property Received As Date
     End Class
 
     Public Class IpmReceivedEventArgs
@@ -128,16 +124,12 @@ Namespace GssLibrary.ProjectTools.IPM
                     client.ReceiveTimeout = 10000
                     Using ns = client.GetStream, r As New BinaryReader(ns), w As New BinaryWriter(ns)
                         If r.ReadString() <> Magic Then Continue While
-                        Dim info As New IpmInformation With {.hWnd = _port.ToString, .Received = Now}
-                        info.IPM = r.ReadInt32()
-                        info.wParam = r.ReadString()
+                        Dim info As New IpmInformation With {.IPM = r.ReadInt32()}
+                        r.ReadString() ' wParam
                         info.ApplicationName = r.ReadString()
-                        Dim n = r.ReadInt32()
-                        Dim texts(Math.Max(n, 0) - 1) As String
-                        For i = 0 To n - 1
-                            texts(i) = r.ReadString()
+                        For i = 1 To r.ReadInt32() ' the texts (the program reads none)
+                            r.ReadString()
                         Next
-                        info.Texts = texts
                         w.Write(CByte(1))
                         w.Flush()
                         Deliver(info)

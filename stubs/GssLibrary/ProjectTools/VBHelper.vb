@@ -9,7 +9,6 @@ Namespace GssLibrary.ProjectTools.VBHelper
         Public Property Location As String
         Public Property Version As Version
         Public Property BuildDate As Date
-        Public Property Title As String
     End Class
 
     Public Module M_VBHelper
@@ -18,7 +17,7 @@ Namespace GssLibrary.ProjectTools.VBHelper
         Public Function GetProgramInfo(Optional asm As Assembly = Nothing) As ProgramInfo
             If asm Is Nothing Then asm = Assembly.GetEntryAssembly
             If asm Is Nothing Then asm = Assembly.GetExecutingAssembly
-            Dim info As New ProgramInfo With {.Name = asm.GetName.Name, .Location = asm.Location, .Version = asm.GetName.Version, .Title = asm.GetName.Name}
+            Dim info As New ProgramInfo With {.Name = asm.GetName.Name, .Location = asm.Location, .Version = asm.GetName.Version}
             Try
                 info.BuildDate = IO.File.GetLastWriteTime(asm.Location)
             Catch

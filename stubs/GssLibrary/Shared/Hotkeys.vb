@@ -24,7 +24,6 @@ Namespace GssLibrary.Shared.Hotkeys
             Public Property Key As Keys
             Public Property KeyModifiers As Modifiers()
             Public Property SuppressKeyPress As Boolean
-            Public Property IsGlobal As Boolean
             Public Property TranslationID As Integer
             Public Property DefaultDescription As String
             Public Property Handler As HotkeyHandler
@@ -107,7 +106,7 @@ Namespace GssLibrary.Shared.Hotkeys
                                        description As String, translationID As Integer, handler As HotkeyHandler,
                                        ParamArray params As Object()) As HotkeyDescriptor
             Dim d As New HotkeyDescriptor With {.Key = key, .KeyModifiers = If(modifiers, New Modifiers() {}), .SuppressKeyPress = suppressKeyPress,
-                                                .IsGlobal = isGlobal, .DefaultDescription = description, .TranslationID = translationID,
+                                                .DefaultDescription = description, .TranslationID = translationID,
                                                 .Handler = handler, .Params = params}
             d.Description = description
             If Translation.GssTranslationProvider.IsInitialized Then d.Translate()
@@ -116,22 +115,8 @@ Namespace GssLibrary.Shared.Hotkeys
             Return d
         End Function
 
-        Public Sub UnregisterHotkey(key As Keys, Optional modifiers As Modifiers() = Nothing)
-            Dim probe As New HotkeyDescriptor With {.Key = key, .KeyModifiers = modifiers}
-            Dim kd = probe.KeyData
-            _hotkeys.RemoveAll(Function(h) h.KeyData = kd)
-        End Sub
-
         Public Function GetHotkeys() As List(Of HotkeyDescriptor)
             Return _hotkeys.ToList
-        End Function
-
-        ''' <summary>Calls the handler of a registered key (as if it were pressed); True when one was found.</summary>
-        Public Function ProcessKey(keyData As Keys) As Boolean
-            Dim h = _hotkeys.FirstOrDefault(Function(x) x.Enabled AndAlso x.KeyData = keyData)
-            If h Is Nothing Then Return False
-            h.Invoke()
-            Return True
         End Function
 
         Private Sub FormKeyDown(sender As Object, e As KeyEventArgs)

@@ -120,13 +120,6 @@ Namespace GssLibrary.Translation
             Return defaultText
         End Function
 
-        ''' <summary>Replaces the loaded texts (used to reload or by tests of the program).</summary>
-        Public Shared Sub LoadTranslations(texts As IDictionary(Of Integer, String))
-            SyncLock _lock
-                _texts = New Dictionary(Of Integer, String)(texts)
-                _isInitialized = True
-            End SyncLock
-        End Sub
 #End Region
 
 #Region "Provider of one form or control"
@@ -152,17 +145,6 @@ Namespace GssLibrary.Translation
             End If
             Return list
         End Function
-
-        Public Sub SetTranslations(target As Object, list As List(Of GssTranslationObject))
-            GetTranslations(target).Clear()
-            If list IsNot Nothing Then GetTranslations(target).AddRange(list)
-        End Sub
-
-        Public ReadOnly Property RegisteredObjects As List(Of Object)
-            Get
-                Return _order.ToList
-            End Get
-        End Property
 
         ''' <summary>Sets the translated text on every registered control property (entries that are Nothing are skipped).</summary>
         Public Sub ApplyTranslations(Optional recursive As Boolean = False)

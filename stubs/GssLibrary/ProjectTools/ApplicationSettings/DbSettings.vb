@@ -17,11 +17,7 @@ Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.DbSettings
         ''' <summary>True: saved for this machine only; False: for every machine of the user.</summary>
         Public Property IsMachineSpecific As Boolean
 
-        <XmlIgnore>
-        Public Property IsDirty As Boolean
-
         Protected Overridable Sub OnPropertyChanged(sender As Object, e As PropertyChangedEventArgs)
-            IsDirty = True
             RaiseEvent PropertyChanged(sender, e)
         End Sub
 
@@ -40,10 +36,7 @@ Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.DbSettings
                 Dim ser As New XmlSerializer(Me.GetType)
                 Using sr As New StringReader(setting.Value)
                     Dim o = TryCast(ser.Deserialize(sr), DbSettingsDescriptorBase)
-                    If o IsNot Nothing Then
-                        o.IsMachineSpecific = (setting.MachineName <> "")
-                        o.IsDirty = False
-                    End If
+                    If o IsNot Nothing Then o.IsMachineSpecific = (setting.MachineName <> "")
                     Return o
                 End Using
             Catch ex As Exception
@@ -114,7 +107,6 @@ Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.DbSettings
                 Dim loaded = GetConfiguration(item)
                 If loaded IsNot Nothing Then
                     loaded.IsMachineSpecific = col.IsMachineSpecific
-                    loaded.IsDirty = False
                     col.Clear()
                     col.Add(loaded)
                     col.CurrentSetting = loaded
@@ -137,7 +129,7 @@ Namespace GssLibrary.ProjectTools.ApplicationSettings.DefaultManagers.DbSettings
             For Each c In _collections
                 If c.CurrentSetting Is Nothing Then Continue For
                 Dim key = c.SettingsName & "|" & c.MachineName
-                If WriteValue(uid, Category, key, c.CurrentSetting.GetXml) Then c.CurrentSetting.IsDirty = False
+                WriteValue(uid, Category, key, c.CurrentSetting.GetXml)
             Next
         End Sub
     End Class
