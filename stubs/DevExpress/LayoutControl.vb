@@ -279,10 +279,37 @@ Namespace DevExpress.XtraLayout
             Return -1
         End Function
 
-        Private Shared Function DistributeWidths(cols As List(Of List(Of BaseLayoutItem)), w As Integer) As Integer()
+        ''' <summary>The narrowest an item can be laid out: labels whole, each editor at least a small width (at most its
+        ''' designer width), empty space nothing. Narrower than the sum, the content overflows and scrolls.</summary>
+        Private Function MinWidth(item As BaseLayoutItem) As Integer
+            Dim g = TryCast(item, LayoutControlGroup)
+            If g IsNot Nothing Then
+                Dim ins = g.Spacing.Width + If(g.GroupBordersVisible, 2 + g.Padding.Width, If(g.EnableIndentsWithoutBorders = DevExpress.Utils.DefaultBoolean.True, g.Padding.Width, 0))
+                Return ins + If(g.Expanded, MinArrange(g.Items.Where(Function(i) i.IsShown).ToList()), 0)
+            End If
+            Dim custom = If(item.SizeConstraintsType = SizeConstraintsType.Custom, item.MinSize.Width, 0)
+            Dim lci = TryCast(item, LayoutControlItem)
+            If lci Is Nothing OrElse lci.Control Is Nothing Then Return custom
+            Dim label = 0
+            If lci.TextVisible AndAlso lci.Text <> "" AndAlso lci.TextLocation <> DevExpress.Utils.Locations.Top Then label = AlignedLabelWidth(lci) + Math.Max(0, lci.TextToControlDistance)
+            Dim designCtrl = Math.Max(1, lci.Size.Width - lci.Padding.Width - If(label > 0, lci.TextSize.Width + lci.TextToControlDistance, 0))
+            Return Math.Max(custom, lci.Padding.Width + label + Math.Min(designCtrl, 60))
+        End Function
+
+        Private Function MinArrange(vis As List(Of BaseLayoutItem)) As Integer
+            If vis.Count = 0 Then Return 0
+            Dim bands = Cluster(vis, Function(i) i.Location.Y, Function(i) i.Location.Y + Math.Max(1, i.Size.Height))
+            If bands.Count > 1 Then Return bands.Max(Function(b) MinArrange(b))
+            Dim cols = Cluster(vis, Function(i) i.Location.X, Function(i) i.Location.X + Math.Max(1, i.Size.Width))
+            If cols.Count > 1 Then Return cols.Sum(Function(c) If(FixedWidth(c) > 0, FixedWidth(c), MinArrange(c)))
+            Return vis.Max(Function(i) MinWidth(i))
+        End Function
+
+        Private Function DistributeWidths(cols As List(Of List(Of BaseLayoutItem)), w As Integer) As Integer()
             Dim n = cols.Count
             Dim res(n - 1) As Integer
             Dim design(n - 1) As Integer
+            Dim mins(n - 1) As Integer
             Dim fixedTotal = 0
             Dim flexDesign = 0
             For i = 0 To n - 1
@@ -294,6 +321,7 @@ Namespace DevExpress.XtraLayout
                 Else
                     design(i) = Math.Max(1, cols(i).Max(Function(c) c.Location.X + c.Size.Width) - cols(i).Min(Function(c) c.Location.X))
                     flexDesign += design(i)
+                    mins(i) = MinArrange(cols(i))
                 End If
             Next
             Dim avail = Math.Max(0, w - fixedTotal)
@@ -302,12 +330,28 @@ Namespace DevExpress.XtraLayout
             For i = 0 To n - 1
                 If design(i) < 0 Then Continue For
                 res(i) = CInt(Math.Floor(avail * design(i) / CDbl(Math.Max(1, flexDesign))))
-                Dim minW = cols(i).Max(Function(c) If(c.SizeConstraintsType = SizeConstraintsType.Custom, c.MinSize.Width, 0))
-                res(i) = Math.Max(res(i), minW)
                 given += res(i)
                 lastFlex = i
             Next
             If lastFlex >= 0 Then res(lastFlex) = Math.Max(1, res(lastFlex) + (avail - given))
+            ' Columns below their minimum take the width from the others' room above theirs.
+            Dim deficit = 0, slack = 0
+            For i = 0 To n - 1
+                If design(i) < 0 Then Continue For
+                deficit += Math.Max(0, mins(i) - res(i))
+                slack += Math.Max(0, res(i) - mins(i))
+            Next
+            If deficit > 0 Then
+                Dim take = Math.Min(deficit, slack)
+                For i = 0 To n - 1
+                    If design(i) < 0 Then Continue For
+                    If res(i) < mins(i) Then
+                        res(i) = mins(i)
+                    ElseIf slack > 0 Then
+                        res(i) -= CInt(Math.Ceiling((res(i) - mins(i)) * take / CDbl(slack)))
+                    End If
+                Next
+            End If
             Return res
         End Function
 
