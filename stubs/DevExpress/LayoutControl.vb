@@ -293,7 +293,9 @@ Namespace DevExpress.XtraLayout
             Dim label = 0
             If lci.TextVisible AndAlso lci.Text <> "" AndAlso lci.TextLocation <> DevExpress.Utils.Locations.Top Then label = AlignedLabelWidth(lci) + Math.Max(0, lci.TextToControlDistance)
             Dim designCtrl = Math.Max(1, lci.Size.Width - lci.Padding.Width - If(label > 0, lci.TextSize.Width + lci.TextToControlDistance, 0))
-            Return Math.Max(custom, lci.Padding.Width + label + Math.Min(designCtrl, 60))
+            Dim ctrlMin = Math.Min(designCtrl, 60)
+            If TypeOf lci.Control Is DevExpress.XtraEditors.CheckEdit AndAlso lci.Control.Text <> "" Then ctrlMin = Math.Min(designCtrl, TextRenderer.MeasureText(lci.Control.Text, Font).Width + 20)
+            Return Math.Max(custom, lci.Padding.Width + label + ctrlMin)
         End Function
 
         Private Function MinArrange(vis As List(Of BaseLayoutItem)) As Integer
