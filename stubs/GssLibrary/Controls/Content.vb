@@ -316,11 +316,12 @@ Namespace GssLibrary.Controls.Content.ContentBaseTypes
                 .Size = New Size(Math.Max(Width, 600), Math.Max(Height, 400))}
             Dim scr = PointToScreen(Point.Empty)
             _popForm.Location = New Point(scr.X + 30, scr.Y + 30)
+            AddHandler _popForm.FormClosing, AddressOf PopFormClosingHandler
+            If owner IsNot Nothing Then _popForm.Show(owner) Else _popForm.Show()
+            ' Moved once the window is shown, so the grids lay out at the window's size.
             _dockParent.Controls.Remove(Me)
             Dock = DockStyle.Fill
             _popForm.Controls.Add(Me)
-            AddHandler _popForm.FormClosing, AddressOf PopFormClosingHandler
-            If owner IsNot Nothing Then _popForm.Show(owner) Else _popForm.Show()
             SetDockedUI(False)
         End Sub
 
