@@ -151,6 +151,7 @@ Namespace DevExpress.XtraGrid
         Protected Overrides Sub OnEnabledChanged(e As EventArgs)
             MyBase.OnEnabledChanged(e)
             InnerGrid.DefaultCellStyle.ForeColor = If(Enabled, SystemColors.ControlText, SystemColors.GrayText)
+            InnerGrid.Invalidate()
         End Sub
 
         Protected Overrides Sub OnGotFocus(e As EventArgs)
