@@ -40,6 +40,7 @@ Namespace DevExpress.XtraLayout
         Private _syncingButton As Boolean
         Private ReadOnly _buttonBoxes As New Dictionary(Of DevExpress.XtraEditors.ButtonPanel.IBaseButton, CheckBox)
         Private ReadOnly _buttonGroups As New Dictionary(Of DevExpress.XtraEditors.ButtonPanel.IBaseButton, LayoutControlGroup)
+        Private ReadOnly _headerTextRight As New Dictionary(Of LayoutControlGroup, Integer)
         Private ReadOnly _appliedVisible As New Dictionary(Of Control, Boolean)
         Private ReadOnly _appliedEnabled As New Dictionary(Of Control, Boolean)
         Private ReadOnly _labels As New List(Of Tuple(Of String, Rectangle, Object))
@@ -472,10 +473,15 @@ Namespace DevExpress.XtraLayout
                 End Using
             End If
             Dim rightX = header.Right - 4
+            Dim widths = g.CustomHeaderButtons.Cast(Of DevExpress.XtraEditors.ButtonPanel.IBaseButton).Select(Function(b) If(b.Properties.UseCaption AndAlso b.Properties.Caption <> "", TextRenderer.MeasureText(b.Properties.Caption, Font).Width + 24, 18)).ToList()
+            ' A long title is cut short so the buttons after it stay inside the header.
+            Dim afterText = g.HeaderButtonsLocation = DevExpress.Utils.GroupElementLocation.AfterText
+            If afterText Then tx = Math.Max(HeaderTextLeft(g, header), Math.Min(tx, rightX - widths.Sum(Function(x) x + 4)))
+            _headerTextRight(g) = If(afterText AndAlso widths.Count > 0, tx - 6, header.Right)
             For Each b In g.CustomHeaderButtons
                 Dim cb = EnsureButtonBox(g, b)
-                Dim bw = If(b.Properties.UseCaption AndAlso b.Properties.Caption <> "", TextRenderer.MeasureText(b.Properties.Caption, Font).Width + 24, 18)
-                If g.HeaderButtonsLocation = DevExpress.Utils.GroupElementLocation.AfterText Then
+                Dim bw = widths(g.CustomHeaderButtons.IndexOf(b))
+                If afterText Then
                     cb.Bounds = New Rectangle(tx, header.Y + (header.Height - 18) \ 2, bw, 18)
                     tx += bw + 4
                 Else
@@ -588,7 +594,9 @@ Namespace DevExpress.XtraLayout
                 If g.TextVisible AndAlso g.Text <> "" Then
                     Using f As New Font(Font, FontStyle.Bold)
                         Dim tx = HeaderTextLeft(g, hr)
-                        TextRenderer.DrawText(gfx, g.Text, f, New Rectangle(tx, hr.Y, Math.Max(1, hr.Right - tx), hr.Height),
+                        Dim textRight = hr.Right
+                        If Not _headerTextRight.TryGetValue(g, textRight) Then textRight = hr.Right
+                        TextRenderer.DrawText(gfx, g.Text, f, New Rectangle(tx, hr.Y, Math.Max(1, textRight - tx), hr.Height),
                                               If(g.EffectiveEnabled, ForeColor, SystemColors.GrayText),
                                               TextFormatFlags.VerticalCenter Or TextFormatFlags.Left Or TextFormatFlags.EndEllipsis Or TextFormatFlags.NoPrefix)
                     End Using
