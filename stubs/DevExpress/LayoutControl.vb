@@ -478,9 +478,9 @@ Namespace DevExpress.XtraLayout
             Dim afterText = g.HeaderButtonsLocation = DevExpress.Utils.GroupElementLocation.AfterText
             If afterText Then tx = Math.Max(HeaderTextLeft(g, header), Math.Min(tx, rightX - widths.Sum(Function(x) x + 4)))
             _headerTextRight(g) = If(afterText AndAlso widths.Count > 0, tx - 6, header.Right)
-            For Each b In g.CustomHeaderButtons
-                Dim cb = EnsureButtonBox(g, b)
-                Dim bw = widths(g.CustomHeaderButtons.IndexOf(b))
+            For i = 0 To widths.Count - 1
+                Dim cb = EnsureButtonBox(g, g.CustomHeaderButtons(i))
+                Dim bw = widths(i)
                 If afterText Then
                     cb.Bounds = New Rectangle(tx, header.Y + (header.Height - 18) \ 2, bw, 18)
                     tx += bw + 4
@@ -594,8 +594,7 @@ Namespace DevExpress.XtraLayout
                 If g.TextVisible AndAlso g.Text <> "" Then
                     Using f As New Font(Font, FontStyle.Bold)
                         Dim tx = HeaderTextLeft(g, hr)
-                        Dim textRight = hr.Right
-                        If Not _headerTextRight.TryGetValue(g, textRight) Then textRight = hr.Right
+                        Dim textRight = If(_headerTextRight.ContainsKey(g), _headerTextRight(g), hr.Right)
                         TextRenderer.DrawText(gfx, g.Text, f, New Rectangle(tx, hr.Y, Math.Max(1, textRight - tx), hr.Height),
                                               If(g.EffectiveEnabled, ForeColor, SystemColors.GrayText),
                                               TextFormatFlags.VerticalCenter Or TextFormatFlags.Left Or TextFormatFlags.EndEllipsis Or TextFormatFlags.NoPrefix)
