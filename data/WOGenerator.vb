@@ -153,19 +153,19 @@ Namespace AutoWOGeneration.DataModel.Helpers
                 ' 3. net and short quantity.
                 Dim net As Decimal = oh + wo + po - required
                 Dim reorder As Decimal = D(row("reorder_point"))
+                If S(row("source")) = "S" AndAlso adjust <> 0 Then reorder = reorder * adjust / 100D
                 Dim shortQty As Decimal = Math.Max(0D, reorder - net)
                 If shortQty <= 0 Then Continue For
 
-                ' 4. run quantity, raised by the adjust percentage and rounded up.
-                Dim baseQty As Decimal
-                If c.RequiredQtyGreaterThanOrderQty Then
-                    If required <= wo + po Then Continue For
-                    baseQty = required - (wo + po)
-                Else
-                    baseQty = shortQty
+                ' 4. run quantity from the part's order quantity, rounded up.
+                Dim orderQty As Decimal = D(row("order_quantity"))
+                Dim baseQty As Decimal = shortQty
+                If c.CalculateRunQuantity AndAlso orderQty > 0 Then
+                    baseQty = Math.Ceiling(shortQty / orderQty) * orderQty
+                ElseIf c.RequiredQtyGreaterThanOrderQty Then
+                    baseQty = Math.Max(orderQty, shortQty)
                 End If
-                Dim runQty As Decimal = Math.Ceiling(baseQty * (1D + adjust / 100D))
-                If runQty <= 0 Then Continue For
+                Dim runQty As Decimal = Math.Ceiling(baseQty)
 
                 ' 5. groups: one per demanding sales order line (break out), else one for the part.
                 Dim groups As New List(Of KeyValuePair(Of Demand, Decimal))   ' demand (Nothing = none) -> quantity
@@ -196,15 +196,13 @@ Namespace AutoWOGeneration.DataModel.Helpers
                 ' 6. next supply: the earliest open work or purchase order.
                 Dim nextSupply As Supply = supplies.OrderBy(Function(x) x.DueDate).FirstOrDefault()
                 Dim leadTime As Integer = CInt(row("lead_time_days"))
-                Dim orderQty As Decimal = D(row("order_quantity"))
                 Dim maxDetail As Decimal = D(row("max_detail_quantity"))
 
                 For Each grp In groups
                     Dim chunks As New List(Of Decimal) From {grp.Value}
                     If splitByOrderQty AndAlso orderQty > 0 Then chunks = SplitQty(chunks, orderQty)
                     If c.UseMaxDetailQty AndAlso maxDetail > 0 Then chunks = SplitQty(chunks, maxDetail)
-                    Dim demandDate As Date = If(grp.Key Is Nothing, today, grp.Key.DemandDate)
-                    Dim due As Date = If(c.UseLeadTime, demandDate.AddDays(-leadTime), demandDate)
+                    Dim due As Date = If(grp.Key IsNot Nothing, grp.Key.DemandDate, If(c.UseLeadTime, today.AddDays(leadTime), today))
                     For Each q In chunks
                         Dim pl As New ProposalLine With {
                             .PartNumber = part, .PartRevision = rev, .LocationCode = loc,

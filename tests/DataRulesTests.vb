@@ -37,7 +37,7 @@ Public Class DataRulesTests
         Return data.AutoWORepo.AutoWOObject.ToList()
     End Function
 
-    ''' <summary>"part run" per line, e.g. "A-1000 110".</summary>
+    ''' <summary>"part run" per line, e.g. "A-1000 75".</summary>
     Private Shared Function Runs(lines As List(Of ItemWrapper)) As String
         Return String.Join(", ", lines.Select(Function(l) l.Part.PartNumber & " " & CDec(l.Scheduling.Quantity.Run).ToString("0.##")))
     End Function
@@ -49,7 +49,7 @@ Public Class DataRulesTests
     <Fact>
     Public Sub Generate_CandidatesNetAndRunQuantity()
         Dim lines = Generate()
-        Assert.Equal("A-1000 110, A-2000 30, A-3000 16, A-4000 26, M-100 100, M-300 100, M-400 40", Runs(lines))
+        Assert.Equal("A-1000 75, A-2000 20, A-3000 8, A-4000 20, M-100 50, M-300 80, M-400 25", Runs(lines))
         Assert.Equal({1, 2, 3, 4, 5, 6, 7}, lines.Select(Function(l) l.AutomatedWorkOrderSequence))
         Dim a1000 = Line(lines, "A-1000")
         Assert.Equal({10D, 5D, 0D, 20D, -5D, 55D}, {a1000.Part.InventoryStatus.OnHand, a1000.Part.InventoryStatus.OnOrderWorkOrder,
@@ -60,25 +60,26 @@ Public Class DataRulesTests
         Assert.True(a1000.Information.IsReviewed AndAlso Not a1000.Information.IsSelected AndAlso Not a1000.Information.CreatedWorkOrder)
         Assert.True(Line(lines, "A-4000").Router.Information.IsInactive)
 
-        ' Adjust blank: the short quantity; part source and non-inventory parts.
-        Assert.Equal("A-1000 55, A-2000 15, A-3000 8, A-4000 13, M-100 50, M-300 50, M-400 20", Runs(Generate(A.AdjustPercentage, "")))
+        ' Adjust 50 halves make-to-stock reorder points; part source and non-inventory parts.
+        Assert.Equal("A-1000 50, A-3000 8, A-4000 10, M-300 40, M-400 25", Runs(Generate(A.AdjustPercentage, "50")))
         Assert.DoesNotContain("A-3000", Runs(Generate(A.AdjustPercentage, "", A.PartSource, 1)))
         Dim jobs = Generate(A.AdjustPercentage, "", A.PartSource, 2, A.IncludeNonInventoryParts, True)
         Assert.Equal("A-3000 8, S-500 3", Runs(jobs))
         Assert.Equal(Today.AddDays(20), Line(jobs, "S-500").Scheduling.DueDate)
 
         ' Range modes and locations.
-        Assert.Equal("A-1000 110, A-2000 30", Runs(Generate(A.PartRanges, New List(Of String) From {"A-1000*!*A*!*A-2000*!*B"})))
-        Assert.Equal("M-100 100, M-300 100, M-400 40", Runs(Generate(A.RangeMode, 1, A.ProductLineRanges, New List(Of String) From {"SA*!*SA"})))
-        Assert.Equal("A-1000 110, A-2000 30, A-3000 16, A-4000 26", Runs(Generate(A.RangeMode, 2, A.SortCodeRanges, New List(Of String) From {"ASSY*!*ASSY"})))
-        Assert.Equal("M-400 40", Runs(Generate(A.BegLocation, "02", A.EndLocation, "02")))
+        Assert.Equal("A-1000 75, A-2000 20", Runs(Generate(A.PartRanges, New List(Of String) From {"A-1000*!*A*!*A-2000*!*B"})))
+        Assert.Equal("M-100 50, M-300 80, M-400 25", Runs(Generate(A.RangeMode, 1, A.ProductLineRanges, New List(Of String) From {"SA*!*SA"})))
+        Assert.Equal("A-1000 75, A-2000 20, A-3000 8, A-4000 20", Runs(Generate(A.RangeMode, 2, A.SortCodeRanges, New List(Of String) From {"ASSY*!*ASSY"})))
+        Assert.Equal("M-400 25", Runs(Generate(A.BegLocation, "02", A.EndLocation, "02")))
         Assert.DoesNotContain("A-1000", Runs(Generate(A.CalculateNetUsingSelectedLocations, True, A.SelectedLocations, New List(Of String) From {"01", "02"})))
     End Sub
 
     <Fact>
     Public Sub Generate_DemandDatesAndLeadTime()
         Dim lead = Generate(A.UseLeadTime, True)
-        Assert.Equal({Today.AddDays(2), Today.AddDays(-7)}, {Line(lead, "A-1000").Scheduling.DueDate, Line(lead, "A-4000").Scheduling.DueDate})
+        Assert.Equal({Today.AddDays(7), Today.AddDays(7), Today.AddDays(2)}, {"A-1000", "A-4000", "M-100"}.Select(Function(p) Line(lead, p).Scheduling.DueDate))
+        Assert.Equal(Today, Line(Generate(), "A-4000").Scheduling.DueDate)
 
         Dim cutoff = Generate(A.AdjustPercentage, "", A.UseCutoffDate, True, A.CutoffDate, Today.AddDays(10))
         Assert.Equal({10D, 45D}, {Line(cutoff, "A-1000").Part.InventoryStatus.Required, Line(cutoff, "A-1000").Information.ShortQuantity})
@@ -92,7 +93,7 @@ Public Class DataRulesTests
         Assert.Equal(Today.AddDays(21), Line(range, "A-1000").Scheduling.DueDate)
         Assert.Contains("A-2000", Runs(range))
 
-        Assert.Equal("A-1000 15, A-2000 25, A-3000 8", Runs(Generate(A.AdjustPercentage, "", A.CalculateRunQuantity, False, A.RequiredQtyGreaterThanOrderQty, True)))
+        Assert.Equal("A-1000 55, A-2000 20, A-3000 8, A-4000 13, M-100 50, M-300 50, M-400 25", Runs(Generate(A.AdjustPercentage, "", A.CalculateRunQuantity, False, A.RequiredQtyGreaterThanOrderQty, True)))
     End Sub
 
     <Fact>
@@ -107,7 +108,7 @@ Public Class DataRulesTests
         Assert.Equal(Runs(so), Runs(hidden))
         Assert.True(hidden.All(Function(l) l.SalesOrderLine.SalesOrderNumber = 0 AndAlso l.Customer.CustomerNumber = ""))
 
-        Assert.Equal("A-1000 40, A-1000 15", Runs(Generate(A.AdjustPercentage, "", A.UseMaxDetailQty, True, A.PartRanges, New List(Of String) From {"A-1000*!*A*!*A-1000*!*A"})))
+        Assert.Equal("A-1000 40, A-1000 35", Runs(Generate(A.AdjustPercentage, "", A.UseMaxDetailQty, True, A.PartRanges, New List(Of String) From {"A-1000*!*A*!*A-1000*!*A"})))
 
         ' Break out by order quantity only with work order numbering 4 (or 7).
         Dim numbering = Query("SELECT work_order_numbering FROM company_options").Rows(0)(0)
@@ -116,8 +117,8 @@ Public Class DataRulesTests
             Assert.Equal(7, Generate(A.AdjustPercentage, "", A.BreakOutQtyIntoMultipleWO, True).Count)
             Query("UPDATE company_options SET work_order_numbering = 4")
             Dim split = Runs(Generate(A.AdjustPercentage, "", A.BreakOutQtyIntoMultipleWO, True))
-            Assert.StartsWith("A-1000 25, A-1000 25, A-1000 5, A-2000 15, " & String.Join(", ", Enumerable.Repeat("A-3000 1", 8)) & ", A-4000 10, A-4000 3", split)
-            Assert.Contains("M-300 40, M-300 10", split)
+            Assert.StartsWith("A-1000 25, A-1000 25, A-1000 25, A-2000 20, " & String.Join(", ", Enumerable.Repeat("A-3000 1", 8)) & ", A-4000 10, A-4000 10", split)
+            Assert.Contains("M-300 40, M-300 40", split)
         Finally
             Query("UPDATE company_options SET work_order_numbering = @n", "@n", numbering)
         End Try
@@ -154,7 +155,7 @@ Public Class DataRulesTests
             Dim saved = New AutoWORepo(User).AutoWOObject
             Assert.Equal({wo(0) & "-000 True False", wo(1) & "-000 True False", "- False False", wo(2) & "-001 True False", wo(2) & "-002 True False", wo(2) & "-003 True False"},
                          saved.Where(Function(l) l.AutomatedWorkOrderSequence <> 4).Select(Function(l) $"{l.WorkOrder.WorkOrderNumber}-{l.WorkOrder.WorkOrderSuffix} {l.Information.CreatedWorkOrder} {l.Information.IsSelected}"))
-            Assert.Equal({110D, 30D}, {wo(0), wo(1)}.Select(Function(x) CDec(Query("SELECT quantity FROM work_orders WHERE work_order_number = @n", "@n", x).Rows(0)(0))))
+            Assert.Equal({75D, 20D}, {wo(0), wo(1)}.Select(Function(x) CDec(Query("SELECT quantity FROM work_orders WHERE work_order_number = @n", "@n", x).Rows(0)(0))))
             Assert.Equal(n + 3, CInt(Query("SELECT next_work_order_number FROM company_options").Rows(0)(0)))
 
             Assert.Equal(0, data.PrintWorkOrders("01", "AutoWOGeneration", User))

@@ -26,7 +26,18 @@ Public Class GenerateTests
         Dim view = form.CurrentContent.Lines.dgvAutoWO
         Dim parts = OnUi(Function() Enumerable.Range(0, view.RowCount).Select(Function(i) CStr(view.GetRowCellValue(i, "Part.PartNumber"))).ToList())
         Assert.Equal({"A-1000", "A-2000", "A-3000", "A-4000", "M-100", "M-300", "M-400"}, parts)
-        ' A-1000: reorder 50 - (on hand 10 + open WO 5 - required 20) = 55 short, raised by the default 100 %.
-        Assert.Equal(110D, CDec(OnUi(Function() view.GetRowCellValue(0, "Scheduling.Quantity.Run"))))
+        ' A-1000: reorder 50 - (on hand 10 + open WO 5 - required 20) = 55 short, in increments of its order quantity 25.
+        Assert.Equal(75D, CDec(OnUi(Function() view.GetRowCellValue(0, "Scheduling.Quantity.Run"))))
+
+        ' 50 in the percent box (shown "50.00 %") halves the make-to-stock reorder points: A-1000 30 short, run 50.
+        Dim header = form.CurrentContent.Header
+        Try
+            OnUi(Sub() header.txtAdjustPercentage.EditValue = 50D)
+            Assert.Equal(0.5D.ToString("P2"), OnUi(Function() header.txtAdjustPercentage.Text))
+            Refresh(form)
+            Assert.Equal(50D, CDec(OnUi(Function() view.GetRowCellValue(0, "Scheduling.Quantity.Run"))))
+        Finally
+            OnUi(Sub() header.txtAdjustPercentage.EditValue = "100")
+        End Try
     End Sub
 End Class

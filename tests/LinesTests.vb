@@ -64,7 +64,7 @@ Public Class LinesTests
         Assert.Equal(due, CDate(a2000("due_date")))
         Assert.Equal(77D, CDec(a2000("run_quantity")))
         Assert.Equal(9, CInt(a2000("priority_code")))
-        Assert.Equal(16D, CDec(Saved("AND sequence_number = 3").Rows(0)("run_quantity")))
+        Assert.Equal(8D, CDec(Saved("AND sequence_number = 3").Rows(0)("run_quantity")))
 
         ' Project lookup on A-1000 (customer-less line: all projects), then its phase lookup.
         OnUi(Sub()
@@ -180,7 +180,7 @@ Public Class LinesTests
                  End Sub)
             Pump(300)
             Assert.Equal({number.ToString("000000") & "-000", (number + 1).ToString("000000") & "-000", "-"}, WorkOrderCells(view, {0, 1, 2}))
-            Assert.Equal(110D, CDec(Query("SELECT quantity FROM work_orders WHERE work_order_number = @n", "@n", number.ToString("000000")).Rows(0)(0)))
+            Assert.Equal(75D, CDec(Query("SELECT quantity FROM work_orders WHERE work_order_number = @n", "@n", number.ToString("000000")).Rows(0)(0)))
             Assert.True(OnUi(Function() form.U_RightDock1.accPrintAllWO.Visible))
             Assert.Equal("ran 53212", File.ReadAllText(hookLog).Trim())
             Assert.Contains("Work Order already created.  Must copy the  line before another work order can be created.", AlertsOf(Sub() view.SelectRow(0)))
@@ -256,7 +256,7 @@ Public Class LinesTests
                  End Sub)
             Dim data = CType(GetType(Form1).GetField("AutomatedWOInfo", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), AutomatedWOData)
             Dim rows = File.ReadAllLines(data.LastPrintFile).Skip(2).ToList()
-            Assert.Equal({String.Join(vbTab, number.ToString("000000"), "000", "A-2000", "B", "01", "30", Date.Today.AddDays(14).ToString("yyyy-MM-dd"), "50")}, rows)
+            Assert.Equal({String.Join(vbTab, number.ToString("000000"), "000", "A-2000", "B", "01", "20", Date.Today.AddDays(14).ToString("yyyy-MM-dd"), "50")}, rows)
             Assert.Equal(1, Saved("AND is_printed").Rows.Count)
         Finally
             RemoveWorkOrdersFrom(number)

@@ -261,8 +261,9 @@ Namespace DevExpress.XtraEditors
                     value = Nothing
                     Return True
                 End If
+                ' A percent mask ("P2") shows the typed number with "%".
                 Dim d As Decimal
-                If Decimal.TryParse(text, d) Then
+                If Decimal.TryParse(text.Replace("%", ""), d) Then
                     value = d
                     Return True
                 End If

@@ -212,7 +212,8 @@ Namespace DevExpress.XtraEditors.Repository
                 Dim d As Decimal
                 If Decimal.TryParse(value.ToString(), d) Then
                     Try
-                        Return d.ToString(Mask.EditMask)
+                        ' a percent mask ("P2") shows the typed number itself as the percentage
+                        Return If(Mask.EditMask.StartsWith("p", StringComparison.OrdinalIgnoreCase), d / 100D, d).ToString(Mask.EditMask)
                     Catch
                     End Try
                 End If
