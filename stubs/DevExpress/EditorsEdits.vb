@@ -762,7 +762,9 @@ Namespace DevExpress.XtraEditors
             For Each it In Properties.Items
                 lb.Items.Add(it)
             Next
-            lb.Width = Math.Max(Width, 60)
+            ' as wide as the editor, or the widest item where that is wider
+            Dim widest = Properties.Items.Cast(Of Object)().Max(Function(x) TextRenderer.MeasureText(If(x, "").ToString(), lb.Font).Width)
+            lb.Width = Math.Max(Math.Max(Width, 60), widest + 8)
             lb.Height = Math.Min(Properties.Items.Count, Math.Max(1, Properties.DropDownRows)) * lb.ItemHeight + 4
             lb.SelectedIndex = SelectedIndex
             Dim commit = Sub()
