@@ -195,7 +195,7 @@ Namespace Core.Sys100
                                        Optional user As String = Nothing, Optional terminal As String = Nothing,
                                        Optional sys050Mode As String = "") As String
 
-            Dim Sys100 As New Sys100(uApp, mode, param, isSync, isCrystalOverride, coCode, user, terminal)
+            Dim Sys100 As New Sys100(uApp, mode, param, isSync, isCrystalOverride, coCode, user, terminal, sys050Mode)
             Return Sys100.CallSys100()
 
         End Function
