@@ -413,7 +413,7 @@ Partial Public Class Form1
                 If item.Information.IsSelected Then
                     ' A due date counts as unset when its text equals midnight on 1/1/1900 or
                     ' 1/1/0001. A Run quantity of 0 is rejected the same way.
-                    If item.Scheduling.DueDate.ToString() = "1/1/1900 12:00:00 AM" Or item.Scheduling.DueDate.ToString() = "1/1/0001 12:00:00 AM" Or item.Scheduling.Quantity.Run = 0 Then
+                    If item.Scheduling.DueDate.ToString(Globalization.CultureInfo.GetCultureInfo("en-US")) = "1/1/1900 12:00:00 AM" Or item.Scheduling.DueDate.ToString(Globalization.CultureInfo.GetCultureInfo("en-US")) = "1/1/0001 12:00:00 AM" Or item.Scheduling.Quantity.Run = 0 Then
                         M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"),
                                                                                        GssTranslationProvider.GetTranslation(799009, "Due date And quantity must be entered for all selected Work Orders."),
                                                                                        New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000})

@@ -160,6 +160,23 @@ Public Class LinesTests
         OnUi(Sub() view.SelectAll())
         Assert.Contains("Router Is Inactive.", AlertsOf(Sub() link.PerformClick()))
         OnUi(Sub() view.ClearSelection())
+        ' A copy has no due date; a German culture writes dates otherwise, and the check still finds it.
+        OnUi(Sub()
+                 view.FocusedRowHandle = 0
+                 lines.BarButtonItem1.PerformClick()
+                 view.SelectAll()
+             End Sub)
+        Assert.Contains("Due date And quantity must be entered for all selected Work Orders.", AlertsOf(Sub()
+                                                                                                         Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                                                                                                         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.GetCultureInfo("de-DE")
+                                                                                                         Try
+                                                                                                             link.PerformClick()
+                                                                                                         Finally
+                                                                                                             Threading.Thread.CurrentThread.CurrentCulture = culture
+                                                                                                         End Try
+                                                                                                     End Sub))
+        OnUi(Sub() view.ClearSelection())
+        GenerateTests.Refresh(form)
 
         ' The post-process hook (53212) runs a script that notes it ran.
         Dim hookLog = Path.Combine(Path.GetTempPath(), "t_lines_postprocess.log")
