@@ -116,7 +116,7 @@ Partial Public Class Form1
     Private Async Sub Form1_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         If GssValidationProvider.GetInvalidControlsOnAllProviders().Count > 0 Then
             GssValidationProvider.ClearAllValidationErrors()
-            Me.Close()
+            e.Cancel = False
             Exit Sub
         End If
 
@@ -150,32 +150,37 @@ Partial Public Class Form1
         ' Controls stay disabled until the final re-enable below, so a second refresh cannot
         ' start while this one is loading.
         EnableDisableControlsWhenLoading(False)
-        _CurrentContent.SetLinesLoading(True)
-        CType(_CurrentContent.Lines, U_Lines).ClearResultsGrid()
+        Try
+            _CurrentContent.SetLinesLoading(True)
+            CType(_CurrentContent.Lines, U_Lines).ClearResultsGrid()
 
-        ' The fetch runs off the UI thread. The code after the await reads the repository and
-        ' updates the grid.
-        Await Task.Run(Sub() Me.AutomatedWOInfo.GetAutomatedWOInfo(_CurrentContent.getWOGenerationScreenArgs()))
+            ' The fetch runs off the UI thread. The code after the await reads the repository and
+            ' updates the grid.
+            Await Task.Run(Sub() Me.AutomatedWOInfo.GetAutomatedWOInfo(_CurrentContent.getWOGenerationScreenArgs()))
 
-        ' A missing repository and an empty result show the same notification, and the grid
-        ' stays cleared.
-        If Me.AutomatedWOInfo.AutoWORepo IsNot Nothing Then
-            If Me.AutomatedWOInfo.AutoWORepo.AutoWOObject.Count > 0 Then
-                ' The populate hook fires before the grid is filled.
-                HooksAndScriptsHelper.FireHook(M_Defs.HookNumbers.PopulateHook)
-                Me._CurrentContent.PopulateGrid(Me.AutomatedWOInfo.AutoWORepo)
-                _CurrentContent.AssingPropertiesToGrid()
+            ' A missing repository and an empty result show the same notification, and the grid
+            ' stays cleared.
+            If Me.AutomatedWOInfo.AutoWORepo IsNot Nothing Then
+                If Me.AutomatedWOInfo.AutoWORepo.AutoWOObject.Count > 0 Then
+                    ' The populate hook fires before the grid is filled.
+                    HooksAndScriptsHelper.FireHook(M_Defs.HookNumbers.PopulateHook)
+                    Me._CurrentContent.PopulateGrid(Me.AutomatedWOInfo.AutoWORepo)
+                    _CurrentContent.AssingPropertiesToGrid()
+                Else
+                    NotificationManager.ShowNotification(New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, "No Work Orders generated for the input criteria", True))
+                End If
             Else
                 NotificationManager.ShowNotification(New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, "No Work Orders generated for the input criteria", True))
             End If
-        Else
-            NotificationManager.ShowNotification(New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, "No Work Orders generated for the input criteria", True))
-        End If
 
-        _CurrentContent.SetLinesLoading(False)
-        U_LeftDock1.Enabled = True
+        Catch ex As Exception
+            NotificationManager.ShowNotification(New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, ex.Message, True))
+        Finally
+            _CurrentContent.SetLinesLoading(False)
+            U_LeftDock1.Enabled = True
 
-        EnableDisableControlsWhenLoading(True)
+            EnableDisableControlsWhenLoading(True)
+        End Try
     End Sub
 
 #Region "Delegate Functions/Subs"
