@@ -103,12 +103,12 @@ Namespace GAB
                                                      PassedVariables, False, False, Nothing, False, -1),
                                   Nothing, Nothing, IgnoreList, Nothing)
             Catch ex As Exception
-                ' The hook number goes through the String overload, so hook 53250 shows "53250 was
-                ' not found. Script running terminated."
+                ' The hook goes through the HookInfo overload, so hook 53250 shows "The 53250 could
+                ' not be fired. Hook firing terminated."
                 DLException(ex)
 
                 'display a non critical error message so the user knows why the script hook was not called
-                DisplayNonCriticalError(Nothing, CStr(hookToFire.HookNumber))
+                DisplayNonCriticalError(Nothing, hookToFire)
             End Try
 
             Return Nothing
