@@ -368,7 +368,7 @@ Partial Public Module M_Logging
 
             MaxFileSizeKB = -1
 
-            If Not Environment.GetEnvironmentVariable("GLOBALPATH") Is Nothing OrElse Environment.GetEnvironmentVariable("GLOBALPATH") <> "" Then
+            If Not Environment.GetEnvironmentVariable("GLOBALPATH") Is Nothing AndAlso Environment.GetEnvironmentVariable("GLOBALPATH") <> "" Then
                 NetworkDirectory = FDir(Environment.GetEnvironmentVariable("GLOBALPATH")) & "\Files"
             Else
                 NetworkDirectory = ""
