@@ -82,13 +82,18 @@ Friend Module M_ExportGridHelper
             AddHandler linkCollection.PrintingSystem.XlSheetCreated, AddressOf SheetCreatedHandler
         End If
 
-        linkCollection.ExportToXlsx(filePath)
+        Try
+            linkCollection.ExportToXlsx(filePath)
+        Finally
+            If options.ColumnsToHide IsNot Nothing Then
+                For Each col In options.ColumnsToHide
+                    col.Visible = True
+                Next
+            End If
 
-        If options.ColumnsToHide IsNot Nothing Then
-            For Each col In options.ColumnsToHide
-                col.Visible = True
-            Next
-        End If
+            linkCollection.Dispose()
+            printSystem.Dispose()
+        End Try
 
         M_LoggingHelper.DL("M_ExportGridHelper.ExportGridsToExcel- File export complete.", DebugLevelType.DebugInfo)
 
