@@ -65,76 +65,78 @@ Public Class M_Main
         ' Add never sees a duplicate key.
         Static lLoadedAssemblyTable As New Dictionary(Of String, System.Reflection.Assembly)
 
-        ' The entry assembly is never loaded from a file here. Returning Nothing lets the normal
-        ' load failure happen.
-        If args.Name = Assembly.GetEntryAssembly.FullName Then Return Nothing
+        SyncLock lLoadedAssemblyTable
+            ' The entry assembly is never loaded from a file here. Returning Nothing lets the normal
+            ' load failure happen.
+            If args.Name = Assembly.GetEntryAssembly.FullName Then Return Nothing
 
-        If lLoadedAssemblyTable.ContainsKey(args.Name) Then
-            Return (lLoadedAssemblyTable(args.Name))
-        End If
+            If lLoadedAssemblyTable.ContainsKey(args.Name) Then
+                Return (lLoadedAssemblyTable(args.Name))
+            End If
 
-        '-- Strip off .dll filename extension
-        Dim DllName As String = (GssLibrary.ProjectTools.VBHelper.Split(args.Name, ","))(0).Trim
+            '-- Strip off .dll filename extension
+            Dim DllName As String = (GssLibrary.ProjectTools.VBHelper.Split(args.Name, ","))(0).Trim
 
-        'Skip resources
-        If DllName.ToLower.EndsWith(".resources") Then
-            Return Nothing
-        End If
+            'Skip resources
+            If DllName.ToLower.EndsWith(".resources") Then
+                Return Nothing
+            End If
 
-        Select Case DllName.ToUpper
-            Case "ANTLR3.RUNTIME", "REMOTION.LINQ", "IESI.COLLECTIONS",
-                 "REMOTION.LINQ.EAGERFETCHING", "NHIBERNATE", "NLOG",
-                 "GSSNLOG", "GSSNH", "GSSBT", "GSSEO", "GSSEO.BROWSER"
-                ' These names are looked for only in PelvitiaDir. LoadFile throws if the file is
-                ' not there.
-                lLoadedAssemblyTable.Add(args.Name, System.Reflection.Assembly.LoadFile(IO.Path.Combine(AppData.uApp.PelvitiaDir, String.Format("{0}.dll", DllName))))
-                Return lLoadedAssemblyTable(args.Name)
-            Case "GSSEO.CALLWRAPPERS"
-                lLoadedAssemblyTable.Add(args.Name, System.Reflection.Assembly.LoadFile(IO.Path.Combine(AppData.uApp.PluginsDir, "GSSEO.Callwrappers.dll")))
-                Return lLoadedAssemblyTable(args.Name)
-            Case "PERVASIVE.DATA.SQLCLIENT"
-                ' If the name is found in the GAC, the handler returns Nothing and leaves the load
-                ' to the runtime.
-                If Not AssemblyIsInGac(args.Name) Then
-                    Dim vmatch As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(args.Name, "Version=(?<version_str>.*),\sCulture", Text.RegularExpressions.RegexOptions.IgnoreCase)
-                    Dim vVersionInfo As Version = Nothing
-                    If ([Version].TryParse(vmatch.Groups("version_str").Value, vVersionInfo)) Then
-                        If vVersionInfo.Major = 4 Then
-                            Dim vAssembly As Assembly = Nothing
-                            Select Case vVersionInfo.Minor
-                                Case 2
-                                    vAssembly = [Assembly].Load("Pervasive.Data.SqlClient, Version=4.0.0.0, Culture=neutral, PublicKeyToken=c84cd5c63851e072, processorArchitecture=MSIL")
-                                Case 3
-                                    vAssembly = [Assembly].Load("Pervasive.Data.SqlClient, Version=4.2.0.0, Culture=neutral, PublicKeyToken=c84cd5c63851e072, processorArchitecture=MSIL")
-                            End Select
+            Select Case DllName.ToUpper
+                Case "ANTLR3.RUNTIME", "REMOTION.LINQ", "IESI.COLLECTIONS",
+                     "REMOTION.LINQ.EAGERFETCHING", "NHIBERNATE", "NLOG",
+                     "GSSNLOG", "GSSNH", "GSSBT", "GSSEO", "GSSEO.BROWSER"
+                    ' These names are looked for only in PelvitiaDir. LoadFile throws if the file is
+                    ' not there.
+                    lLoadedAssemblyTable.Add(args.Name, System.Reflection.Assembly.LoadFile(IO.Path.Combine(AppData.uApp.PelvitiaDir, String.Format("{0}.dll", DllName))))
+                    Return lLoadedAssemblyTable(args.Name)
+                Case "GSSEO.CALLWRAPPERS"
+                    lLoadedAssemblyTable.Add(args.Name, System.Reflection.Assembly.LoadFile(IO.Path.Combine(AppData.uApp.PluginsDir, "GSSEO.Callwrappers.dll")))
+                    Return lLoadedAssemblyTable(args.Name)
+                Case "PERVASIVE.DATA.SQLCLIENT"
+                    ' If the name is found in the GAC, the handler returns Nothing and leaves the load
+                    ' to the runtime.
+                    If Not AssemblyIsInGac(args.Name) Then
+                        Dim vmatch As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(args.Name, "Version=(?<version_str>.*),\sCulture", Text.RegularExpressions.RegexOptions.IgnoreCase)
+                        Dim vVersionInfo As Version = Nothing
+                        If ([Version].TryParse(vmatch.Groups("version_str").Value, vVersionInfo)) Then
+                            If vVersionInfo.Major = 4 Then
+                                Dim vAssembly As Assembly = Nothing
+                                Select Case vVersionInfo.Minor
+                                    Case 2
+                                        vAssembly = [Assembly].Load("Pervasive.Data.SqlClient, Version=4.0.0.0, Culture=neutral, PublicKeyToken=c84cd5c63851e072, processorArchitecture=MSIL")
+                                    Case 3
+                                        vAssembly = [Assembly].Load("Pervasive.Data.SqlClient, Version=4.2.0.0, Culture=neutral, PublicKeyToken=c84cd5c63851e072, processorArchitecture=MSIL")
+                                End Select
 
-                            If Not vAssembly Is Nothing Then
-                                Return vAssembly
+                                If Not vAssembly Is Nothing Then
+                                    Return vAssembly
+                                End If
                             End If
                         End If
                     End If
-                End If
-            Case Else
-                ' Search order is the program folder, PelvitiaDir, PluginsDir, then
-                ' GlobalDir\BIN\Client. The first file that exists wins.
-                Dim tFilePath As String = File_IO.GetFilePath(GssLibrary.ProjectTools.VBHelper.GetProgramInfo.Location)
+                Case Else
+                    ' Search order is the program folder, PelvitiaDir, PluginsDir, then
+                    ' GlobalDir\BIN\Client. The first file that exists wins.
+                    Dim tFilePath As String = File_IO.GetFilePath(GssLibrary.ProjectTools.VBHelper.GetProgramInfo.Location)
 
-                Dim tTestPaths As New List(Of String)
+                    Dim tTestPaths As New List(Of String)
 
-                tTestPaths.Add(IO.Path.Combine(tFilePath, String.Format("{0}.dll", DllName)))
-                tTestPaths.Add(IO.Path.Combine(AppData.uApp.PelvitiaDir, String.Format("{0}.dll", DllName)))
-                tTestPaths.Add(IO.Path.Combine(AppData.uApp.PluginsDir, String.Format("{0}.dll", DllName)))
-                tTestPaths.Add(IO.Path.Combine(AppData.uApp.GlobalDir, "BIN", "Client", String.Format("{0}.dll", DllName)))
+                    tTestPaths.Add(IO.Path.Combine(tFilePath, String.Format("{0}.dll", DllName)))
+                    tTestPaths.Add(IO.Path.Combine(AppData.uApp.PelvitiaDir, String.Format("{0}.dll", DllName)))
+                    tTestPaths.Add(IO.Path.Combine(AppData.uApp.PluginsDir, String.Format("{0}.dll", DllName)))
+                    tTestPaths.Add(IO.Path.Combine(AppData.uApp.GlobalDir, "BIN", "Client", String.Format("{0}.dll", DllName)))
 
-                For Each tTestPath As String In tTestPaths
-                    If File_IO.FileExists(tTestPath) Then
-                        ' Path.Combine with one argument returns the path unchanged.
-                        Dim tFile As String = IO.Path.Combine(tTestPath)
-                        lLoadedAssemblyTable.Add(args.Name, System.Reflection.Assembly.LoadFile(tFile))
-                        Return lLoadedAssemblyTable(args.Name)
-                    End If
-                Next
-        End Select
+                    For Each tTestPath As String In tTestPaths
+                        If File_IO.FileExists(tTestPath) Then
+                            ' Path.Combine with one argument returns the path unchanged.
+                            Dim tFile As String = IO.Path.Combine(tTestPath)
+                            lLoadedAssemblyTable.Add(args.Name, System.Reflection.Assembly.LoadFile(tFile))
+                            Return lLoadedAssemblyTable(args.Name)
+                        End If
+                    Next
+            End Select
+        End SyncLock
         '-- Didnot find it in any path
         Return Nothing
     End Function
@@ -506,14 +508,15 @@ Public Class M_Main
 
     ''' <summary>
     ''' Async Sub: Initialize goes on at the first Await without waiting. Any failure, including a
-    ''' CInt conversion below, is swallowed, and translations stay uninitialized.
+    ''' CInt conversion below, is logged, and translations stay uninitialized.
     ''' </summary>
     Private Shared Async Sub InitializeTranslations()
         Try
             Logging.DL("Form1.InitializeTranslations- Initializing Translations", DebugLevelType.Translate)
             Await GssLibrary.Translation.GssTranslationProvider.Initialize(CInt(AppData.uApp.MenuIPM), CInt(AppData.uApp.Terminal), CInt(AppData.uApp.LC1), CInt(AppData.uApp.LC2))
             Logging.DL("Form1.InitializeTranslations- Initializing Translations Complete.", DebugLevelType.Translate)
-        Catch
+        Catch ex As Exception
+            Logging.DL($"Form1.InitializeTranslations- Initializing Translations Failed: {ex}", DebugLevelType.Exception)
         End Try
     End Sub
 
