@@ -141,7 +141,7 @@ Public Class ViewTests
                     End Sub)
         OnUi(Sub() dock.PerformContextButtonClick(dock.accGrpStandardViews, exportButton))
         Assert.Contains("StandardViews.Add(New ViewInfo With {", code)
-        Assert.Contains(".GridSettingsSerialized = My.Resources.view_std_byPart,", code)
+        Assert.EndsWith(".GridSettingsSerialized = My.Resources.view_std_byPart" & Environment.NewLine & "})", code)
         Assert.Contains("<GridViewLayout", xml)
     End Sub
 

@@ -88,6 +88,8 @@ Public Class FormExportStandardView
         If (tglIncludeViewOptions.IsOn) Then
             text += $".ViewOptionsControlSettings = My.Resources.{_filenameView},{Environment.NewLine}"
         End If
+        text = text.Remove(text.Length - Environment.NewLine.Length - 1, 1)
+        text += "})"
         txtVBCode.Text = text
     End Sub
 
