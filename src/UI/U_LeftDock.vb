@@ -108,8 +108,9 @@ Public Class U_LeftDock
 
                         ' An existing element moves when its owner's name differs from the view's
                         ' ParentID. If that parent cannot be found, the element goes to the top
-                        ' level.
-                        If CType(view.Element.OwnerElement, DevExpress.XtraBars.Navigation.AccordionControlElement).Name <> view.ParentID Then
+                        ' level. An element already at the top level moves only once its parent
+                        ' can be found.
+                        If If(view.Element.OwnerElement Is Nothing, GetItemByName(view.ParentID) IsNot Nothing, CType(view.Element.OwnerElement, DevExpress.XtraBars.Navigation.AccordionControlElement).Name <> view.ParentID) Then
                             Dim ParentElem As DevExpress.XtraBars.Navigation.AccordionControlElement = CType(GetItemByName(view.ParentID), DevExpress.XtraBars.Navigation.AccordionControlElement)
                             If ParentElem IsNot Nothing Then
                                 If sep IsNot Nothing Then : ParentElem.Elements.Add(sep) : End If
@@ -203,10 +204,12 @@ Public Class U_LeftDock
         If ViewModeExists(_saveControl.txtViewName.Text.Trim) Then
             M_Alerts.NotificationManager.ShowNotification(New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, ProjectTranslationManager.Translations.ViewAlreadyExists))
         Else
+            Dim sLayout As String = GetCurrentViewSerializedXml()
+            If sLayout Is Nothing Then Return
             ' A new GUID as ElementID keeps element and separator names unique, even for captions
             ' that differ only in case.
             Dim info As New ViewInfo With {
-                .GridSettingsSerialized = GetCurrentViewSerializedXml(),
+                .GridSettingsSerialized = sLayout,
                 .ElementID = Guid.NewGuid().ToString,
                 .Caption = _saveControl.txtViewName.Text.Trim,
                 .ParentID = accGrpCustomViews.Name,
