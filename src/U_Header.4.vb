@@ -73,8 +73,8 @@ Partial Class U_Header
     End Sub
 
     Private Sub LayCtrlGrpBreakOutSORequirement_CustomButtonUnchecked(sender As Object, e As DevExpress.XtraBars.Docking2010.BaseButtonEventArgs) Handles LayCtrlGrpBreakOutSORequirement.CustomButtonUnchecked
-        ' The guard skips the reset whenever the group itself is disabled. In that case the
-        ' cutoff-date handler has already cleared these controls itself.
+        ' The guard skips the reset whenever the group itself is disabled. The cutoff-date
+        ' handler unchecks the button before disabling the group, so the reset still runs there.
         If LayCtrlGrpBreakOutSORequirement.Enabled = True Then
             DirectCast(layCtrlGroupUseDateRange.CustomHeaderButtons.First().Properties.ImageOptions, ImageCollectionImageOptions).SvgImage = GssIcon.GetSvgImage("icon_select_none_color")
             DirectCast(LayCtrlGrpBreakOutSORequirement.CustomHeaderButtons.First().Properties.ImageOptions, ImageCollectionImageOptions).SvgImage = GssIcon.GetSvgImage("icon_select_none_color")
@@ -128,9 +128,9 @@ Partial Class U_Header
             If layCtrlGroupUseDateRange.Enabled = False Then
                 dtpCutoffDate.Enabled = False
                 dtpCutoffDate.Text = ""
+                LayCtrlGrpBreakOutSORequirement.CustomHeaderButtons.First().Properties.Checked = False
                 LayCtrlGrpBreakOutSORequirement.Enabled = False
                 LayCtrlGrpBreakOutSORequirement.CustomHeaderButtons.First().Properties.Enabled = False
-                LayCtrlGrpBreakOutSORequirement.CustomHeaderButtons.First().Properties.Checked = False
                 DirectCast(LayCtrlGrpBreakOutSORequirement.CustomHeaderButtons.First().Properties.ImageOptions, ImageCollectionImageOptions).SvgImage = GssIcon.GetSvgImage("icon_select_none_color")
 
                 chkDoNotUserShipSched.CheckState = CheckState.Unchecked
@@ -149,9 +149,9 @@ Partial Class U_Header
                 dtpCutoffDate.Enabled = False
                 ' The enabled state of the beginning range date marks the date range as active.
                 If dtpDateRangeBegDate.Enabled = False Then
+                    LayCtrlGrpBreakOutSORequirement.CustomHeaderButtons.First().Properties.Checked = False
                     LayCtrlGrpBreakOutSORequirement.Enabled = False
                     LayCtrlGrpBreakOutSORequirement.CustomHeaderButtons.First().Properties.Enabled = False
-                    LayCtrlGrpBreakOutSORequirement.CustomHeaderButtons.First().Properties.Checked = False
                     DirectCast(LayCtrlGrpBreakOutSORequirement.CustomHeaderButtons.First().Properties.ImageOptions, ImageCollectionImageOptions).SvgImage = GssIcon.GetSvgImage("icon_select_none_color")
 
 
@@ -299,7 +299,8 @@ Partial Class U_Header
     Private Sub dgPLRange_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles dgPLRange.PreviewKeyDown
         If e.KeyCode = Keys.Delete Then
             ' Removing the last row hides the grid, so the next add creates a fresh table.
-            dtPLRange.Rows.RemoveAt(dgvPLRange.FocusedRowHandle)
+            Dim vPLRow As DataRow = dgvPLRange.GetDataRow(dgvPLRange.FocusedRowHandle)
+            If vPLRow IsNot Nothing Then dtPLRange.Rows.Remove(vPLRow)
             If dtPLRange.Rows.Count = 0 Then
                 layControlPLRange.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never
             End If
@@ -348,7 +349,8 @@ Partial Class U_Header
 
     Private Sub dgSortCodeRange_PreviewKeyDown(sender As Object, e As PreviewKeyDownEventArgs) Handles dgSortCodeRange.PreviewKeyDown
         If e.KeyCode = Keys.Delete Then
-            dtSortCodeRange.Rows.RemoveAt(dgvSortCodeRange.FocusedRowHandle)
+            Dim vSortCodeRow As DataRow = dgvSortCodeRange.GetDataRow(dgvSortCodeRange.FocusedRowHandle)
+            If vSortCodeRow IsNot Nothing Then dtSortCodeRange.Rows.Remove(vSortCodeRow)
             ' Hiding the grid once it is empty makes the next add build a new table.
             If dtSortCodeRange.Rows.Count = 0 Then
                 layControlSortCodeRange.Visibility = DevExpress.XtraLayout.Utils.LayoutVisibility.Never

@@ -109,13 +109,15 @@ Public Class HeaderTests
                         h.cmdAddPLRange.PerformClick()
                     Next
                     Assert.Equal(4, h.dgvPLRange.RowCount)
-                    ' Delete removes the focused range.
+                    ' Delete removes the focused range, also when the grid is sorted (Y shows first).
+                    h.dgvPLRange.Columns("PLCodeBeg").SortOrder = DevExpress.XtraGrid.Columns.GridColumnSortOrder.Descending
                     h.dgvPLRange.FocusedRowHandle = 0
                     Dim grid = h.dgPLRange.Controls.OfType(Of DataGridView)().First()
                     GetType(Control).GetMethod("OnPreviewKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New PreviewKeyDownEventArgs(Keys.Delete)})
+                    h.dgvPLRange.ClearSorting()
                     Dim args = h.getWOGenerationScreenArgs()
                     Assert.Equal(1, args(3))
-                    Assert.Equal({"SA*!*SA", "X*!*X", "Y*!*Y"}, CType(args(26), List(Of String)))
+                    Assert.Equal({"FG*!*FG", "SA*!*SA", "X*!*X"}, CType(args(26), List(Of String)))
 
                     left.PerformElementClick(left.accItemNavByPart)
                     Assert.True(h.getInventoryPartVisibility())
@@ -159,6 +161,12 @@ Public Class HeaderTests
                     Assert.True(h.chkDoNotDisplaySO.Enabled AndAlso h.chkDoNotUserShipSched.Enabled AndAlso dateRange.Enabled)
                     Assert.False(h.chkUseMaxDetQty.Enabled)
                     Assert.True(h.chkBreakOutQtyIntoMultipleWO.Enabled)
+                    ' Unticking the cutoff date while no date range is in use resets break out SO and its options.
+                    h.chkUseCutoffDate.Checked = False
+                    Assert.False(IsChecked(breakOut) OrElse breakOut.Enabled OrElse h.chkDoNotDisplaySO.Enabled)
+                    Assert.True(h.chkUseMaxDetQty.Enabled)
+                    h.chkUseCutoffDate.Checked = True
+                    Check(breakOut, True)
                     ' The date range replaces the cutoff date; a reversed range fails with its alert.
                     Check(dateRange, True)
                     Assert.True(h.dtpDateRangeBegDate.Enabled)
