@@ -69,8 +69,10 @@ Partial Class U_Header
 
     Private Sub dtPartRange_PreviewKeyDown(sender As Object, e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles dgPartRange.PreviewKeyDown
         If e.KeyCode = System.Windows.Forms.Keys.Delete Then
-            ' The row is removed by the grid's focused row handle.
-            dtPart.Rows.RemoveAt(dgvPartRange.FocusedRowHandle)
+            ' The row removed is the data row behind the grid's focused row.
+            Dim focusedRow As DataRow = dgvPartRange.GetDataRow(dgvPartRange.FocusedRowHandle)
+            If focusedRow Is Nothing Then Exit Sub
+            dtPart.Rows.Remove(focusedRow)
             ' Once the last row is gone the grid is hidden, so the next add starts a fresh dtPart.
             If dtPart.Rows.Count = 0 Then
                 layControlPartRange.Visibility = LayoutVisibility.Never
