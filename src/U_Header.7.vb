@@ -132,10 +132,12 @@ Partial Friend Class U_Header
 
 
     Friend Sub LoadSearchModes()
-        Dim ModeSerializableArray As SearchModeSerializableCollection = Nothing
+        Dim ModeSerializableArray As SearchModeSerializableCollectionArray = Nothing
         If Not String.IsNullOrEmpty(My.MyDbSettingsProperty.DbSettings.XMLSearchCriteriaMode) Then
-            ModeSerializableArray = SearchModeSerializableCollection.GetObjectFromXML(My.MyDbSettingsProperty.DbSettings.XMLSearchCriteriaMode)
-            Me._form.U_LeftDock1.AddSearchModeLeftDock(ModeSerializableArray.SearchModeID, ModeSerializableArray.SearchModeName)
+            ModeSerializableArray = SearchModeSerializableCollectionArray.GetObjectFromXML(My.MyDbSettingsProperty.DbSettings.XMLSearchCriteriaMode)
+            For Each collection As SearchModeSerializableCollection In ModeSerializableArray
+                Me._form.U_LeftDock1.AddSearchModeLeftDock(collection.SearchModeID, collection.SearchModeName)
+            Next
         End If
 
     End Sub
