@@ -150,7 +150,7 @@ Partial Class U_Lines
         Me.BarManager1.DockControls.Add(Me.barDockControlRight)
         Me.BarManager1.Form = Me
         Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.lblBarGridTitle, Me.cmdBarPopOut, Me.barItemToggleView, Me.barItemToggleVert, Me.barItemToggleOptionalData, Me.cmdBarExport, Me.BarButtonItem1, Me.BarHeaderItem2})
-        Me.BarManager1.MaxItemId = 8
+        Me.BarManager1.MaxItemId = 9
         Me.BarManager1.RepositoryItems.AddRange(New DevExpress.XtraEditors.Repository.RepositoryItem() {Me.RepositoryItemToggleSwitch1, Me.RepositoryItemToggleSwitch2, Me.RepositoryItemToggleSwitch3})
         '
         'Bar1
@@ -257,7 +257,7 @@ Partial Class U_Lines
         '
         Me.barItemToggleOptionalData.Caption = "Optional Data Property"
         Me.barItemToggleOptionalData.Edit = Me.RepositoryItemToggleSwitch3
-        Me.barItemToggleOptionalData.Id = 6
+        Me.barItemToggleOptionalData.Id = 8
         Me.barItemToggleOptionalData.Name = "barItemToggleOptionalData"
         '
         'RepositoryItemToggleSwitch3
