@@ -128,7 +128,7 @@ Friend Class U_Lines
         For i As Integer = 0 To data.AutoWOObject.Count - 1
             Dim row As GSSEO.Manufacturing.AutomatedWorkOrder = data.AutoWOObject(i)
             If row.Information.IsSelected Then
-                dgvAutoWO.SelectRow(i)
+                dgvAutoWO.SelectRow(dgvAutoWO.GetRowHandle(i))
             End If
         Next
         bFirstLoad = False
@@ -576,8 +576,9 @@ Friend Class U_Lines
 
             dgvAutoWO.SetRowCellValue(i, "Information.IsSelected", True)
             Dim autowoData As DataModel.AutoWORepo = _form.GetAutoWORepo()
-            autowoData.AutoWOObject(i).Information.IsSelected = True
-            autowoData.AutoWOObject(i).Update()
+            Dim rowIndex As Integer = dgvAutoWO.GetDataSourceRowIndex(i)
+            autowoData.AutoWOObject(rowIndex).Information.IsSelected = True
+            autowoData.AutoWOObject(rowIndex).Update()
         Next
     End Sub
     Friend Sub DeselectAllWorkOrders()
@@ -586,8 +587,9 @@ Friend Class U_Lines
 
             dgvAutoWO.SetRowCellValue(i, "Information.IsSelected", False)
             Dim autowoData As DataModel.AutoWORepo = _form.GetAutoWORepo()
-            autowoData.AutoWOObject(i).Information.IsSelected = False
-            autowoData.AutoWOObject(i).Update()
+            Dim rowIndex As Integer = dgvAutoWO.GetDataSourceRowIndex(i)
+            autowoData.AutoWOObject(rowIndex).Information.IsSelected = False
+            autowoData.AutoWOObject(rowIndex).Update()
         Next
     End Sub
 
@@ -651,11 +653,11 @@ Friend Class U_Lines
 
         ' The project list is requested with the row's customer number when it has one, otherwise
         ' without it.
-        If dgvAutoWO.GetRowCellValue(iCurrentRowIndex, "Customer.CustomerNumber").ToString.Trim <> "" Then
+        If dgvAutoWO.GetRowCellValue(dgvAutoWO.GetRowHandle(iCurrentRowIndex), "Customer.CustomerNumber").ToString.Trim <> "" Then
             dt = objProject.ToDataTable("dtProject",
                                     4,
                                    "", "~~~~~~~",
-                                    dgvAutoWO.GetRowCellValue(iCurrentRowIndex, "Customer.CustomerNumber"))
+                                    dgvAutoWO.GetRowCellValue(dgvAutoWO.GetRowHandle(iCurrentRowIndex), "Customer.CustomerNumber"))
         Else
             dt = objProject.ToDataTable("dtProject",
                                     3,
@@ -708,7 +710,7 @@ Friend Class U_Lines
 
             ' Takes the third column of the first returned row, so it depends on the column order
             ' of the dtProject table.
-            dgvAutoWO.SetRowCellValue(iCurrentRowIndex, "Project.ProjectNumber", e.ReturnValues.Item(0).Item(2).Value)
+            dgvAutoWO.SetRowCellValue(dgvAutoWO.GetRowHandle(iCurrentRowIndex), "Project.ProjectNumber", e.ReturnValues.Item(0).Item(2).Value)
 
 
         End If
@@ -762,7 +764,7 @@ Friend Class U_Lines
 
         Dim dt As DataTable = objProjectPhase.ToDataTable("dtProjectPhase",
                                 3,
-                               dgvAutoWO.GetRowCellValue(iCurrentRowIndex, "Project.ProjectNumber"), "", dgvAutoWO.GetRowCellValue(iCurrentRowIndex, "Project.ProjectNumber"),
+                               dgvAutoWO.GetRowCellValue(dgvAutoWO.GetRowHandle(iCurrentRowIndex), "Project.ProjectNumber"), "", dgvAutoWO.GetRowCellValue(dgvAutoWO.GetRowHandle(iCurrentRowIndex), "Project.ProjectNumber"),
                                 "~~~~")
 
         Dim dtSettingsPT As New GssLibrary.Lookup.GssLookupPopulateFromDataTableSettings With {.DataTable = dt}
@@ -805,7 +807,7 @@ Friend Class U_Lines
         If U_LookupProjectPhase.AssociatedControl Is dgAutoWO Then
 
             ' Takes the second column of the first returned row of the dtProject Phase table.
-            dgvAutoWO.SetRowCellValue(iCurrentRowIndex, "ProjectPhase.ProjectPhaseCode", e.ReturnValues.Item(0).Item(1).Value)
+            dgvAutoWO.SetRowCellValue(dgvAutoWO.GetRowHandle(iCurrentRowIndex), "ProjectPhase.ProjectPhaseCode", e.ReturnValues.Item(0).Item(1).Value)
 
 
         End If

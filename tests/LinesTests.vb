@@ -66,22 +66,25 @@ Public Class LinesTests
         Assert.Equal(9, CInt(a2000("priority_code")))
         Assert.Equal(8D, CDec(Saved("AND sequence_number = 3").Rows(0)("run_quantity")))
 
-        ' Project lookup on A-1000 (customer-less line: all projects), then its phase lookup.
+        ' Project lookup on A-1000 (customer-less line: all projects), then its phase lookup, with the
+        ' grid sorted by part descending so that A-1000 is the last row.
         OnUi(Sub()
                  view.Columns("Project.ProjectNumber").Visible = True
                  view.Columns("ProjectPhase.ProjectPhaseCode").Visible = True
+                 view.Columns("DisplayPart").SortOrder = DevExpress.XtraGrid.Columns.GridColumnSortOrder.Descending
              End Sub)
-        Dim noProject = AlertsOf(Sub() ClickCell(view, 0, "ProjectPhase.ProjectPhaseCode", -4))
+        Dim noProject = AlertsOf(Sub() ClickCell(view, 6, "ProjectPhase.ProjectPhaseCode", -4))
         Assert.Contains("A project number must be entered to select its phases.", noProject)
         OnUi(Sub()
-                 ClickCell(view, 0, "Project.ProjectNumber", -4)
+                 ClickCell(view, 6, "Project.ProjectNumber", -4)
                  lines.U_LookupProjectNumber.MakeSelection(1)
-                 ClickCell(view, 0, "ProjectPhase.ProjectPhaseCode", -4)
+                 ClickCell(view, 6, "ProjectPhase.ProjectPhaseCode", -4)
                  lines.U_LookupProjectPhase.MakeSelection(0)
                  lines.U_LookupProjectNumber.HideLookup()
                  lines.U_LookupProjectPhase.HideLookup()
                  view.Columns("Project.ProjectNumber").Visible = False
                  view.Columns("ProjectPhase.ProjectPhaseCode").Visible = False
+                 view.ClearSorting()
              End Sub)
         Dim a1000 = Saved("AND sequence_number = 1").Rows(0)
         Assert.Equal("P2000", CStr(a1000("project_number")))

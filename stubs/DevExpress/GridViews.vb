@@ -512,6 +512,11 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Return _order(rowHandle)
         End Function
 
+        ''' <summary>The row handle that shows the data-source row at this index (-1 when it is filtered out or out of range).</summary>
+        Public Function GetRowHandle(dataSourceIndex As Integer) As Integer
+            Return _order.IndexOf(dataSourceIndex)
+        End Function
+
         Public Function GetRow(rowHandle As Integer) As Object
             If Not IsValidRowHandle(rowHandle) OrElse _list Is Nothing Then Return Nothing
             Return _list(_order(rowHandle))
