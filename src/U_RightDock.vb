@@ -39,6 +39,7 @@ Partial Public Class U_RightDock
             ' The handler is attached before the direct call, so translations are applied whether
             ' the provider is ready now or becomes ready later.
             AddHandler ProjectTranslationManager.Translations.TranslationsLoaded, AddressOf ApplyTranslationsHandler
+            AddHandler Disposed, AddressOf RemoveTranslationsHandler
             ApplyTranslations()
         End If
     End Sub
@@ -57,6 +58,10 @@ Partial Public Class U_RightDock
 
     Private Sub ApplyTranslationsHandler(e As EventArgs)
         ApplyTranslations()
+    End Sub
+
+    Private Sub RemoveTranslationsHandler(sender As Object, e As EventArgs)
+        RemoveHandler ProjectTranslationManager.Translations.TranslationsLoaded, AddressOf ApplyTranslationsHandler
     End Sub
 
     Friend Sub SetItems()
@@ -96,6 +101,7 @@ Partial Public Class U_RightDock
             If foundLink IsNot Nothing Then CType(foundLink, AccordionControlElement).Visible = isVisible
             SetSeparatorVisibility()
         Catch ex As Exception
+            LOGGING.M_LoggingHelper.DLException(ex)
         End Try
     End Sub
 
@@ -121,8 +127,8 @@ Partial Public Class U_RightDock
 
     ''' <summary>
     ''' A separator is shown only if at least one element between it and the next separator is
-    ''' visible. Elements before the first separator belong to no separator. The last separator is
-    ''' never added to the dictionary, so its visibility is left unchanged.
+    ''' visible. Elements before the first separator belong to no separator. The last separator
+    ''' covers every element after it.
     ''' </summary>
     Private Sub SetSeparatorVisibility()
         Dim separatorElemDict As New Dictionary(Of DevExpress.XtraBars.Navigation.AccordionControlSeparator, List(Of DevExpress.XtraBars.Navigation.AccordionControlElement))
@@ -143,6 +149,10 @@ Partial Public Class U_RightDock
                 currentElementList.Add(elem)
             End If
         Next
+
+        If currentSeparator IsNot Nothing Then
+            separatorElemDict.Add(currentSeparator, currentElementList)
+        End If
 
         ' A separator with no elements after it stays hidden.
         For Each separatorElemListKeyValue In separatorElemDict
