@@ -31,7 +31,7 @@ Namespace VBHelper
                 ' caller is not blocked. This pattern works only on .NET Framework.
                 asyncResult = (New ShowMessageBoxDelegate(AddressOf ShowSyncMessageBox)).BeginInvoke(message, caption, buttons, images,
                                Sub(x) ProcessMessageBoxAsync(x, callback), Nothing)
-                AsyncMessageBoxCount += 1
+                Threading.Interlocked.Increment(AsyncMessageBoxCount)
             End If
         End Sub
 
@@ -47,7 +47,7 @@ Namespace VBHelper
             Dim result As DialogResult = GetAsyncMessageBoxResult(iasyncResult)
             If Not callback Is Nothing Then _
             callback(result)
-            AsyncMessageBoxCount -= 1
+            Threading.Interlocked.Decrement(AsyncMessageBoxCount)
         End Sub
 
         Public Function GetAsyncMessageBoxCount() As Int32
@@ -79,7 +79,7 @@ Namespace VBHelper
             If asyncResult Is Nothing OrElse asyncResult.IsCompleted Then
                 asyncResult = (New ShowInputBoxDelegate(AddressOf ShowSyncInputBox)).BeginInvoke(prompt, title, defaultResponse, xPos, yPos,
                                Sub(x) ProcessInputBoxAsync(x, callback), Nothing)
-                AsyncInputBoxCount += 1
+                Threading.Interlocked.Increment(AsyncInputBoxCount)
             End If
         End Sub
 
@@ -93,7 +93,7 @@ Namespace VBHelper
             Dim result As String = GetAsyncInputBoxResult(iasyncResult)
             If Not callback Is Nothing Then _
             callback(result)
-            AsyncInputBoxCount -= 1
+            Threading.Interlocked.Decrement(AsyncInputBoxCount)
         End Sub
 
         Public Function GetAsyncInputBoxCount() As Int32
