@@ -238,6 +238,8 @@ Public Class ViewManager
 				DL(String.Format("U_LeftDock.GridViewsChangedHandler- An item was added to the list: {0}", DirectCast(sender, Descriptors.ViewCollection)(e.NewIndex).Caption), DebugLevelType.Verbose, Nothing)
 			Case ComponentModel.ListChangedType.ItemDeleted
 				DL("U_LeftDock.GridViewsChangedHandler- An item was removed from the list.", DebugLevelType.Verbose, Nothing)
+			Case ComponentModel.ListChangedType.Reset
+				DL("U_LeftDock.GridViewsChangedHandler- The list was reset.", DebugLevelType.Verbose, Nothing)
 			Case Else
 				DL(String.Format("U_LeftDock.GridViewsChangedHandler- An item was changed: {0}", DirectCast(sender, Descriptors.ViewCollection)(e.NewIndex).Caption), DebugLevelType.Verbose, Nothing)
 		End Select
