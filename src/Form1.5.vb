@@ -356,7 +356,7 @@ Partial Public Class Form1
             ' run carries the script name the user saw.
             InvokeHook(hookNum.HookNumber, New HookFileHeader(Nothing, Me, "", RuntimeType.Unassigned, Nothing, -1, HooksAndScriptsHelper.PassedVariables, False, False, Nothing, False, -1), Nothing, Nothing, HooksAndScriptsHelper.IgnoreList, Nothing)
         Catch ex As Exception
-            HooksAndScriptsHelper.DisplayNonCriticalError(Nothing, CStr(hookNum.HookNumber))
+            HooksAndScriptsHelper.DisplayNonCriticalError(Nothing, hookNum)
         End Try
     End Sub
 
