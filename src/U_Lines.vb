@@ -458,7 +458,7 @@ Friend Class U_Lines
     Private Sub dgvSingleView_CustomColumnDisplayText(sender As Object, e As DevExpress.XtraGrid.Views.Base.CustomColumnDisplayTextEventArgs) Handles dgvAutoWO.CustomColumnDisplayText
         ' Dates at or before the 1900-01-01 sentinel display blank. The underlying value is
         ' unchanged.
-        If IsDate(e.Value) AndAlso e.Value <= "1/1/1900 12:00:00 AM" Then
+        If IsDate(e.Value) AndAlso e.Value <= #01/01/1900# Then
             e.DisplayText = ""
         End If
 
