@@ -25,6 +25,10 @@ Public Class U_LeftDock
         ApplyTranslations()
     End Sub
 
+    Private Sub RemoveTranslationsHandler(sender As Object, e As EventArgs)
+        RemoveHandler ProjectTranslationManager.Translations.TranslationsLoaded, AddressOf ApplyTranslationsHandler
+    End Sub
+
     Private Sub ApplyTranslations()
         ' Static keeps this flag per instance, so translations are applied at most once for the
         ' life of the control. Later TranslationsLoaded events do nothing once it has run.
@@ -540,6 +544,7 @@ Public Class U_LeftDock
             ' Translations may load later, so the handler is hooked up, and they are also applied
             ' now in case they are already loaded.
             AddHandler ProjectTranslationManager.Translations.TranslationsLoaded, AddressOf ApplyTranslationsHandler
+            AddHandler Disposed, AddressOf RemoveTranslationsHandler
             ApplyTranslations()
 
         End If
