@@ -165,7 +165,7 @@ Partial Public Class Form1
                     ' The populate hook fires before the grid is filled.
                     HooksAndScriptsHelper.FireHook(M_Defs.HookNumbers.PopulateHook)
                     Me._CurrentContent.PopulateGrid(Me.AutomatedWOInfo.AutoWORepo)
-                    _CurrentContent.AssingPropertiesToGrid()
+                    _CurrentContent.AssignPropertiesToGrid()
                 Else
                     NotificationManager.ShowNotification(New GssAlertInfo(ProjectTranslationManager.Translations.ApplicationName, "No Work Orders generated for the input criteria", True))
                 End If

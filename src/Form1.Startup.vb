@@ -225,7 +225,7 @@ Partial Public Class Form1
             ' selection as initial load.
             _CurrentContent.Lines.bFirstLoad = True
             _CurrentContent.Lines.SetSelectedRows(AutomatedWOInfo.AutoWORepo)
-            _CurrentContent.AssingPropertiesToGrid()
+            _CurrentContent.AssignPropertiesToGrid()
         End If
     End Sub
 

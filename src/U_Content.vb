@@ -243,7 +243,7 @@ Friend Class U_Content
         DirectCast(Lines, U_Lines).PopulateGrid(data)
     End Sub
 
-    Friend Sub AssingPropertiesToGrid()
+    Friend Sub AssignPropertiesToGrid()
         DirectCast(Lines, U_Lines).AssignPropertiesToGrid()
     End Sub
 
