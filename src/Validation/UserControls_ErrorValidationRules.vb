@@ -77,18 +77,18 @@ Namespace Validation
 
         Public Overrides Function Validate(control As Control, value As Object) As Boolean
             Dim helper As New PartsHelper
-            Dim foo As Boolean
+            Dim isValid As Boolean
             ' Both combined keys are built even when the toggle is on.
             Dim BeginningPart As String = PartsHelper.GetFullySpacedPartRevLoc(BeginningPartTextBox.Text, BeginningRevTextBox.Text, BeginningLocTextBox.Text)
             Dim EndingPart As String = PartsHelper.GetFullySpacedPartRevLoc(EndingPartTextBox.Text, EndingRevTextBox.Text, EndingLocTextBox.Text)
             If AllPartsToggle.IsOn Then
-                foo = True
+                isValid = True
             ElseIf String.Compare(BeginningPart, EndingPart, StringComparison.Ordinal) > 0 Then
-                foo = False
+                isValid = False
             Else
-                foo = True
+                isValid = True
             End If
-            Return foo
+            Return isValid
 
         End Function
     End Class
