@@ -60,8 +60,8 @@ Partial Class U_Header
             ' Break out and net-by-selected-locations cannot both be on. The button that was just
             ' checked is reverted, but the enabling done above in this method is not undone here.
             If LayCtrlGrpCalculateNetSelectedLocations.CustomHeaderButtons.First().Properties.Checked = True Then
-                Dim vTitle As String = GssTranslationProvider.GetTranslation(DirectCast(302006, Integer), "Invalid Input")
-                Dim vCaption As String = GssTranslationProvider.GetTranslation(DirectCast(799038, Integer), "Calculate Net using Selected Locations and Break Out Sales Order Requirementes are mutually exclusive.")
+                Dim vTitle As String = GssTranslationProvider.GetTranslation(302006, "Invalid Input")
+                Dim vCaption As String = GssTranslationProvider.GetTranslation(799038, "Calculate Net using Selected Locations and Break Out Sales Order Requirementes are mutually exclusive.")
                 Dim notification = New GssLibrary.Controls.Alerts.GssAlertInfo(vTitle, vCaption, New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000}
                 GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(notification)
                 LayCtrlGrpBreakOutSORequirement.CustomHeaderButtons.First().Properties.Checked = False
@@ -181,7 +181,7 @@ Partial Class U_Header
 
         If LayCtrlGrpBreakOutSORequirement.CustomHeaderButtons.First().Properties.Checked = True Then
             Dim vCaption As String = "Calculate Net using Selected Locations and Break Out Sales Order Requirementes are mutually exclusive"
-            Dim notification = New GssLibrary.Controls.Alerts.GssAlertInfo(GssTranslationProvider.GetTranslation(DirectCast(302006, Integer), "Invalid Input"), vCaption, New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000}
+            Dim notification = New GssLibrary.Controls.Alerts.GssAlertInfo(GssTranslationProvider.GetTranslation(302006, "Invalid Input"), vCaption, New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000}
             GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(notification)
             LayCtrlGrpCalculateNetSelectedLocations.CustomHeaderButtons.First().Properties.Checked = False
 
@@ -260,8 +260,8 @@ Partial Class U_Header
             ' This compares text, not numbers, so "10" sorts before "9". An empty beginning is
             ' never greater, so it passes this check.
             If txtByPLBegPL.Text > txtByPLEndPL.Text Then
-                Dim vTitle As String = GssTranslationProvider.GetTranslation(DirectCast(302006, Integer), "Invalid Input")
-                Dim vCaption As String = GssTranslationProvider.GetTranslation(DirectCast(799039, Integer), "Ending product line must be greater than beginning product line.")
+                Dim vTitle As String = GssTranslationProvider.GetTranslation(302006, "Invalid Input")
+                Dim vCaption As String = GssTranslationProvider.GetTranslation(799039, "Ending product line must be greater than beginning product line.")
                 Dim notification = New GssLibrary.Controls.Alerts.GssAlertInfo(vTitle, vCaption, New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000}
                 GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(notification)
                 Exit Sub
@@ -280,8 +280,8 @@ Partial Class U_Header
                 ' At most four ranges are kept. A fifth is rejected with a warning, yet the entry
                 ' boxes below are still cleared.
                 If dtPLRange.Rows.Count = 4 Then
-                    Dim vTitle As String = GssTranslationProvider.GetTranslation(DirectCast(302006, Integer), "Invalid Input")
-                    Dim vCaption As String = GssTranslationProvider.GetTranslation(DirectCast(799040, Integer), "Maximum number of ranges allowed is 4.")
+                    Dim vTitle As String = GssTranslationProvider.GetTranslation(302006, "Invalid Input")
+                    Dim vCaption As String = GssTranslationProvider.GetTranslation(799040, "Maximum number of ranges allowed is 4.")
                     Dim notification = New GssLibrary.Controls.Alerts.GssAlertInfo(vTitle, vCaption, New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000}
                     GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(notification)
                 Else
@@ -313,8 +313,8 @@ Partial Class U_Header
             If txtBySortCodeEndSortCode.Text = "" Then Exit Sub
             ' Text comparison: an empty beginning passes, and "10" is less than "9".
             If txtBySortCodeBegSortCode.Text > txtBySortCodeEndSortCode.Text Then
-                Dim vTitle As String = GssTranslationProvider.GetTranslation(DirectCast(302006, Integer), "Invalid Input")
-                Dim vCaption As String = GssTranslationProvider.GetTranslation(DirectCast(799024, Integer), "Ending sort code must be greater than beginning sort code.")
+                Dim vTitle As String = GssTranslationProvider.GetTranslation(302006, "Invalid Input")
+                Dim vCaption As String = GssTranslationProvider.GetTranslation(799024, "Ending sort code must be greater than beginning sort code.")
                 Dim notification = New GssLibrary.Controls.Alerts.GssAlertInfo(vTitle, vCaption, New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000}
                 GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(notification)
                 Exit Sub
@@ -334,8 +334,8 @@ Partial Class U_Header
                 ' The limit of four ranges matches the product line ranges. The entry boxes are
                 ' still cleared after this warning.
                 If dtSortCodeRange.Rows.Count = 4 Then
-                    Dim vTitle As String = GssTranslationProvider.GetTranslation(DirectCast(302006, Integer), "Invalid Input")
-                    Dim vCaption As String = GssTranslationProvider.GetTranslation(DirectCast(799040, Integer), "Maximum number of ranges allowed is 4.")
+                    Dim vTitle As String = GssTranslationProvider.GetTranslation(302006, "Invalid Input")
+                    Dim vCaption As String = GssTranslationProvider.GetTranslation(799040, "Maximum number of ranges allowed is 4.")
                     Dim notification = New GssLibrary.Controls.Alerts.GssAlertInfo(vTitle, vCaption, New SvgImageArguments("icon_warning_black")) With {.PopupDurationInMS = 5000}
                     GssLibrary.Controls.Alerts.M_Alerts.NotificationManager.ShowNotification(notification)
                 Else
