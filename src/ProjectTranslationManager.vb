@@ -458,14 +458,14 @@ Public Class ProjectTranslationManager
 #Region "Event Handlers"
     ''' <summary>
     ''' A name already present is ignored, so the first ID and default text registered for a
-    ''' name stay. Adding to _definitions before the lookup raises ItemAdded, which fires
-    ''' PropertyChanged for the new name.
+    ''' name stay. Adding to _definitions after the lookup raises ItemAdded, which fires
+    ''' PropertyChanged for the new name once a listener can already read it.
     ''' </summary>
     Private Sub AddTranslation(ByVal propertyName As String, ByVal translationID As Integer, ByVal defaultText As String)
         If Not _definitionLookup.ContainsKey(propertyName) Then
             Dim definition As New TranslationDefinition(propertyName, translationID, defaultText)
-            _definitions.Add(definition)
             _definitionLookup.Add(propertyName, definition)
+            _definitions.Add(definition)
         End If
     End Sub
 

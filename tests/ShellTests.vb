@@ -180,6 +180,15 @@ Public Class ShellTests
             reload()
             Assert.True(WaitFor(Function() form.Text = "Planned Orders (01)", 10), OnUi(Function() form.Text))
             Assert.Equal("Planned Orders", OnUi(Function() form.cmdBarHelp.ProgramName))
+            ' A listener that re-reads a caption when it changes can read one read for the first time.
+            Dim seen As New List(Of String)
+            Dim reread As ComponentModel.PropertyChangedEventHandler = Sub(s, e) seen.Add(CStr(CallByName(s, e.PropertyName, CallType.Get)))
+            AddHandler ProjectTranslationManager.Translations.PropertyChanged, reread
+            Try
+                Assert.Equal({OnUi(Function() ProjectTranslationManager.Translations.ItemsNotFound)}, seen)
+            Finally
+                RemoveHandler ProjectTranslationManager.Translations.PropertyChanged, reread
+            End Try
         Finally
             Execute("DELETE FROM public.translations WHERE translation_id = 46301 AND language_code = @l", "@l", lc)
             reload()
