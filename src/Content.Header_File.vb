@@ -140,7 +140,7 @@ Partial Friend Class U_Header
         ' Nothing is changed or saved when the setting is empty.
         If Not String.IsNullOrEmpty(My.DbSettings.XMLSearchCriteriaMode) Then
             lSerializableCollection = SearchModeSerializableCollectionArray.GetObjectFromXML(My.DbSettings.XMLSearchCriteriaMode)
-            Dim iIndex As Integer
+            Dim iIndex As Integer = -1
             Dim iCounter As Integer
             ' Finds the position of the first entry whose ID equals iModeId.
             For Each item As SearchModeSerializableCollection In lSerializableCollection
@@ -150,6 +150,8 @@ Partial Friend Class U_Header
                 End If
                 iCounter += 1
             Next
+            ' An ID that is not stored changes and saves nothing.
+            If iIndex < 0 Then Exit Sub
             lSerializableCollection.RemoveAt(iIndex)
             ' The remaining presets are serialized again and overwrite the stored XML.
             Dim sXmlString As String = lSerializableCollection.GetXMLString

@@ -362,13 +362,15 @@ Public Class HeaderTests
             Assert.All(modes, Sub(m) Assert.Equal(34, m.SerializableObjects.Length))
             Assert.Equal({"9", "7"}, modes.Select(Function(m) m.SerializableObjects.First(Function(o) o.ControlName = U_Header.SearchCriteriaControlNames.txtPriority).StringValue))
 
-            ' Delete from the right-click menu, confirmed.
+            ' Delete from the right-click menu, confirmed; deleting it once more changes nothing.
             OnUi(Sub()
+                     Dim modeB = CInt(ModeElements(left)(1).Tag)
                      left.PerformElementClick(ModeElements(left)(1), MouseButtons.Right)
                      AnswerNextDialog(DialogResult.Yes)
                      left.cmdBarDeleteCustomView.PerformClick()
                      left.mnuRightClick.HidePopup()
                      Assert.Equal({"Mode A"}, ModeElements(left).Select(Function(x) x.Text))
+                     Header(form).DeleteSearchCriteria(modeB)
                  End Sub)
             Assert.Equal({"Mode A"}, SearchModeSerializableCollectionArray.GetObjectFromXML(OnUi(Function() DbSettings.Default.XMLSearchCriteriaMode)).Select(Function(m) m.SearchModeName))
         Finally
