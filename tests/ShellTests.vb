@@ -256,6 +256,8 @@ Public Class ShellTests
             Logging.M_LoggingHelper.ChangeDebugLevel(log, DebugLevelType.Flow, levelFile)
             Assert.Equal(300, Logging.M_LoggingHelper.GetDebugLevel(0, levelFile))
             Logging.M_LoggingHelper.DL(log, "kept at 300", DebugLevelType.Flow)
+            Logging.M_LoggingHelper.UpdateLogPELDERIXProperties(log, filesDir:=" " & Path.GetTempPath() & " ")
+            Assert.Equal(Path.GetTempPath(), log.NetworkDirectory)
 
             Dim text = File.ReadAllText(log.CurrentFilePath)
             Assert.Contains("Start GS User", text)

@@ -97,8 +97,9 @@ Namespace Logging
             Catch ex As Exception
                 ' Level 0 is the lowest value. If the log is missing or not started, DLException's
                 ' own CanLogLines throws inside its Try and canLogLine stays False, so this path
-                ' stops there.
-                DLException(objLog, ex, description, CType(0, DebugLevelType))
+                ' stops there. Otherwise DLException passes this method's name back as memberName,
+                ' so a second failure here is not reported again.
+                If MethodBase.GetCurrentMethod().Name <> memberName Then DLException(objLog, ex, description, CType(0, DebugLevelType))
             End Try
         End Sub
 
@@ -313,7 +314,7 @@ Namespace Logging
             If CheckIsLogNothing(objLog, True) Then Exit Sub
 
             If Not companyCode Is Nothing Then objLog.CompanyCode = companyCode.Trim()
-            If Not filesDir Is Nothing Then objLog.CompanyCode = companyCode.Trim()
+            If Not filesDir Is Nothing Then objLog.NetworkDirectory = filesDir.Trim()
             If Not gsUser Is Nothing Then objLog.GSUser = gsUser.Trim()
             If Not terminalNumber Is Nothing Then objLog.GSTerminal = terminalNumber.Trim()
 
@@ -332,7 +333,7 @@ Namespace Logging
         Public Function GetDebugLevelFromAppData() As Integer
             ' Maps the app data debug flag to 999, or to 0 when the flag is off or app data is not
             ' available.
-            If GssLibrary.ProjectTools.M_Main.IsAppDataInitialized AndAlso Not objLog.AppData Is Nothing AndAlso objLog.AppData.Debug Then
+            If GssLibrary.ProjectTools.M_Main.IsAppDataInitialized AndAlso Not objLog?.AppData Is Nothing AndAlso objLog.AppData.Debug Then
                 GetDebugLevelFromAppData = 999
             Else
                 GetDebugLevelFromAppData = 0
